@@ -1,0 +1,13 @@
+Imports Microsoft.Office.Interop
+''' <summary>
+''' Process-wide Outlook session, namespace, folder and last error text, shared by every caller.
+''' </summary>
+Public Class ssMuGlobals
+
+    Public Shared golSess As Microsoft.Office.Interop.Outlook.Application
+    Public Shared golNamespace As Outlook.NameSpace
+    Public Shared golFolder As Object
+
+    Public Shared gstrError As String
+
+End Class
