@@ -219,9 +219,9 @@ Partial Public Class clsUDO
                         mxl.Cells.Replace(What:=is_TagPrefix & strUDOfield & is_TagSuffix, Replacement:=strPrefix & iu_format.ReplaceControls(strTemp) & strSuffix, MatchCase:=True, SearchFormat:=False, ReplaceFormat:=False)
                     End If
                 Else
-                    ' In text mode a masked value is matched with vbText, so the tag is found
+                    ' In text mode a masked value is matched with vbTextCompare, so the tag is found
                     ' whatever its case. The unmasked replace above matches case exactly.
-                    strData = Replace(strData, is_TagPrefix & strUDOfield & is_TagSuffix, iu_format.ReplaceControls(strTemp), , , vbText)
+                    strData = Replace(strData, is_TagPrefix & strUDOfield & is_TagSuffix, iu_format.ReplaceControls(strTemp), , , vbTextCompare)
                 End If
             End If
 

@@ -2062,6 +2062,14 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
         End Set
     End Property
     ''' <summary>
+    ''' The base of the HKCU key under which the form keeps its settings.
+    ''' </summary>
+    Public WriteOnly Property [MyRegistryKey]() As String
+        Set(ByVal Value As String)
+            mstrMyRegistryKey = Value
+        End Set
+    End Property
+    ''' <summary>
     ''' Matched against window captions by FindWindow to return the caller to the foreground.
     ''' </summary>
     Public Property [ParentWindowCaption]() As String

@@ -506,6 +506,7 @@ Partial Public Class frmDebtorsEnquiry
 					txtSummaryTaxCountry.Text = dtrSummary("TAXCTRYCODE")
 					txtSummaryTaxNo.Text = dtrSummary("TAXNUMBER")
 					txtSummaryTaxORCode.Text = dtrSummary("OVERRIDE_VAT")
+					mstrAccountCurrency = dtrSummary("CURRENCY")
 					chkHomeCurrency.Enabled = Not (dtrSummary("CURRENCY") = mdl.HomeCurrency)
 
 				End With

@@ -86,7 +86,7 @@ Partial Public Class frmDebtorsEnquiry
     tabMain.TabPages.Clear()
 
     tabMain.TabPages.Add(tpSummary)
-    If DreamVersion > 0 Then
+    If mdl.DreamVersion > 0 Then
       tabMain.TabPages.Add(tpTurnover)
       tabMain.TabPages.Add(tpAgedDebt)
     End If
@@ -103,7 +103,7 @@ Partial Public Class frmDebtorsEnquiry
 
     ' Convert.ToInt16 throws if the saved value is not a whole number in Short range. With no
     ' saved value the default is 30 days.
-    mintDocDays = Convert.ToInt16(ssGetSetting(AppAndVersion(2), "Account Enquiry", "Docs Days", "30"))
+    mintDocDays = Convert.ToInt16(ssGetSetting(mdl.AppAndVersion(2), "Account Enquiry", "Docs Days", "30"))
     txtDocsDays.Text = CStr(mintDocDays)
 
     txtAccountSearch.Focus()
@@ -135,7 +135,7 @@ Partial Public Class frmDebtorsEnquiry
 
     Dim intDreamSortBy As Short
 
-    intDreamSortBy = Convert.ToInt16(ssGetSetting(AppAndVersion(2), "Account Enquiry", "Dream Sort By", "1"))
+    intDreamSortBy = Convert.ToInt16(ssGetSetting(mdl.AppAndVersion(2), "Account Enquiry", "Dream Sort By", "1"))
 
     ' A saved value outside 1 to 3 leaves every sort option as it was.
     If intDreamSortBy = 1 Then rbDocDate.Checked = True
@@ -145,7 +145,7 @@ Partial Public Class frmDebtorsEnquiry
     ' The list option is disabled, but a saved value of 2 still selects it. Any other value
     ' selects the tree view.
     rbList.Enabled = False
-    intDreamSortBy = Convert.ToInt16(ssGetSetting(AppAndVersion(2), "Account Enquiry", "Aged Debt View", "1"))
+    intDreamSortBy = Convert.ToInt16(ssGetSetting(mdl.AppAndVersion(2), "Account Enquiry", "Aged Debt View", "1"))
     If intDreamSortBy = 2 Then rbList.Checked = True Else rbTreeView.Checked = True
 
     ' Allocate and statement controls always start disabled here. With DreamIsPSF or a
@@ -165,7 +165,7 @@ Partial Public Class frmDebtorsEnquiry
     Else
       btnAllocate.Visible = mblnDreamPostingPossible
       btnAllocate.Enabled = False
-      If DreamVersion > 0 Then
+      If mdl.DreamVersion > 0 Then
         btnStatement.Visible = True
         btnStatement.Enabled = False
         lblStatementAsAt.Visible = True

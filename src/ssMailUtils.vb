@@ -1,3 +1,4 @@
+Imports FenbeNix.Pro.ssMuGlobals
 Imports OL = Microsoft.Office.Interop.Outlook
 
 Public Class ssOLSession

@@ -11,3 +11,12 @@ Public Class ssMuGlobals
     Public Shared gstrError As String
 
 End Class
+
+''' <summary>
+''' Recipient types, with Outlook's values (To = 1, CC = 2, BCC = 3).
+''' </summary>
+Public Enum ssOLRecipType
+    rtRecip = 1
+    rtCC = 2
+    rtBCC = 3
+End Enum

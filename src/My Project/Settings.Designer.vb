@@ -127,6 +127,76 @@ Namespace My
                 Return CType(Me("PEPPERSConnectionString"), String)
             End Get
         End Property
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("templates")>
+        Public ReadOnly Property TemplateFolder() As String
+            Get
+                Return CType(Me("TemplateFolder"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("reports/rptStatement.rdlc")>
+        Public ReadOnly Property StatementTemplate() As String
+            Get
+                Return CType(Me("StatementTemplate"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("reports/rptStatementAsAt.rdlc")>
+        Public ReadOnly Property StatementAsAtTemplate() As String
+            Get
+                Return CType(Me("StatementAsAtTemplate"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("ACT")>
+        Public ReadOnly Property DefaultTranType() As String
+            Get
+                Return CType(Me("DefaultTranType"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("reports/rptDocumentUDO.rdlc")>
+        Public ReadOnly Property DocumentTemplate() As String
+            Get
+                Return CType(Me("DocumentTemplate"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("reports/rptJALTEVIAQuotationSimple.rdlc")>
+        Public ReadOnly Property QuoteTemplate() As String
+            Get
+                Return CType(Me("QuoteTemplate"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("reports/rptRemittance.rdlc")>
+        Public ReadOnly Property RemittanceTemplate() As String
+            Get
+                Return CType(Me("RemittanceTemplate"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("FenbeNix")>
+        Public ReadOnly Property OutputFolder() As String
+            Get
+                Return CType(Me("OutputFolder"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("Software\FenbeNix\FenbeNix")>
+        Public ReadOnly Property RegistryKey() As String
+            Get
+                Return CType(Me("RegistryKey"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("127.0.0.1")>
+        Public ReadOnly Property SmtpServer() As String
+            Get
+                Return CType(Me("SmtpServer"), String)
+            End Get
+        End Property
+
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),
