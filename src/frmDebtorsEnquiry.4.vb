@@ -238,7 +238,7 @@ Partial Public Class frmDebtorsEnquiry
 				.SubItems.Add(CStr(dtrDiary("USERID")))
 				.SubItems.Add(CStr(dtrDiary("COMMENTS")))
 				' The full date and time identify the comment when it is edited or deleted.
-				.SubItems.Add(Format(dtComment, "yyyy-MM-dd HH:mm:ss.fff"))
+				.SubItems.Add(Format(dtComment, "yyyy-MM-dd HH:mm:ss"))
 			End With
 		Next
 	End Sub

@@ -30,7 +30,7 @@ Namespace My
             End Get
         End Property
 
-        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("14330")>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("1433")>
         Public ReadOnly Property DatabasePort() As Integer
             Get
                 Return CType(Me("DatabasePort"), Integer)

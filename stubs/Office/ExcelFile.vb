@@ -124,9 +124,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Dim text = Function(r As Integer, c As Integer) CStr(New Range(ws, r, c, r, c).Text)
                 Dim cols = Enumerable.Range(1, ws.LastCol).Where(Function(c) Not ws.IsHidden(False, c)).ToList()
                 Dim widths = cols.ToDictionary(Function(c) c, Function(c) ws.CellsIn(1, c, Range.MaxRow, c).Select(Function(kv) text(CInt(kv.Key >> 15), c).Length).DefaultIfEmpty(0).Max())
-                For r = 1 To ws.LastRow
-                    If Not ws.IsHidden(True, r) Then out.Add(String.Join("  ", cols.Select(Function(c) text(r, c).PadRight(widths(c)))).TrimEnd())
-                Next
+                out.AddRange(From r In Enumerable.Range(1, ws.LastRow) Where Not ws.IsHidden(True, r) Select String.Join("  ", cols.Select(Function(c) text(r, c).PadRight(widths(c)))).TrimEnd())
             Next
             Return out
         End Function

@@ -1,6 +1,6 @@
 ' Stand-in for Microsoft Excel: ranges of cells. A range is a rectangle of one worksheet; values,
-' number formats, Locked, comments and hidden rows and columns are kept on the sheet, the other
-' formats on the range object itself.
+' formulas, number formats, Locked, comments, column widths, row heights and hidden rows and
+' columns are kept on the sheet, the other formats on the range object itself.
 Imports System.Text.RegularExpressions
 
 Namespace Microsoft.Office.Interop.Excel
@@ -131,15 +131,12 @@ Namespace Microsoft.Office.Interop.Excel
         ' The displayed string: the value shown through the number format.
         Public ReadOnly Property Text As Object
             Get
-                Dim v = Value
+                Dim v = Value, f = CStr(GetP("NumberFormat", "General"))
                 If v Is Nothing Then Return ""
-                Dim f = Regex.Replace(CStr(GetP("NumberFormat", "General")), "\[[^\]]*\]", "")
-                Dim general = f = "General" OrElse f = "@"
-                If TypeOf v Is Double AndAlso Not general AndAlso Regex.IsMatch(f, "[dy]") Then v = Date.FromOADate(CDbl(v))
-                If TypeOf v Is Date Then Return If(general, CDate(v).ToShortDateString(), CDate(v).ToString(If(f.Contains("h"), f, f.Replace("m", "M"))))
-                If TypeOf v Is Double AndAlso Not general Then Return Format(v, f)
+                If TypeOf v Is String Then Return v
                 If TypeOf v Is Boolean Then Return UCase(CStr(v))
-                Return CStr(v)
+                If TypeOf v Is Date AndAlso f = "General" Then Return CDate(v).ToShortDateString()
+                Return New ExcelNumberFormat.NumberFormat(f).Format(v, Globalization.CultureInfo.CurrentCulture)
             End Get
         End Property
 
@@ -311,7 +308,7 @@ Namespace Microsoft.Office.Interop.Excel
                     Case Else : dc = -1
                 End Select
                 Dim r = R1, c = C1, lastR = S.LastRow, lastC = S.LastCol
-                Dim filled = Function(rr As Integer, cc As Integer) rr >= 1 AndAlso cc >= 1 AndAlso S.GetCell(rr, cc)?.V IsNot Nothing
+                Dim filled = Function(rr As Integer, cc As Integer) rr >= 1 AndAlso cc >= 1 AndAlso If(S.GetCell(rr, cc)?.V, S.GetCell(rr, cc)?.F) IsNot Nothing
                 If filled(r, c) AndAlso filled(r + dr, c + dc) Then
                     While filled(r + dr, c + dc)
                         r += dr : c += dc

@@ -1,6 +1,6 @@
 ' Stand-in for Microsoft Outlook: its folders (Inbox, Drafts, Sent Items, Calendar...) are folders
 ' on disk under FENBENIX_OUTLOOK_FOLDER (setting or environment variable), each item a small text
-' file; a sent mail goes through the SMTP server at FENBENIX_SMTP_HOST:FENBENIX_SMTP_PORT.
+' file; a sent mail goes out through the SMTP server on this machine.
 Imports System.IO
 Imports System.Net.Mail
 Imports System.Runtime.InteropServices
@@ -121,8 +121,11 @@ Namespace Microsoft.Office.Interop.Outlook
             ItemFile.Write(File, Me)
         End Sub
 
+        ' Through the SMTP server of the program's <mailSettings>, else 127.0.0.1:2525; the
+        ' FENBENIX_SMTP_HOST and FENBENIX_SMTP_PORT settings override either.
         Public Sub Send()
-            Using m As New MailMessage With {.From = New MailAddress(Setting("FENBENIX_MAIL_FROM", Environment.UserName & "@localhost")), .Subject = Subject}
+            Using m As New MailMessage With {.Subject = Subject}, smtp As New SmtpClient()
+                If m.From Is Nothing Then m.From = New MailAddress(Environment.UserName & "@localhost")
                 If HTMLBody <> "" Then m.Body = HTMLBody : m.IsBodyHtml = True Else m.Body = Body
                 For Each r In Recipients
                     If r.Type = 2 Then m.CC.Add(r.Name) Else If r.Type = 3 Then m.Bcc.Add(r.Name) Else m.To.Add(r.Name)
@@ -130,9 +133,10 @@ Namespace Microsoft.Office.Interop.Outlook
                 For Each a In Attachments
                     m.Attachments.Add(New Net.Mail.Attachment(a.PathName))
                 Next
-                Using smtp As New SmtpClient(Setting("FENBENIX_SMTP_HOST", "127.0.0.1"), CInt(Setting("FENBENIX_SMTP_PORT", "2525")))
-                    smtp.Send(m)
-                End Using
+                If String.IsNullOrEmpty(smtp.Host) Then smtp.Host = "127.0.0.1" : smtp.Port = 2525
+                smtp.Host = Setting("FENBENIX_SMTP_HOST", smtp.Host)
+                smtp.Port = CInt(Setting("FENBENIX_SMTP_PORT", CStr(smtp.Port)))
+                smtp.Send(m)
             End Using
             Delete()
             File = Path.Combine([NameSpace].FolderPath(5), Guid.NewGuid().ToString("N") & ".txt")

@@ -9,6 +9,10 @@ CREATE OR REPLACE FUNCTION len(text) RETURNS integer
 CREATE OR REPLACE FUNCTION isnumeric(text) RETURNS integer
     LANGUAGE sql IMMUTABLE AS $$SELECT CASE WHEN $1 ~ '^\s*[-+]?(\d+\.?\d*|\.\d+)([eE][-+]?\d+)?\s*$' THEN 1 ELSE 0 END$$;
 
+-- FLOOR of a varchar column: SQL Server converts the text to a number first.
+CREATE OR REPLACE FUNCTION floor(text) RETURNS double precision
+    LANGUAGE sql IMMUTABLE AS 'SELECT floor($1::double precision)';
+
 -- DATEDIFF(part, a, b) counts the part's boundaries crossed from a to b.
 CREATE OR REPLACE FUNCTION datediff(text, timestamp, timestamp) RETURNS integer
     LANGUAGE sql IMMUTABLE AS $$SELECT CASE lower($1)

@@ -69,7 +69,7 @@ Namespace FenbeNix.Common
             mdtDocument.Columns.Add("ACCCURRENCY", GetType(Double))
             mdtDocument.Columns.Add("NOMINAL")
             mdtDocument.Columns.Add("ACCOUNT")
-                        Return True
+            Return True
         End Function
 
         ' dblAmount is in home currency; with a rate the account currency value is dblAmount *
