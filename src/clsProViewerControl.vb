@@ -778,7 +778,28 @@ Public Class clsProViewerControl
         sqlConnGP = Nothing
 
     End Sub
-    Public Sub AddUDODataSetsToReportViewer(ByVal Viewer As Microsoft.Reporting.WinForms.ReportViewer, ByVal strDocumentNo As String)
+    Public Function AddUDODataSetsToReportViewer(ByVal Viewer As Microsoft.Reporting.WinForms.ReportViewer, ByVal strDocumentNo As String) As Boolean
 
-    End Sub
+        ' Clear any leftover data or datsources before filling with new data
+        Viewer.LocalReport.DataSources.Clear()
+
+        ' Fill the document's header, lines and terms
+        Try
+            Dim dtPrint As New dsDocumentUDOWithTerms.PrintDataTable
+            Dim taPrint As New dsDocumentUDOWithTermsTableAdapters.PrintTableAdapter
+            taPrint.AssignConnection(New SqlConnection(mdl.ConnectString))
+            taPrint.Fill(dtPrint, strDocumentNo)
+            Viewer.LocalReport.DataSources.Add(New Microsoft.Reporting.WinForms.ReportDataSource("dsDocumentUDOWithTerms_Print", dtPrint))
+        Catch ex As Exception
+            MessageBox.Show("Error attaching UDO data to report!" & vbCrLf & ex.Message, mdl.AppAndVersion(eApplicationDetails.Name), MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return False
+        End Try
+
+        ' Refresh the report
+        Viewer.LocalReport.Refresh()
+        Viewer.RefreshReport()
+
+        Return True
+
+    End Function
 End Class

@@ -28,6 +28,8 @@ Partial Public Class frmDebtorsEnquiry
 #End Region
 
 	Public Sub New()
+		' The designer's defaults must not start the ledger handlers before the logon is set.
+		mblnLoading = True
 		InitializeComponent()
 		KeyPreview = True
 		AddHandler Load, AddressOf Me_Load

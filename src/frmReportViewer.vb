@@ -53,6 +53,13 @@ Public Class frmReportViewer
             Case "Quote"
                 bOK = clsPVC.AddQuotationUDODataSetsToReportViewer(rvLocal, mcUDOOptions)
 
+            Case "UDO"
+                bOK = clsPVC.AddUDODataSetsToReportViewer(rvLocal, mstrDocumentNo)
+
+            Case "Remittances"
+                clsPVC.AddRemittanceDataSetToReportViewer(rvLocal, mdtStatementDate, mstrPaylist, mstrAccount, mstrTranType, mstrHomeCurrency, mstrCurrency, mstrExcludeStatus)
+                bOK = True
+
             Case Else
                 ' bad printmode so exit
                 Me.Close()

@@ -23,6 +23,8 @@ Module modShowForms
         Dim rv As New frmReportViewer
 
         With rv
+            .DatabaseLogon = dl
+            .MyRegistryKey = My.Settings.RegistryKey
             ' In VB an unset Date (Nothing) equals Date.MinValue, so leaving out the statement
             ' date gives the single-document caption.
             If dtStatementDate = Date.MinValue Then
@@ -46,6 +48,7 @@ Module modShowForms
                 .PrintMode = "Quote"
                 .DocumentNo = strDocumentNo
                 .RevisionNo = intRevisionNo
+                .UDOOptions = New clsUDOOptions(dl, "Quote", "QT", strDocumentNo, "SA") With {.Template = strTemplate, .RevisionNo = intRevisionNo}
 
             ElseIf dtStatementDate = Nothing Then
                 .PrintMode = "UDO"

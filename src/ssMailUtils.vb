@@ -493,7 +493,7 @@ L0:
     Public Function ssReleaseItemO() As Boolean
         Dim blnRetVal As Boolean = True
         Try
-            If System.Runtime.InteropServices.Marshal.ReleaseComObject(iOLmi) Then
+            If System.Runtime.InteropServices.Marshal.IsComObject(iOLmi) AndAlso System.Runtime.InteropServices.Marshal.ReleaseComObject(iOLmi) Then
                 blnRetVal = False
             End If
         Catch exTask As Exception

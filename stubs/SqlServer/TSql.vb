@@ -1,6 +1,6 @@
 ' Stand-in for Microsoft SQL Server (not available here): the T-SQL forms of the program's SQL,
-' rewritten for PostgreSQL. ISNULL, LEN, ISNUMERIC, DATEADD, DATEDIFF, CONVERT(DATETIME, ...) and
-' + between strings are PostgreSQL functions and an operator in functions.sql beside this file.
+' rewritten for PostgreSQL. ISNULL, LEN, ISNUMERIC, FLOOR of text, DATEADD, DATEDIFF, CONVERT(DATETIME, ...)
+' and + between strings are PostgreSQL functions and an operator in functions.sql beside this file.
 Public Module TSql
 
     Private ReadOnly SelectEnd As New Regex("\G(FROM|UNION|WHERE|ORDER|GROUP|INTO|HAVING)\b", RegexOptions.IgnoreCase)

@@ -51,9 +51,11 @@ Namespace FenbeNix.Net
 
     Public Module ssNumbers
 
-        ' SQL that turns the expression into an integer of the given bits.
-        Public Function ssConvertToInteger(strExpression As String, intBits As Integer) As String
-            Return "CAST(" & strExpression & " AS " & If(intBits > 32, "BIGINT", "INT") & ")"
+        ' The text as a whole number of the given bits; 0 when it is not a number or out of range.
+        Public Function ssConvertToInteger(strValue As String, intBits As Integer) As Long
+            Dim lngValue As Long
+            If Not Long.TryParse(strValue, lngValue) OrElse Math.Abs(lngValue) >= 2 ^ (intBits - 1) Then Return 0
+            Return lngValue
         End Function
 
         ' A number with a decimal part written out, unlike a whole number.

@@ -1,0 +1,31 @@
+' Excel and Outlook as the program drives them, through the Office stand-ins.
+Public Class OfficeTests
+
+    <Fact>
+    Public Sub ExcelReportIsSavedAndReadsBack()
+        Dim cxl As New clsExcelApp
+        Assert.True(cxl.StartSession(False, True))
+        Assert.Equal(2, cxl.CreateWorksheet(Logon(), "Report", True))
+        cxl.WriteText(1, 1, "Account")
+        cxl.WriteText(2, 1, "ACME01")
+        Dim strFile As String = cxl.SaveReport(Path.Combine(Path.GetTempPath(), "FenbeNix report.xlsx"), 0, True)
+        cxl.Quit()
+        Dim cxlOpen As New clsExcelApp
+        cxlOpen.StartSession(False, True)
+        Assert.True(cxlOpen.OpenWorkbook(strFile, True))
+        Assert.Equal("ACME01", cxlOpen.GetText(2, 1))
+        cxlOpen.Quit()
+    End Sub
+
+    <Fact>
+    Public Sub OutlookMailReachesTheMailServer()
+        Dim strSubject As String = "Outlook test " & Guid.NewGuid.ToString
+        Dim dl = Logon()
+        Assert.Equal("OK", clsAllAppsMessaging.SendAndLogMessage(True, True, dl.AppAndVersion(2), "127.0.0.1", dl.ConnectString, dl.LogonProgram, 0, "O",
+                                                                  strSubject, "Body", dl.UserName, Now, dl.UserEmail, "customer@fenbenix.test"))
+        Dim strMailFolder As String = Path.Combine(If(Environment.GetEnvironmentVariable("FNX_RUN"), "/tmp/fenbenix-pg"), "mail", "new")
+        Assert.Contains(Directory.GetFiles(strMailFolder), Function(f) File.ReadAllText(f).Contains(strSubject))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM PCSDBA.D_MESSAGING_LOG WHERE MESSAGE_SUBJECT = @P0", strSubject)))
+    End Sub
+
+End Class
