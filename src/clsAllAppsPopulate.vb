@@ -181,10 +181,10 @@ Public Class clsAllAppsPopulate
 
         With cboToPopM
             For i = 1 To 12
-                ' The string is parsed with the current culture and reads as the first of month i
-                ' only under day-first date order. The year 2000 matters only as a valid date.
+                ' The string is read day first whatever the culture. The year 2000 matters only as
+                ' a valid date.
                 strMonth = "01/" & Format(i, "00") & "/2000"
-                dt = Convert.ToDateTime(strMonth)
+                dt = Date.ParseExact(strMonth, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
                 ' "MMM" gives the culture's abbreviated month name, so item text follows the
                 ' user's locale.
                 .Items.Add(Format(dt, "MMM"))
@@ -206,7 +206,7 @@ Public Class clsAllAppsPopulate
         With cboToPopM
             For i = 1 To 12
                 strMonth = "01/" & Format(i, "00") & "/2000"
-                dt = Convert.ToDateTime(strMonth)
+                dt = Date.ParseExact(strMonth, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
                 .Items.Add(Format(dt, "MMM"))
 
             Next

@@ -203,23 +203,24 @@ Public Class clsProViewerControl
     Public Function PrintDocument(ByVal strDoctype As String,
                                   ByVal strTemplate As String, ByVal strDocumentNo As String,
                                   ByVal strOutputFile As String,
-                                  ByVal blnPreviewPDFS As Boolean) As Boolean
+                                  ByVal blnPreviewPDFS As Boolean,
+                                  Optional ByVal rvViewer As Microsoft.Reporting.WinForms.ReportViewer = Nothing) As Boolean
 
         Dim blnSuccess As Boolean = False
 
         Try
 
-            Dim rvReportViewer As New Microsoft.Reporting.WinForms.ReportViewer
+            Dim rvReportViewer As Microsoft.Reporting.WinForms.ReportViewer = If(rvViewer, New Microsoft.Reporting.WinForms.ReportViewer)
             rvReportViewer.LocalReport.ReportPath = strTemplate
 
             ' Select the dataset BASED on doctype
             Select Case strDoctype
                 ' Only sales and purchase orders get data attached. Any other doctype renders the
-                ' template with no data source.
+                ' data of the viewer passed in, or none.
                 Case "SO", "PO"
 
                     ' Attach UDO data to report
-                    AddSimpleUDODataSetToReportViewer(rvReportViewer, strDocumentNo, True)
+                    AddSimpleUDODataSetToReportViewer(rvReportViewer, strDocumentNo, strDoctype)
 
                 Case Else
 
@@ -785,11 +786,12 @@ Public Class clsProViewerControl
 
         ' Fill the document's header, lines and terms
         Try
-            Dim dtPrint As New dsDocumentUDOWithTerms.PrintDataTable
+            ' The report only reads the rows, so the dataset's column lengths are not enforced.
+            Dim dsPrint As New dsDocumentUDOWithTerms With {.EnforceConstraints = False}
             Dim taPrint As New dsDocumentUDOWithTermsTableAdapters.PrintTableAdapter
             taPrint.AssignConnection(New SqlConnection(mdl.ConnectString))
-            taPrint.Fill(dtPrint, strDocumentNo)
-            Viewer.LocalReport.DataSources.Add(New Microsoft.Reporting.WinForms.ReportDataSource("dsDocumentUDOWithTerms_Print", dtPrint))
+            taPrint.Fill(dsPrint.Print, strDocumentNo)
+            Viewer.LocalReport.DataSources.Add(New Microsoft.Reporting.WinForms.ReportDataSource("dsDocumentUDOWithTerms_Print", dsPrint.Print))
         Catch ex As Exception
             MessageBox.Show("Error attaching UDO data to report!" & vbCrLf & ex.Message, mdl.AppAndVersion(eApplicationDetails.Name), MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Return False

@@ -81,17 +81,17 @@ Partial Public Class frmDebtorsEnquiry
 		mblnLoading = True
 
 		' With corporate package invoices, the combo is limited to the user's sales ledgers.
-		' Otherwise it is limited to ledgers of type 'S'.
+		' Otherwise it is limited to ledgers of the chosen type, 'S' or 'P'.
 		If clsFenbeNixCommonGlobals.gcPXWF.UseCorporatePackageInvoices = "Y" Then
 			Dim strLedgers As String = clsFenbeNixCommonGlobals.gcPXUG.SalesLedgers
 			clsTaltavelPopulate.PopulateLedgerCombo(mdl, cboLedger, sseLedgerComboFillMethod.LedgersOnly, True, True, "", strLedgers, False, Nothing, Nothing, False, "", False)
 		Else
-			clsTaltavelPopulate.PopulateLedgerCombo(mdl, cboLedger, sseLedgerComboFillMethod.LedgersOnly, True, True, "S", "", False, Nothing, Nothing, False, "", False)
+			clsTaltavelPopulate.PopulateLedgerCombo(mdl, cboLedger, sseLedgerComboFillMethod.LedgersOnly, True, True, If(rbPurchase.Checked, "P", "S"), "", False, Nothing, Nothing, False, "", False)
 		End If
 
 		mblnLoading = False
 
-		strSavedLedger = CStr(ssRegistryServices.ssGetSetting(mdl.AppAndVersion(2), "Account Enquiry", "Sales Ledger", ""))
+		strSavedLedger = CStr(ssRegistryServices.ssGetSetting(mdl.AppAndVersion(2), "Account Enquiry", If(rbPurchase.Checked, "Purchase Ledger", "Sales Ledger"), ""))
 		Call ssControls.SetComboValueFromColumn(cboLedger, 1, strSavedLedger, False)
 
 		' A saved ledger is kept unless it lands at index 0 or is not found. Otherwise item 1 is

@@ -104,7 +104,7 @@ Partial Public Class frmDebtorsEnquiry
 		End If
 		strSQL = strSQL & vbNewLine & " FROM SQSDBA.D_DETAILS D"
 		strSQL = strSQL & vbNewLine & " INNER JOIN SQSDBA.M_DOCUMENT M ON M.COMPANYCODE = D.COMPANYCODE AND M.DOCTYPE = D.DOCTYPE AND M.DOCNUM = D.DOCNUM"
-		strSQL = strSQL & vbNewLine & " LEFT JOIN DSDBA.DOCUMENTS PD ON PD.COMPANY = D.COMPANYCODE AND PD.REFERENCE_6 = D.DOCTYPE + CAST(D.DOCNUM AS VARCHAR)"
+		strSQL = strSQL & vbNewLine & " LEFT JOIN DSDBA.DOCUMENTS PD ON PD.COMPANY = D.COMPANYCODE AND PD.DOCUMENT_NO = D.DOCTYPE + CAST(D.DOCNUM AS VARCHAR)"
 		If blnWholeLedger Then
 			strSQL = strSQL & vbNewLine & " WHERE D.COMPANYCODE = @Company AND D.LEDGER = @SearchLedger"
 		Else
@@ -211,7 +211,6 @@ Partial Public Class frmDebtorsEnquiry
 
 		For Each dtrDebt As DataRow In GetAccountRows(strSQL, "@HomeCurrency", mdl.HomeCurrency, "@TranType", mdl.DefaultTranType, "@SearchLedger", mstrSearchLedger)
 			With lvwUnpaids.Items.Add(CStr(dtrDebt("ACCOUNT")))
-				.Tag = dtrDebt("DOCUMENT_NO")
 				.SubItems.Add(CStr(dtrDebt("DREAM_DOC")))
 				.SubItems.Add(FormatDate(dtrDebt("DOCDATE")))
 				.SubItems.Add(FormatDate(dtrDebt("DUEDATE")))
@@ -295,7 +294,8 @@ Partial Public Class frmDebtorsEnquiry
 		Next
 	End Sub
 
-	' The Proactis document number of the selected row on the active tab, or "" when there is none.
+	' The document number of the selected row on the active tab, or "" when there is none. A ledger
+	' document posted from a Proactis document has that document's number.
 	Private Function GetDocumentNumber() As String
 		If tabMain.SelectedTab Is tpAgedDebt Then
 			If tvAgedDebt.SelectedNode Is Nothing OrElse tvAgedDebt.SelectedNode.Tag Is Nothing Then Return ""
@@ -303,7 +303,7 @@ Partial Public Class frmDebtorsEnquiry
 		End If
 		If tabMain.SelectedTab Is tpUnpaids Then
 			If lvwUnpaids.SelectedItems.Count = 0 Then Return ""
-			Return CStr(lvwUnpaids.SelectedItems(0).Tag)
+			Return lvwUnpaids.SelectedItems(0).SubItems(1).Text
 		End If
 		If lvwDocuments.SelectedItems.Count = 0 Then Return ""
 		Return lvwDocuments.SelectedItems(0).Text

@@ -162,7 +162,7 @@ Public Class frmReportViewer
         End If
 
         clsPVC = New clsProViewerControl(mdl)
-        clsPVC.PrintDocument(mstrDocumentType, mstrTemplate, mstrDocumentNo, strFileName, True)
+        clsPVC.PrintDocument(mstrDocumentType, mstrTemplate, mstrDocumentNo, strFileName, True, rvLocal)
         clsPVC = Nothing
 
     End Sub

@@ -62,7 +62,8 @@ Public Module modMain
                 AddHandler frmEnquiry.SendDocumentToDreamViewer, Sub(strDocumentNo) ShowReportViewer(dl, TemplatePath(My.Settings.DocumentTemplate), strDocumentNo)
                 frm = frmEnquiry
             Case "budgets/1"
-                frm = New frmBudgetMaintenance With {.DatabaseLogon = dl, .UserCanPost = True, .StartOnCreateTab = True, .MyRegistryKey = My.Settings.RegistryKey}
+                frm = New frmBudgetMaintenance With {.DatabaseLogon = dl, .UserCanPost = True, .StartOnCreateTab = True, .MyRegistryKey = My.Settings.RegistryKey,
+                    .DataLocation = gcPXNL.GeneralUDO}
             Case "viewer/2"
                 ShowReportViewer(dl, TemplatePath(My.Settings.DocumentTemplate), strArg(1))
             Case "quote/3"
@@ -77,7 +78,7 @@ Public Module modMain
                 Return False
         End Select
         ' The report viewer shows itself, and closes again when it has no data to show.
-        If frm Is Nothing AndAlso Application.OpenForms.Count > 0 Then frm = Application.OpenForms(0)
+        If frm Is Nothing Then frm = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) Not f.IsDisposed)
         Return True
     End Function
 

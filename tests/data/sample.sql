@@ -79,7 +79,7 @@ INSERT INTO DSDBA.DOC_ITEM_STATUS VALUES ('O', 'Open'), ('D', 'Delivered'), ('I'
 INSERT INTO DSDBA.DEPARTMENTS VALUES ('MAIN', 'SALES', 'Sales Office');
 INSERT INTO DSDBA.DIVISIONS VALUES ('MAIN', 'NORTH', 'Northern Division');
 INSERT INTO DSDBA.COUNTRIES VALUES (1, 'United Kingdom', 'GB'), (2, 'Germany', 'DE');
-INSERT INTO DSDBA.DELIVERY_MSGS VALUES ('DAP', 'Delivered at place', 'CARR');
+INSERT INTO DSDBA.DELIVERY_MSGS VALUES ('1', 'Delivered at place', 'CARR');
 INSERT INTO DSDBA.TRANSPORT_MSGS VALUES ('3', 'Road transport');
 INSERT INTO DSDBA.PAYMENT_TERMS VALUES ('MAIN', '30D', 'Payment due 30 days from invoice date');
 INSERT INTO DSDBA.UNITS_OF_MEASURE VALUES ('EA', 'EA', 'ea', 'Each', 1), ('BOX10', 'BOX', 'box', 'Box of 10', 10);
@@ -110,25 +110,25 @@ INSERT INTO DSDBA.DOCUMENTS (COMPANY, DOCUMENT_NO, DOCUMENT_TYPE, DOCUMENT_TITLE
     INV_ADDRESS_ID, INV_ADDRESS_NAME, INV_ADDRESS1, INV_ADDRESS2, INV_POST_TOWN, INV_COUNTY, INV_POST_CODE, INV_COUNTRY) VALUES
 ('MAIN', 'SORD1001', 'SORD', 'Sales Order', '2025-01-10', '2025-01-14', 'SALES', 'NORTH', 'ACME-PO-4471', 'PO-4471', NULL,
     'Deliver to the depot', 'I', 'I', NULL, NULL, '2025-01-10', 'JSMITH', 'MANAGER', '2025-01-10', 'SL', '4000', 'ACME01',
-    'Acme Trading Ltd', 1500, 1800, 0, 'S', 300, 1500, 'GBP', 300, 'GBP', 1, 'WH1', 'DAP', '3', 1, NULL, 1, '30D', 1,
+    'Acme Trading Ltd', 1500, 1800, 0, 'S', 300, 1500, 'GBP', 300, 'GBP', 1, 'WH1', '1', '3', 1, NULL, 1, '30D', 1,
     '1', 'Acme Trading Ltd', '1 High Street', 'Northgate', 'Leeds', 'West Yorkshire', 'LS1 4AB', 'United Kingdom',
     '2', 'Acme Depot', '9 Canal Road', 'Leeds', 'West Yorkshire', 'LS12 6GH', 'United Kingdom',
     '1', 'Acme Trading Ltd', '1 High Street', 'Northgate', 'Leeds', 'West Yorkshire', 'LS1 4AB', 'United Kingdom'),
 ('MAIN', 'SINV1001', 'SINV', 'Sales Invoice', '2025-01-15', '2025-01-14', 'SALES', 'NORTH', 'ACME-PO-4471', 'PO-4471', 'DN-881',
     'Thank you for your order', 'P', 'P', '2025-01-15', '2025-02-14', '2025-01-15', 'JSMITH', 'MANAGER', '2025-01-15', 'SL', '4000',
-    'ACME01', 'Acme Trading Ltd', 1000, 1200, 0, 'S', 200, 1000, 'GBP', 200, 'GBP', 1, 'WH1', 'DAP', '3', 1, 'SORD1001', 0, '30D', 1,
+    'ACME01', 'Acme Trading Ltd', 1000, 1200, 0, 'S', 200, 1000, 'GBP', 200, 'GBP', 1, 'WH1', '1', '3', 1, 'SORD1001', 0, '30D', 1,
     '1', 'Acme Trading Ltd', '1 High Street', 'Northgate', 'Leeds', 'West Yorkshire', 'LS1 4AB', 'United Kingdom',
     '2', 'Acme Depot', '9 Canal Road', 'Leeds', 'West Yorkshire', 'LS12 6GH', 'United Kingdom',
     '1', 'Acme Trading Ltd', '1 High Street', 'Northgate', 'Leeds', 'West Yorkshire', 'LS1 4AB', 'United Kingdom'),
 ('MAIN', 'SINV1002', 'SINV', 'Sales Invoice', '2025-02-05', '2025-02-04', 'SALES', 'NORTH', 'ACME-PO-4471', 'PO-4471', 'DN-902',
     NULL, 'P', 'P', '2025-02-05', '2025-03-07', '2025-02-05', 'JSMITH', 'MANAGER', '2025-02-05', 'SL', '4000',
-    'ACME01', 'Acme Trading Ltd', 500, 600, 0, 'S', 100, 500, 'GBP', 100, 'GBP', 1, 'WH1', 'DAP', '3', 1, 'SORD1001', 2, '30D', 1,
+    'ACME01', 'Acme Trading Ltd', 500, 600, 0, 'S', 100, 500, 'GBP', 100, 'GBP', 1, 'WH1', '1', '3', 1, 'SORD1001', 2, '30D', 1,
     '1', 'Acme Trading Ltd', '1 High Street', 'Northgate', 'Leeds', 'West Yorkshire', 'LS1 4AB', 'United Kingdom',
     '2', 'Acme Depot', '9 Canal Road', 'Leeds', 'West Yorkshire', 'LS12 6GH', 'United Kingdom',
     '1', 'Acme Trading Ltd', '1 High Street', 'Northgate', 'Leeds', 'West Yorkshire', 'LS1 4AB', 'United Kingdom'),
 ('MAIN', 'PORD1001', 'PORD', 'Purchase Order', '2025-01-05', '2025-01-09', 'SALES', 'NORTH', 'REQ-17', NULL, NULL,
     NULL, 'A', 'O', NULL, NULL, '2025-01-05', 'MANAGER', 'MANAGER', '2025-01-05', 'PL', '5000', 'SUPP01',
-    'Supply Co Ltd', 400, NULL, 0, 'S', 80, 400, 'GBP', 80, 'GBP', 1, 'WH1', 'DAP', '3', 1, NULL, 0, '30D', NULL,
+    'Supply Co Ltd', 400, NULL, 0, 'S', 80, 400, 'GBP', 80, 'GBP', 1, 'WH1', '1', '3', 1, NULL, 0, '30D', NULL,
     NULL, 'Supply Co Ltd', 'Unit 4 Trade Park', NULL, 'Bradford', 'West Yorkshire', 'BD1 2EF', 'United Kingdom',
     NULL, 'Main Warehouse', '1 Mill Lane', 'Leeds', 'West Yorkshire', 'LS2 1AA', 'United Kingdom',
     NULL, NULL, NULL, NULL, NULL, NULL, NULL, NULL);
@@ -161,7 +161,7 @@ INSERT INTO PCSDBA.M_QUOTATIONS (COMPANY, QUOTATION_NO, REVISION_NO, DOCUMENT_TY
     ADDRESS_NAME, ADDRESS1, POST_TOWN, POST_CODE, COUNTRY, DELY_ADDRESS_NAME, DELY_ADDRESS1, DELY_POST_TOWN, DELY_POST_CODE,
     INV_ADDRESS_NAME, INV_ADDRESS1, INV_POST_TOWN, INV_POST_CODE) VALUES
 ('MAIN', 'QUOT1001', 1, 'QUOT', 'Quotation', '2025-03-01', '2025-03-20', 'SALES', 'NORTH', 'Spring range', 'A', '2025-03-01',
-    '2025-03-02', 'JSMITH', 'MANAGER', 'John Smith', 30, 'SL', 'BETA02', 1100, 0, 'S', 220, 1100, 'GBP', 220, 'GBP', 1, 'DAP', '3', 1, 0,
+    '2025-03-02', 'JSMITH', 'MANAGER', 'John Smith', 30, 'SL', 'BETA02', 1100, 0, 'S', 220, 1100, 'GBP', 220, 'GBP', 1, '1', '3', 1, 0,
     'Beta Retail plc', '22 Market Square', 'York', 'YO1 7CD', 'United Kingdom', 'Beta Retail plc', '22 Market Square', 'York',
     'YO1 7CD', 'Beta Retail plc', '22 Market Square', 'York', 'YO1 7CD');
 INSERT INTO PCSDBA.D_QUOTATION_ITEMS (QUOTATION_NO, REVISION_NO, COMPANY, ITEM_ID, REPLICA_ITEM_SEQ, LINE_NO, SPOOF_ITEM,
@@ -247,3 +247,16 @@ INSERT INTO dbo.D_Whereabouts (PlanStartDate, Supervisor, Employee, AEM, Custome
     "TueDesc", "TueSite", "TueEng", "MonOS", "TueOS", "MoncP", "TuecP") VALUES
 ('2025-03-03', 'MANAGER', 'JSMITH', 'AEM1', 'ACME01', 1, 'Installation', 'Acme Depot', 'John Smith',
     'Service visit', 'Beta Retail', 'John Smith', false, false, 1, 2);
+
+-- A requirement for BETA02, and works order WORD1001 (gadgets made from widgets): an update with
+-- its parent and component lines, the widgets allocated to it and a finishing issue of widgets.
+INSERT INTO PCSDBA.D_REQUIREMENTS (REQUIREMENT_ID, REQUIREMENT_BATCH, COMPANY, ITEM_ID, REPLICA_ITEM_SEQ, ITEM_REFERENCE,
+    DESCRIPTION, QUANTITY, PRICE, REQUIRED_DATE, EXPIRY_DATE, CREATE_USER, LEDGER, ACCOUNT, REFERENCE) VALUES
+(1, 0, 'MAIN', 'WIDGET', 1, 'R1', 'Widget', 40, 50, '2025-04-01', '2025-04-30', 'JSMITH', 'SL', 'BETA02', 'Spring range');
+INSERT INTO DSDBA.MODULE_ITEMS (COMPANY, ITEM_ID, MODULE, DESCRIPTION) VALUES ('MAIN', 'WIDGET', 'ST', 'Widget');
+INSERT INTO DSDBA.WRKS_ORD_UPDATES VALUES ('WORD1001', 1, '2025-03-05', '2025-03-03', '2025-03-05', 'O', 'First gadgets made');
+INSERT INTO DSDBA.WRKS_ORD_UPD_ITEMS VALUES
+('WORD1001', 1, 'GADGET', 1, 'GADGET', 1, 'Gadget', 10, 4, 6, 'EA', 100),
+('WORD1001', 1, 'GADGET', 1, 'WIDGET', 1, 'Widget', 20, 8, 12, 'EA', NULL);
+INSERT INTO DSDBA.WORKS_ORDER_ALLOCS VALUES ('MAIN', 'WORD1001', 'WIDGET', 20, 'EA');
+INSERT INTO PCSDBA.D_DOCUMENT_ITEM_FINISHING VALUES ('MAIN', 'WORD1001', 'GADGET', 1, 0, 'WIDGET', 8, NULL);

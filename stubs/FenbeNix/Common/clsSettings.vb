@@ -50,7 +50,7 @@ Namespace FenbeNix.Common
         Public Property AgeingSummary As Integer
         Public Property UseQuantityAndPriceAsEntered As Boolean
         Public Property Ref1Alias As String = ""
-        Public Property AlwaysUseNewWorkbookOnDump As Boolean
+        Public Property AlwaysUseNewWorkbookOnDump As Boolean = True
         Public Property Suffix As String = ""
         Public Property SaveFormat As Integer
     End Class
