@@ -51,7 +51,7 @@ Namespace My
             End Get
         End Property
 
-        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("")>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("FenbeNix")>
         Public ReadOnly Property DatabasePassword() As String
             Get
                 Return CType(Me("DatabasePassword"), String)
@@ -65,21 +65,14 @@ Namespace My
             End Get
         End Property
 
-        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("")>
-        Public ReadOnly Property UserName() As String
-            Get
-                Return CType(Me("UserName"), String)
-            End Get
-        End Property
-
-        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("")>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("System Manager")>
         Public ReadOnly Property UserTitle() As String
             Get
                 Return CType(Me("UserTitle"), String)
             End Get
         End Property
 
-        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("")>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("manager@fenbenix.test")>
         Public ReadOnly Property UserEmail() As String
             Get
                 Return CType(Me("UserEmail"), String)
@@ -100,7 +93,7 @@ Namespace My
             End Get
         End Property
 
-        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("0")>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("301")>
         Public ReadOnly Property DreamVersion() As Integer
             Get
                 Return CType(Me("DreamVersion"), Integer)

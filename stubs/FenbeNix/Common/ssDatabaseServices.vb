@@ -43,14 +43,7 @@ Namespace FenbeNix.Common
 
         ' The stand-in's own helpers: strSQL with its values as @P0, @P1 ... in order.
         Friend Function ssQuery(strConnect As String, strSQL As String, ParamArray avarValues() As Object) As DataTable
-            Dim dt As New DataTable("Lookup")
-            Using cn As New SqlClient.SqlConnection(strConnect), da As New SqlClient.SqlDataAdapter(strSQL, cn)
-                For i As Integer = 0 To avarValues.Length - 1
-                    da.SelectCommand.Parameters.AddWithValue("@P" & i, If(avarValues(i), ""))
-                Next
-                da.Fill(dt)
-            End Using
-            Return dt
+            Return GetTable(strConnect, strSQL, ssNamedValues(avarValues))
         End Function
 
         ' The first column of the first row as text, "" when there is none.
@@ -60,14 +53,13 @@ Namespace FenbeNix.Common
         End Function
 
         Friend Sub ssExecute(strConnect As String, strSQL As String, ParamArray avarValues() As Object)
-            Using cn As New SqlClient.SqlConnection(strConnect), cmd As New SqlClient.SqlCommand(strSQL, cn)
-                For i As Integer = 0 To avarValues.Length - 1
-                    cmd.Parameters.AddWithValue("@P" & i, If(avarValues(i), ""))
-                Next
-                cn.Open()
-                cmd.ExecuteNonQuery()
-            End Using
+            Execute(strConnect, strSQL, ssNamedValues(avarValues))
         End Sub
+
+        ' The values as the @P0, @P1 ... name/value pairs GetTable and Execute take; Nothing is "".
+        Private Function ssNamedValues(avarValues() As Object) As Object()
+            Return avarValues.SelectMany(Function(v, i) New Object() {"@P" & i, If(v, "")}).ToArray
+        End Function
 
     End Module
 
