@@ -178,12 +178,13 @@ INSERT INTO PCSDBA.D_QUOTATION_COMMENTS VALUES
 
 -- Print types, one per template kind. Text templates are read from PCSDBA by clsUDO and from
 -- DSDBA by clsNewUDO, so the text type is in both tables with the same number. Quotations print
--- as document type QT. After a block tag (Start_Table, End_Table, ...) the engines skip the
--- format's newline and two more characters: the templates follow each block tag with a blank
--- line (text, XML), with "\par " (RTF), or, in an .html file, with the line end only.
+-- as type QT. After a block tag (Start_Table, End_Table, ...) the engines skip two characters and,
+-- but in .html output, the format's newline: so the text and XML templates have a blank line after
+-- each block tag, the RTF one "\par " and the line end. The RTF newline keeps the space that ends
+-- the control word, as both engines need it.
 INSERT INTO DSDBA.PRINT_TYPE_FORMATS VALUES
 (1, 'Text', 'TXT', 'Y', E'\r\n', '<<', '>>'),
-(2, 'Rich text (Word)', 'RTF', 'Y', '\par', '<<', '>>'),
+(2, 'Rich text (Word)', 'RTF', 'Y', '\par ', '<<', '>>'),
 (3, 'XML', 'XML', 'N', E'\r\n', '<<', '>>'),
 (4, 'HTML', 'HTM', 'Y', '<Br>', '<<', '>>');
 INSERT INTO DSDBA.PRINT_TYPE_FORMAT_REPLACEMENTS VALUES

@@ -24,8 +24,10 @@ Namespace FenbeNix.Net
             Return Setting("BlockEmailsForDatabases").ToUpper().Split(";"c).Contains(strDatabase.ToUpper())
         End Function
 
+        ' A template path of the print types as this machine reaches it: a relative path is in the program's folder.
         Public Function FixTemplateLocation(strTemplate As String, strServer As String, strDatabase As String) As String
-            Return strTemplate
+            If strTemplate = "" OrElse Path.IsPathRooted(strTemplate) Then Return strTemplate
+            Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strTemplate)
         End Function
 
         ' The shared Dropbox folder, with a trailing separator.
