@@ -51,9 +51,7 @@ Partial Public Class clsNewUDO
             'Shows the "raw" Net figure, ignoring discounts
             ReplaceUDOtag(mstrData, "TotalNetDisc", rowMain, "original_total_net_value", mstrPriceMask)
 
-            ' Home VAT is used only when mstrCurrencyReport is exactly "False". Gross and net
-            ' below test for "N" instead, so one setting can give home VAT with document gross.
-            If mstrCurrencyReport = "False" Then
+            If mstrCurrencyReport = "N" Then
                 ReplaceUDOtag(mstrData, "TotalVAT", rowMain, "home_vat_value", mstrPriceMask)
             Else
 

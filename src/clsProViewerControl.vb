@@ -786,8 +786,7 @@ Public Class clsProViewerControl
 
         ' Fill the document's header, lines and terms
         Try
-            ' The report only reads the rows, so the dataset's column lengths are not enforced.
-            Dim dsPrint As New dsDocumentUDOWithTerms With {.EnforceConstraints = False}
+            Dim dsPrint As New dsDocumentUDOWithTerms
             Dim taPrint As New dsDocumentUDOWithTermsTableAdapters.PrintTableAdapter
             taPrint.AssignConnection(New SqlConnection(mdl.ConnectString))
             taPrint.Fill(dsPrint.Print, strDocumentNo)

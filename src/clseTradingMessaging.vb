@@ -49,7 +49,7 @@ Public Class clseTradingMessaging
 
         End If
 
-        oUDO = New clsNewUDO(dl, "SAVE", strLocalFileAndLoc, strDocumentNo, strDT, intSeqNo, strTemplate, False, strMyEmail, False, _
+        oUDO = New clsNewUDO(dl, "SAVE", strLocalFileAndLoc, strDocumentNo, strDT, intSeqNo, strTemplate, "N", strMyEmail, False, _
                              True, False, 1, False, False, "", Nothing, cPXSS, blnUseQuantityAndPriceAsEntered)
 
         If oUDO.Print = True Then

@@ -774,8 +774,6 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
 
         'Store variable before opening the Spreadsheet
         mstrBudgetTranType = FenbeNix.Net.ssStrings.ssLeftOfChar(cboBudget.Text, ":")
-        ' This was just cleared, so cell (4,1) is always written empty.
-        mstrBudgetNom = ""
 
         ' InputBox returns "" both for a blank entry and for Cancel, so either gives "Budget
         ' Upload " plus today's date.

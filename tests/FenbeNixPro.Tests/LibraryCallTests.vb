@@ -120,8 +120,7 @@ Public Class LibraryCallTests
         Assert.Equal({"GADGET", "WIDGET"}, clsUDO.GetWorksOrderUpdateDataset(dl, "WORD1001").Tables("Print").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("UpdateItemID"))).ToArray)
         Assert.Equal(20, CInt(clsUDO.GetWorksOrderMadeFromDataset(dl, "WORD1001").Tables("Print").Rows.Cast(Of DataRow).Single()("MadeFromQty")))
         Assert.Equal(8, CInt(clsUDO.GetFinishingItemsDataset(dl, "WORD1001").Tables("Print").Rows.Cast(Of DataRow).Single()("IssueQty")))
-        ' As the report viewer fills it: the sample's codes are longer than the typed columns allow.
-        Dim dsPrint As New dsDocumentUDOWithTerms With {.EnforceConstraints = False}
+        Dim dsPrint As New dsDocumentUDOWithTerms
         Dim taPrint As New dsDocumentUDOWithTermsTableAdapters.PrintTableAdapter
         taPrint.AssignConnection(New SqlClient.SqlConnection(dl.ConnectString))
         Assert.Equal(2, taPrint.Fill(dsPrint.Print, "SINV1001"))

@@ -5,7 +5,7 @@ Public Class PrintDataTests
 
     <Fact>
     Public Sub DocumentPrintDataHasTheDocumentsLines()
-        Dim stp As New clsPrintShared.stPrint With {.document_no = "SINV1001", .Document_Type = "SINV", .PrintOrder = "L", .strItemTFforSummariseItem = "0"}
+        Dim stp As New clsPrintShared.stPrint With {.document_no = "SINV1001", .Document_Type = "SI", .PrintOrder = "L", .strItemTFforSummariseItem = "0"}
         Dim ds As DataSet = clsUDO.GetDocumentUDODataSet(Logon(), stp, False, False, True, clsFenbeNixCommonGlobals.gcPXWF, clsFenbeNixCommonGlobals.gcPXSS)
         Assert.Equal({"GADGET", "WIDGET"}, ds.Tables("Print").Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ITEM_ID"))).OrderBy(Function(s) s).ToArray)
     End Sub

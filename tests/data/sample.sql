@@ -72,18 +72,18 @@ INSERT INTO DSDBA.BUDGETS_NOMINALS VALUES ('MAIN', 'BUD', '2025', '01', '4000', 
 INSERT INTO DSDBA.BUDGETS_ACCOUNTS VALUES ('MAIN', 'BUD', '2025', '01', '1100', 'SL', 'ACME01', 2500);
 
 -- Lookups for the document print queries
-INSERT INTO DSDBA.DOC_TYPES VALUES ('SINV', 'SA', 'Sales Invoice'), ('SCRN', 'SA', 'Sales Credit Note'),
-    ('SORD', 'SA', 'Sales Order'), ('PORD', 'PU', 'Purchase Order'), ('QUOT', 'SA', 'Quotation');
+INSERT INTO DSDBA.DOC_TYPES VALUES ('SI', 'SA', 'Sales Invoice'), ('SC', 'SA', 'Sales Credit Note'),
+    ('SO', 'SA', 'Sales Order'), ('PO', 'PU', 'Purchase Order'), ('QT', 'SA', 'Quotation');
 INSERT INTO DSDBA.DOC_STATUS VALUES ('O', 'Open'), ('A', 'Authorised'), ('I', 'Invoiced'), ('P', 'Posted'), ('ZZ', 'Cancelled');
 INSERT INTO DSDBA.DOC_ITEM_STATUS VALUES ('O', 'Open'), ('D', 'Delivered'), ('I', 'Invoiced');
-INSERT INTO DSDBA.DEPARTMENTS VALUES ('MAIN', 'SALES', 'Sales Office');
-INSERT INTO DSDBA.DIVISIONS VALUES ('MAIN', 'NORTH', 'Northern Division');
+INSERT INTO DSDBA.DEPARTMENTS VALUES ('MAIN', 'SLS', 'Sales Office');
+INSERT INTO DSDBA.DIVISIONS VALUES ('MAIN', 'NTH', 'Northern Division');
 INSERT INTO DSDBA.COUNTRIES VALUES (1, 'United Kingdom', 'GB'), (2, 'Germany', 'DE');
 INSERT INTO DSDBA.DELIVERY_MSGS VALUES ('1', 'Delivered at place', 'CARR');
 INSERT INTO DSDBA.TRANSPORT_MSGS VALUES ('3', 'Road transport');
 INSERT INTO DSDBA.PAYMENT_TERMS VALUES ('MAIN', '30D', 'Payment due 30 days from invoice date');
 INSERT INTO DSDBA.UNITS_OF_MEASURE VALUES ('EA', 'EA', 'ea', 'Each', 1), ('BOX10', 'BOX', 'box', 'Box of 10', 10);
-INSERT INTO DSDBA.STOCK_LOCATIONS VALUES ('MAIN', 'WH1', 'Main Warehouse', NULL), ('MAIN', 'WH1-A', 'Main Warehouse bay A', 'WH1');
+INSERT INTO DSDBA.STOCK_LOCATIONS VALUES ('MAIN', 'WH1', 'Main Warehouse', NULL), ('MAIN', 'WH1A', 'Main Warehouse bay A', 'WH1');
 INSERT INTO DSDBA.ADDRESSES VALUES
 ('1', 'ACME-HQ', 'Acme Trading Ltd', '1 High Street', 'Northgate', NULL, 'Leeds', 'West Yorkshire', 'LS1 4AB', 'United Kingdom'),
 ('2', 'ACME-DEPOT', 'Acme Depot', '9 Canal Road', NULL, NULL, 'Leeds', 'West Yorkshire', 'LS12 6GH', 'United Kingdom');
@@ -97,7 +97,7 @@ INSERT INTO DSDBA.ITEM_GROUPS VALUES ('MAIN', 'SA', 1, NULL, NULL), ('MAIN', 'PU
 INSERT INTO DSDBA.MODULE_ITEMS (COMPANY, ITEM_ID, MODULE, GROUP_ID, DESCRIPTION, RETAIL_PRICE) VALUES
 ('MAIN', 'WIDGET', 'SA', 1, 'Widget', 60), ('MAIN', 'GADGET', 'SA', 1, 'Gadget', 120), ('MAIN', 'CARR', 'SA', 1, 'Carriage', 0),
 ('MAIN', 'WIDGET', 'PU', 1, 'Widget', NULL);
-INSERT INTO DSDBA.STOCKLOCATION_ITEM VALUES ('MAIN', 'WH1', 'WH1-A', 'WIDGET');
+INSERT INTO DSDBA.STOCKLOCATION_ITEM VALUES ('MAIN', 'WH1', 'WH1A', 'WIDGET');
 
 -- Documents: two sales invoices from one order, and a purchase order
 INSERT INTO DSDBA.DOCUMENTS (COMPANY, DOCUMENT_NO, DOCUMENT_TYPE, DOCUMENT_TITLE, DOCUMENT_DATE, DELIVERY_DATE, DEPARTMENT, DIVISION,
@@ -108,25 +108,25 @@ INSERT INTO DSDBA.DOCUMENTS (COMPANY, DOCUMENT_NO, DOCUMENT_TYPE, DOCUMENT_TITLE
     ADDRESS_ID, ADDRESS_NAME, ADDRESS1, ADDRESS2, POST_TOWN, COUNTY, POST_CODE, COUNTRY,
     DELY_ADDRESS_ID, DELY_ADDRESS_NAME, DELY_ADDRESS1, DELY_POST_TOWN, DELY_COUNTY, DELY_POST_CODE, DELY_COUNTRY,
     INV_ADDRESS_ID, INV_ADDRESS_NAME, INV_ADDRESS1, INV_ADDRESS2, INV_POST_TOWN, INV_COUNTY, INV_POST_CODE, INV_COUNTRY) VALUES
-('MAIN', 'SORD1001', 'SORD', 'Sales Order', '2025-01-10', '2025-01-14', 'SALES', 'NORTH', 'ACME-PO-4471', 'PO-4471', NULL,
+('MAIN', 'SORD1001', 'SO', 'Sales Order', '2025-01-10', '2025-01-14', 'SLS', 'NTH', 'ACME-PO-4471', 'PO-4471', NULL,
     'Deliver to the depot', 'I', 'I', NULL, NULL, '2025-01-10', 'JSMITH', 'MANAGER', '2025-01-10', 'SL', '4000', 'ACME01',
     'Acme Trading Ltd', 1500, 1800, 0, 'S', 300, 1500, 'GBP', 300, 'GBP', 1, 'WH1', '1', '3', 1, NULL, 1, '30D', 1,
     '1', 'Acme Trading Ltd', '1 High Street', 'Northgate', 'Leeds', 'West Yorkshire', 'LS1 4AB', 'United Kingdom',
     '2', 'Acme Depot', '9 Canal Road', 'Leeds', 'West Yorkshire', 'LS12 6GH', 'United Kingdom',
     '1', 'Acme Trading Ltd', '1 High Street', 'Northgate', 'Leeds', 'West Yorkshire', 'LS1 4AB', 'United Kingdom'),
-('MAIN', 'SINV1001', 'SINV', 'Sales Invoice', '2025-01-15', '2025-01-14', 'SALES', 'NORTH', 'ACME-PO-4471', 'PO-4471', 'DN-881',
+('MAIN', 'SINV1001', 'SI', 'Sales Invoice', '2025-01-15', '2025-01-14', 'SLS', 'NTH', 'ACME-PO-4471', 'PO-4471', 'DN-881',
     'Thank you for your order', 'P', 'P', '2025-01-15', '2025-02-14', '2025-01-15', 'JSMITH', 'MANAGER', '2025-01-15', 'SL', '4000',
     'ACME01', 'Acme Trading Ltd', 1000, 1200, 0, 'S', 200, 1000, 'GBP', 200, 'GBP', 1, 'WH1', '1', '3', 1, 'SORD1001', 0, '30D', 1,
     '1', 'Acme Trading Ltd', '1 High Street', 'Northgate', 'Leeds', 'West Yorkshire', 'LS1 4AB', 'United Kingdom',
     '2', 'Acme Depot', '9 Canal Road', 'Leeds', 'West Yorkshire', 'LS12 6GH', 'United Kingdom',
     '1', 'Acme Trading Ltd', '1 High Street', 'Northgate', 'Leeds', 'West Yorkshire', 'LS1 4AB', 'United Kingdom'),
-('MAIN', 'SINV1002', 'SINV', 'Sales Invoice', '2025-02-05', '2025-02-04', 'SALES', 'NORTH', 'ACME-PO-4471', 'PO-4471', 'DN-902',
+('MAIN', 'SINV1002', 'SI', 'Sales Invoice', '2025-02-05', '2025-02-04', 'SLS', 'NTH', 'ACME-PO-4471', 'PO-4471', 'DN-902',
     NULL, 'P', 'P', '2025-02-05', '2025-03-07', '2025-02-05', 'JSMITH', 'MANAGER', '2025-02-05', 'SL', '4000',
     'ACME01', 'Acme Trading Ltd', 500, 600, 0, 'S', 100, 500, 'GBP', 100, 'GBP', 1, 'WH1', '1', '3', 1, 'SORD1001', 2, '30D', 1,
     '1', 'Acme Trading Ltd', '1 High Street', 'Northgate', 'Leeds', 'West Yorkshire', 'LS1 4AB', 'United Kingdom',
     '2', 'Acme Depot', '9 Canal Road', 'Leeds', 'West Yorkshire', 'LS12 6GH', 'United Kingdom',
     '1', 'Acme Trading Ltd', '1 High Street', 'Northgate', 'Leeds', 'West Yorkshire', 'LS1 4AB', 'United Kingdom'),
-('MAIN', 'PORD1001', 'PORD', 'Purchase Order', '2025-01-05', '2025-01-09', 'SALES', 'NORTH', 'REQ-17', NULL, NULL,
+('MAIN', 'PORD1001', 'PO', 'Purchase Order', '2025-01-05', '2025-01-09', 'SLS', 'NTH', 'REQ-17', NULL, NULL,
     NULL, 'A', 'O', NULL, NULL, '2025-01-05', 'MANAGER', 'MANAGER', '2025-01-05', 'PL', '5000', 'SUPP01',
     'Supply Co Ltd', 400, NULL, 0, 'S', 80, 400, 'GBP', 80, 'GBP', 1, 'WH1', '1', '3', 1, NULL, 0, '30D', NULL,
     NULL, 'Supply Co Ltd', 'Unit 4 Trade Park', NULL, 'Bradford', 'West Yorkshire', 'BD1 2EF', 'United Kingdom',
@@ -137,18 +137,18 @@ INSERT INTO DSDBA.DOCUMENT_ITEMS (COMPANY, DOCUMENT_NO, ITEM_ID, REPLICA_ITEM_SE
     DELIVERY_DATE, REFERENCE, DEPARTMENT, ACCOUNT, NOMINAL, STATUS, INVOICE_STATUS, QUANTITY, DELIVERED_QUANTITY, OUTSTANDING_QTY,
     PRICE, DOCUMENT_PRICE, ORIGINAL_NET_PRICE, TRADE_DISCOUNT, NET_RETAIL_PRICE, HOME_NET_VALUE, DOCUMENT_NET_VALUE, TAX_CODE,
     TAX_RATE, VAT_VALUE, DOCUMENT_VAT_VALUE, UOM_CODE, STOCK_SUBLOCATION, MASS, COUNTRY_OF_ORIGIN, COMMODITY_CODE, PARENT_DOCUMENT_NO) VALUES
-('MAIN', 'SORD1001', 'WIDGET', 1, 1, 'Widget', NULL, '2025-01-14', 'L1', 'SALES', 'ACME01', '4000', 'I', 'I', 20, 20, 0,
-    50, 50, 50, 0, 60, 1000, 1000, 'S', 0.2, 200, 200, 'EA', 'WH1-A', 2.5, 1, '73269098', NULL),
-('MAIN', 'SORD1001', 'GADGET', 1, 2, 'Gadget', 'Gadget, red', '2025-01-14', 'L2', 'SALES', 'ACME01', '4000', 'I', 'I', 5, 5, 0,
-    100, 100, 100, 0, 120, 500, 500, 'S', 0.2, 100, 100, 'EA', 'WH1-A', 1.0, 1, '39269097', NULL),
-('MAIN', 'SINV1001', 'WIDGET', 1, 1, 'Widget', NULL, '2025-01-14', 'L1', 'SALES', 'ACME01', '4000', 'I', 'I', 10, 10, 0,
-    50, 50, 50, 0, 60, 500, 500, 'S', 0.2, 100, 100, 'EA', 'WH1-A', 1.25, 1, '73269098', 'SORD1001'),
-('MAIN', 'SINV1001', 'GADGET', 1, 2, 'Gadget', 'Gadget, red', '2025-01-14', 'L2', 'SALES', 'ACME01', '4000', 'I', 'I', 5, 5, 0,
-    100, 100, 100, 0, 120, 500, 500, 'S', 0.2, 100, 100, 'EA', 'WH1-A', 1.0, 1, '39269097', 'SORD1001'),
-('MAIN', 'SINV1002', 'WIDGET', 1, 1, 'Widget', NULL, '2025-02-04', 'L1', 'SALES', 'ACME01', '4000', 'I', 'I', 10, 10, 0,
-    50, 50, 50, 0, 60, 500, 500, 'S', 0.2, 100, 100, 'EA', 'WH1-A', 1.25, 1, '73269098', 'SORD1001'),
-('MAIN', 'PORD1001', 'WIDGET', 1, 1, 'Widget', NULL, '2025-01-09', NULL, 'SALES', 'SUPP01', '5000', 'O', 'O', 20, 0, 20,
-    20, 20, 20, 0, NULL, 400, 400, 'S', 0.2, 80, 80, 'EA', 'WH1-A', 2.5, 1, '73269098', NULL);
+('MAIN', 'SORD1001', 'WIDGET', 1, 1, 'Widget', NULL, '2025-01-14', 'L1', 'SLS', 'ACME01', '4000', 'I', 'I', 20, 20, 0,
+    50, 50, 50, 0, 60, 1000, 1000, 'S', 0.2, 200, 200, 'EA', 'WH1A', 2.5, 1, '73269098', NULL),
+('MAIN', 'SORD1001', 'GADGET', 1, 2, 'Gadget', 'Gadget, red', '2025-01-14', 'L2', 'SLS', 'ACME01', '4000', 'I', 'I', 5, 5, 0,
+    100, 100, 100, 0, 120, 500, 500, 'S', 0.2, 100, 100, 'EA', 'WH1A', 1.0, 1, '39269097', NULL),
+('MAIN', 'SINV1001', 'WIDGET', 1, 1, 'Widget', NULL, '2025-01-14', 'L1', 'SLS', 'ACME01', '4000', 'I', 'I', 10, 10, 0,
+    50, 50, 50, 0, 60, 500, 500, 'S', 0.2, 100, 100, 'EA', 'WH1A', 1.25, 1, '73269098', 'SORD1001'),
+('MAIN', 'SINV1001', 'GADGET', 1, 2, 'Gadget', 'Gadget, red', '2025-01-14', 'L2', 'SLS', 'ACME01', '4000', 'I', 'I', 5, 5, 0,
+    100, 100, 100, 0, 120, 500, 500, 'S', 0.2, 100, 100, 'EA', 'WH1A', 1.0, 1, '39269097', 'SORD1001'),
+('MAIN', 'SINV1002', 'WIDGET', 1, 1, 'Widget', NULL, '2025-02-04', 'L1', 'SLS', 'ACME01', '4000', 'I', 'I', 10, 10, 0,
+    50, 50, 50, 0, 60, 500, 500, 'S', 0.2, 100, 100, 'EA', 'WH1A', 1.25, 1, '73269098', 'SORD1001'),
+('MAIN', 'PORD1001', 'WIDGET', 1, 1, 'Widget', NULL, '2025-01-09', NULL, 'SLS', 'SUPP01', '5000', 'O', 'O', 20, 0, 20,
+    20, 20, 20, 0, NULL, 400, 400, 'S', 0.2, 80, 80, 'EA', 'WH1A', 2.5, 1, '73269098', NULL);
 INSERT INTO PCSDBA.D_DOCUMENT_COMMENTS VALUES
 ('MAIN', 'SINV', 1001, 1, 'EXTERNAL', 'Goods remain our property until paid for in full.'),
 ('MAIN', 'QUOT', 1001, 1, 'EXTERNAL', 'Prices held for 30 days.');
@@ -160,7 +160,7 @@ INSERT INTO PCSDBA.M_QUOTATIONS (COMPANY, QUOTATION_NO, REVISION_NO, DOCUMENT_TY
     DOCUMENT_VAT_TOTAL_RATE1, HOME_CURRENCY, DOCUMENT_EXCH_RATE, DELIVERY_TERMS, TRANSPORT, COUNTRY_OF_ORIGIN, COPIES_PRINTED,
     ADDRESS_NAME, ADDRESS1, POST_TOWN, POST_CODE, COUNTRY, DELY_ADDRESS_NAME, DELY_ADDRESS1, DELY_POST_TOWN, DELY_POST_CODE,
     INV_ADDRESS_NAME, INV_ADDRESS1, INV_POST_TOWN, INV_POST_CODE) VALUES
-('MAIN', 'QUOT1001', 1, 'QUOT', 'Quotation', '2025-03-01', '2025-03-20', 'SALES', 'NORTH', 'Spring range', 'A', '2025-03-01',
+('MAIN', 'QUOT1001', 1, 'QT', 'Quotation', '2025-03-01', '2025-03-20', 'SLS', 'NTH', 'Spring range', 'A', '2025-03-01',
     '2025-03-02', 'JSMITH', 'MANAGER', 'John Smith', 30, 'SL', 'BETA02', 1100, 0, 'S', 220, 1100, 'GBP', 220, 'GBP', 1, '1', '3', 1, 0,
     'Beta Retail plc', '22 Market Square', 'York', 'YO1 7CD', 'United Kingdom', 'Beta Retail plc', '22 Market Square', 'York',
     'YO1 7CD', 'Beta Retail plc', '22 Market Square', 'York', 'YO1 7CD');
@@ -196,17 +196,17 @@ INSERT INTO PCSDBA.S_PRINT_TYPE_FORMATS VALUES (1, 'Excel', 'XLSX', E'\n', '<<',
 
 INSERT INTO DSDBA.PRINT_TYPES (COMPANY, DOCUMENT_TYPE, SEQNO, DESCRIPTION, UDO_FILENAME, HEADER_ROWS, PRICE_FORMAT, QUANTITY_FORMAT,
     DATE_FORMAT, SORT_ORDER, PRINT_TYPE_FORMAT) VALUES
-('MAIN', 'SINV', 1, 'Invoice (text)', 'templates/Invoice.txt', 0, '###,##0.00', '###,##0', 'dd/MM/yyyy', 'L', 1),
-('MAIN', 'SINV', 2, 'Invoice (Word)', 'templates/Invoice.rtf', 0, '###,##0.00', '###,##0', 'dd/MM/yyyy', 'L', 2),
-('MAIN', 'SINV', 3, 'Invoice (XML, electronic)', 'templates/Invoice.xml', 0, '0.00', '0', 'yyyy-MM-dd', 'L', 3),
-('MAIN', 'SINV', 4, 'Invoice (HTML)', 'templates/Invoice.html', 0, '###,##0.00', '###,##0', 'dd/MM/yyyy', 'L', 4),
-('MAIN', 'SORD', 1, 'Order acknowledgement (text)', 'templates/Order.txt', 0, '###,##0.00', '###,##0', 'dd/MM/yyyy', 'L', 1),
+('MAIN', 'SI', 1, 'Invoice (text)', 'templates/Invoice.txt', 0, '###,##0.00', '###,##0', 'dd/MM/yyyy', 'L', 1),
+('MAIN', 'SI', 2, 'Invoice (Word)', 'templates/Invoice.rtf', 0, '###,##0.00', '###,##0', 'dd/MM/yyyy', 'L', 2),
+('MAIN', 'SI', 3, 'Invoice (XML, electronic)', 'templates/Invoice.xml', 0, '0.00', '0', 'yyyy-MM-dd', 'L', 3),
+('MAIN', 'SI', 4, 'Invoice (HTML)', 'templates/Invoice.html', 0, '###,##0.00', '###,##0', 'dd/MM/yyyy', 'L', 4),
+('MAIN', 'SO', 1, 'Order acknowledgement (text)', 'templates/Order.txt', 0, '###,##0.00', '###,##0', 'dd/MM/yyyy', 'L', 1),
 ('MAIN', 'QT', 1, 'Quotation (text)', 'templates/Quotation.txt', 0, '###,##0.00', '###,##0', 'dd/MM/yyyy', 'L', 1);
 INSERT INTO PCSDBA.PRINT_TYPES (COMPANY, DOCUMENT_TYPE, SEQNO, DESCRIPTION, UDO_FILENAME, HEADER_ROWS, PRICE_FORMAT, QUANTITY_FORMAT,
     DATE_FORMAT, SORT_ORDER, PRINT_TYPE_FORMAT) VALUES
-('MAIN', 'SINV', 1, 'Invoice (text)', 'templates/Invoice.txt', 0, '###,##0.00', '###,##0', 'dd/MM/yyyy', 'L', 2),
-('MAIN', 'SINV', 5, 'Invoice (Excel)', 'templates/Invoice.xlsx', 7, '###,##0.00', '###,##0', 'dd/MM/yyyy', 'L', 1),
-('MAIN', 'SORD', 1, 'Order acknowledgement (text)', 'templates/Order.txt', 0, '###,##0.00', '###,##0', 'dd/MM/yyyy', 'L', 2),
+('MAIN', 'SI', 1, 'Invoice (text)', 'templates/Invoice.txt', 0, '###,##0.00', '###,##0', 'dd/MM/yyyy', 'L', 2),
+('MAIN', 'SI', 5, 'Invoice (Excel)', 'templates/Invoice.xlsx', 7, '###,##0.00', '###,##0', 'dd/MM/yyyy', 'L', 1),
+('MAIN', 'SO', 1, 'Order acknowledgement (text)', 'templates/Order.txt', 0, '###,##0.00', '###,##0', 'dd/MM/yyyy', 'L', 2),
 ('MAIN', 'QT', 1, 'Quotation (text)', 'templates/Quotation.txt', 0, '###,##0.00', '###,##0', 'dd/MM/yyyy', 'L', 2),
 ('MAIN', 'QT', 5, 'Quotation (Excel)', 'templates/Quotation.xlsx', 7, '###,##0.00', '###,##0', 'dd/MM/yyyy', 'L', 1);
 
@@ -243,7 +243,7 @@ INSERT INTO dbo.D_Documents (Document_No, Document_Date, Delivery_Date, DELIVERY
 (5001, '2025-03-03', '2025-03-10', 'Site 12', 'Leave at the site office', 'Open', '2025-03-03', 'jsmith', 'PL', 'SUPP01', 'C100', 1,
     '2', 'Address');
 INSERT INTO dbo.D_Document_Items VALUES
-(5001, 'WIDGET', 'Widget', 'Blue only', 20, 20, 'EA', 'W-100', '5012345678900', 'WH1-A');
+(5001, 'WIDGET', 'Widget', 'Blue only', 20, 20, 'EA', 'W-100', '5012345678900', 'WH1A');
 INSERT INTO dbo.D_Whereabouts (PlanStartDate, Supervisor, Employee, AEM, Customer, "iEng", "MonDesc", "MonSite", "MonEng",
     "TueDesc", "TueSite", "TueEng", "MonOS", "TueOS", "MoncP", "TuecP") VALUES
 ('2025-03-03', 'MANAGER', 'JSMITH', 'AEM1', 'ACME01', 1, 'Installation', 'Acme Depot', 'John Smith',

@@ -86,6 +86,7 @@ Namespace FenbeNix.Common
         Public Function Validate() As String
             If mdtDocument Is Nothing Then Return "No document has been started"
             If mdtDocument.Rows.Count = 0 Then Return "The document has no lines"
+            If mdtDocument.Select("ISNULL(NOMINAL, '') = ''").Length > 0 Then Return "A line has no nominal"
             Dim dblTotal As Double = mdtDocument.Compute("SUM(VALUE)", "")
             If Math.Round(dblTotal, 2) <> 0 Then Return "The document does not balance by " & Format(dblTotal, "0.00")
             Return ""
