@@ -103,6 +103,7 @@ Public Class clsAllAppsMessaging
                         ' strMultiple have already been sent their copies, yet the whole call is
                         ' logged with the one error text.
                         objSmtpMail.Send(objMiMessage)
+                        objMiMessage.Attachments.Dispose()
                     Next
                 Else
                     ' Single-message mode: strTo may hold several comma-separated addresses, all
@@ -141,6 +142,7 @@ Public Class clsAllAppsMessaging
                     End If
 
                     objSmtpMail.Send(objMiMessage)
+                    objMiMessage.Attachments.Dispose()
                 End If
             ElseIf strMethod = "O" Then 'MapiMail - Outlook
                 Dim blnLeaveOLOpen As Boolean = True

@@ -394,8 +394,6 @@ Public Class frmProPrint
                     Me.chkUseOutlook.Enabled = False
                 Else
                     'We can use the SMTP server
-                    Me.chkUseOutlook.Checked = True
-                    Me.chkUseOutlook.Enabled = False
                 End If
             End If
 
@@ -524,7 +522,7 @@ Public Class frmProPrint
             strMultiple, _
             False, _
             "", _
-            Nothing, _
+            If(strMultiple Is Nothing, Nothing, New String(strMultiple.GetUpperBound(0)) {}), _
             "", _
             False)
 

@@ -54,10 +54,11 @@ Public Module modMain
                 daDocuments.SelectCommand.Parameters.AddWithValue("@Company", dl.CompanyCode)
                 daDocuments.SelectCommand.Parameters.AddWithValue("@Ledger", strArg(1))
                 daDocuments.SelectCommand.Parameters.AddWithValue("@Account", strArg(2))
-                frm = New frmDocumentMiniView With {.DatabaseLogon = dl, .PXSS = gcPXSS, .PXNL = gcPXNL, .PXWF = gcPXWF, .DocumentListAsDA = daDocuments}
+                frm = New frmDocumentMiniView With {.DatabaseLogon = dl, .PXSS = gcPXSS, .PXNL = gcPXNL, .PXWF = gcPXWF, .DocumentListAsDA = daDocuments,
+                    .MyEmailAddress = dl.UserEmail, .SendOutlookMailVia = My.Settings.SendOutlookMailVia}
             Case "enquiry/1"
                 Dim frmEnquiry As New frmDebtorsEnquiry With {.DatabaseLogon = dl}
-                AddHandler frmEnquiry.SendDocumentToPrint, Sub(strDocumentNo) clsProForms.ShowCommonPrintForm(dl, gcPXSS, gcPXNL, gcPXWF, strDocumentNo, "", dl.UserEmail, "", False, False, 0, 0, Nothing)
+                AddHandler frmEnquiry.SendDocumentToPrint, Sub(strDocumentNo) clsProForms.ShowCommonPrintForm(dl, gcPXSS, gcPXNL, gcPXWF, strDocumentNo, "", dl.UserEmail, My.Settings.SendOutlookMailVia, False, False, 0, 0, Nothing)
                 AddHandler frmEnquiry.SendDocumentToViewer, Sub(strDocumentNo) ShowReportViewer(dl, TemplatePath(My.Settings.DocumentTemplate), strDocumentNo)
                 AddHandler frmEnquiry.SendDocumentToDreamViewer, Sub(strDocumentNo) ShowReportViewer(dl, TemplatePath(My.Settings.DocumentTemplate), strDocumentNo)
                 frm = frmEnquiry

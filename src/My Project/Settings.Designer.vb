@@ -190,6 +190,13 @@ Namespace My
             End Get
         End Property
 
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("O")>
+        Public ReadOnly Property SendOutlookMailVia() As String
+            Get
+                Return CType(Me("SendOutlookMailVia"), String)
+            End Get
+        End Property
+
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),
