@@ -44,7 +44,7 @@ Namespace My
             End Get
         End Property
 
-        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("sa")>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("MANAGER")>
         Public ReadOnly Property DatabaseUser() As String
             Get
                 Return CType(Me("DatabaseUser"), String)
