@@ -75,6 +75,17 @@ Public Class EnquiryTests
     End Sub
 
     <Fact>
+    Public Sub AcceptedDaysAreRestoredNextTime()
+        DocsDays("45")
+        Dim frmNext As Form = Nothing
+        modMain.CreateScreen(Logon(), {"enquiry"}, frmNext)
+        frmNext.Show()
+        Application.DoEvents()
+        Assert.Equal("45", frmNext.Controls.Find("txtDocsDays", True)(0).Text)
+        frmNext.Close()
+    End Sub
+
+    <Fact>
     Public Sub StatementIsSavedAsPdf()
         Search("ACME01")
         Dim strFile As String = Path.Combine(FenbeNix.Common.clsFenbeNixCommonGlobals.gcPXNL.GeneralUDO, "Statements",

@@ -18,6 +18,19 @@ Public Class OfficeTests
     End Sub
 
     <Fact>
+    Public Sub ReportSavedUnderATakenNameGetsAFreeName()
+        Dim strTaken As String = Path.Combine(Path.GetTempPath(), "FenbeNix taken " & Guid.NewGuid.ToString("N") & ".xlsx")
+        File.WriteAllText(strTaken, "")
+        Dim cxl As New clsExcelApp
+        cxl.StartSession(False, True)
+        cxl.CreateWorksheet(Logon(), "Report", True)
+        Dim strSaved As String = cxl.SaveReport(strTaken, 0, True)
+        cxl.Quit()
+        Assert.NotEqual(strTaken, strSaved)
+        Assert.True(File.Exists(strSaved))
+    End Sub
+
+    <Fact>
     Public Sub OutlookMailReachesTheMailServer()
         Dim strSubject As String = "Outlook test " & Guid.NewGuid.ToString
         Dim dl = Logon()
