@@ -46,32 +46,8 @@ Friend Module StandInFiles
         Next
     End Sub
 
-    ' A plain PDF: the lines in Courier, 60 to an A4 page.
+    ' A plain PDF of the lines on A4 pages.
     Friend Sub WritePdf(file As String, lines As IList(Of String))
-        Dim objs As New List(Of String) From {"<< /Type /Catalog /Pages 2 0 R >>", "", "<< /Type /Font /Subtype /Type1 /BaseFont /Courier >>"}
-        Dim kids As New List(Of String)
-        For i = 0 To Math.Max(lines.Count - 1, 0) Step 60
-            Dim sb As New Text.StringBuilder("BT /F1 9 Tf 11 TL 36 810 Td")
-            For Each l In lines.Skip(i).Take(60)
-                sb.Append(" (" & l.Replace("\", "\\").Replace("(", "\(").Replace(")", "\)") & ") '")
-            Next
-            sb.Append(" ET")
-            kids.Add(objs.Count + 1 & " 0 R")
-            objs.Add("<< /Type /Page /Parent 2 0 R /MediaBox [0 0 595 842] /Resources << /Font << /F1 3 0 R >> >> /Contents " & objs.Count + 2 & " 0 R >>")
-            objs.Add("<< /Length " & sb.Length & " >>" & vbLf & "stream" & vbLf & sb.ToString() & vbLf & "endstream")
-        Next
-        objs(1) = "<< /Type /Pages /Kids [" & String.Join(" ", kids) & "] /Count " & kids.Count & " >>"
-        Dim pdf As New Text.StringBuilder("%PDF-1.4" & vbLf), offsets As New List(Of Integer)
-        For i = 0 To objs.Count - 1
-            offsets.Add(pdf.Length)
-            pdf.Append(i + 1 & " 0 obj" & vbLf & objs(i) & vbLf & "endobj" & vbLf)
-        Next
-        Dim xref = pdf.Length
-        pdf.Append("xref" & vbLf & "0 " & objs.Count + 1 & vbLf & "0000000000 65535 f " & vbLf)
-        For Each o In offsets
-            pdf.Append(o.ToString("0000000000") & " 00000 n " & vbLf)
-        Next
-        pdf.Append("trailer << /Size " & objs.Count + 1 & " /Root 1 0 R >>" & vbLf & "startxref" & vbLf & xref & vbLf & "%%EOF")
-        IO.File.WriteAllBytes(file, Text.Encoding.GetEncoding(28591).GetBytes(pdf.ToString()))
+        IO.File.WriteAllBytes(file, TextPdf(lines, 595, 842))
     End Sub
 End Module
