@@ -151,8 +151,9 @@ Public Class clsAllAppsMessaging
                 ' mssOLSess is shared across calls. The caller passes blnFirstMessage True on the
                 ' first message of a batch to open the session and check the version, and
                 ' blnLastMessage True on the last to drop it. Calls in between reuse the session
-                ' and treat Outlook as already open, so it is kept after each of them.
-                If blnFirstMessage = True Then
+                ' and treat Outlook as already open, so it is kept after each of them; when
+                ' Outlook was not open, each message drops it and the next one starts it again.
+                If blnFirstMessage = True OrElse mssOLSess Is Nothing Then
                     mssOLSess = New ssOLSession
                     mssOLSess.ssOLStartSession("")
                     blnOlWasOpen = mssOLSess.ssOLWasOpen()
@@ -339,7 +340,7 @@ EndsOfSend:
                 Dim blnLeaveOLOpen As Boolean = True
                 Dim blnAddedRecip As Boolean
                 Dim blnOKSoFar As Boolean
-                If blnFirstMessage = True Then
+                If blnFirstMessage = True OrElse mssOLSess Is Nothing Then
                     mssOLSess = New ssOLSession
                     mssOLSess.ssOLStartSession("")
                     blnOlWasOpen = mssOLSess.ssOLWasOpen()

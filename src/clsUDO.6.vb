@@ -49,6 +49,7 @@ Partial Public Class clsUDO
 		mblnWidePrint = False
 
 		mst_print = ast_print
+		mdl = dl
 
 		If mst_print.blnUseText Then
 			blnIsText = True

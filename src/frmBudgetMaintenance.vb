@@ -1306,6 +1306,14 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
                         End If
                     End If
 
+                    ' "Skip nominals with zero values" leaves out a nominal (an account, on the account
+                    ' sheets) with no non-zero figure in the year and budget type.
+                    If chkExcZeros.Checked And mdl.DreamVersion >= 301 Then
+                        strSQL = strSQL.Insert(strSQL.LastIndexOf(" ORDER BY"), " AND EXISTS (SELECT 1 FROM SQSDBA." & If(mblnUsingAccounts Or rbNomOnly.Checked, "M_APBAL", "M_NPBAL") &
+                            " Z WHERE Z.NOMINAL = N.NOMINAL AND Z.COMPANYCODE = N.COMPANYCODE" & If(mblnUsingAccounts, " AND Z.LEDGER = A.LEDGER AND Z.ACCOUNT = A.ACCOUNT", If(rbNomOnly.Checked, " AND Z.ACCOUNT = 'DUMY'", "")) &
+                            " AND ISNULL(Z.YEARCODE,@YearCode) = @YearCode AND ISNULL(Z.TRANTYPE,@TranType) = @TranType AND Z.BALANCE <> 0)" & ControlChars.NewLine)
+                    End If
+
                     'Get budgets for each period
                     Dim cmdJalrano2 As SqlCommand = _
                     New SqlCommand(strSQL, cnJalrano)
@@ -1838,6 +1846,8 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
                 ' fails here.
                 dtPosting = Convert.ToDateTime(cxlo(3))
                 strNomCode = cxlo.ActiveCellRowHeading(1)
+                ' A cell with no nominal, such as the row with column numbers, is not posted.
+                If strNomCode = "" Then Continue For
                 strLedgerCode = cxlo.ActiveCellRowHeading(2)
                 strAccCode = cxlo.ActiveCellRowHeading(3)
                 strContraLedg = cxlo.ActiveCellRowHeading(4)

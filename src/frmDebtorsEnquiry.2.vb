@@ -615,6 +615,7 @@ Partial Public Class frmDebtorsEnquiry
 
     Private Sub ShowPossibleDocumentMenuItems()
         ' Documents
+        cmsDocumentsMessaging.Enabled = False
         cmsDocumentsChangeDueDate.Visible = False
         sepChangeDueDate.Visible = False
 

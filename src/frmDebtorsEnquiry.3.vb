@@ -167,14 +167,15 @@ Partial Public Class frmDebtorsEnquiry
 				strSQL = strSQL & " ON L.LEDGER = A.LEDGER"
 			End If
 
-			' "ALL" searches every ledger of type 'S' instead of matching a single ledger code.
+			' "ALL" searches every ledger of the mode's type ('S' sales, 'P' purchase) instead of
+			' matching a single ledger code.
 			If mstrSearchLedger = "ALL" Then
 				If mdl.DreamVersion = 0 Then
 					strSQL = strSQL & vbNewLine
-					strSQL = strSQL & " WHERE L.LEDGER_TYPE = 'S'"
+					strSQL = strSQL & " WHERE L.LEDGER_TYPE = @LedgerType"
 				Else
 					strSQL = strSQL & vbNewLine
-					strSQL = strSQL & " WHERE L.TYPE = 'S'"
+					strSQL = strSQL & " WHERE L.TYPE = @LedgerType"
 				End If
 
 				If mdl.DreamVersion = 0 Then
@@ -199,12 +200,13 @@ Partial Public Class frmDebtorsEnquiry
 			strSQL = strSQL & " ORDER BY 3"
 
 			comMore = New SqlCommand(strSQL, conMore)
-			' All three parameters are always supplied, even when the built SQL does not use
+			' All the parameters are always supplied, even when the built SQL does not use
 			' @Company or @Ledger; SQL Server accepts parameters that the statement never
 			' references.
 			comMore.Parameters.AddWithValue("@Company", mdl.CompanyCode)
 			comMore.Parameters.AddWithValue("@Ledger", mstrSearchLedger)
 			comMore.Parameters.AddWithValue("@AccountCriteria", strAccountCriteria)
+			comMore.Parameters.AddWithValue("@LedgerType", If(rbPurchase.Checked, "P", "S"))
 			dadMore = New SqlDataAdapter
 			dstMore = New DataSet("dsLookup")
 			dadMore.SelectCommand = comMore

@@ -117,9 +117,10 @@ Partial Public Class frmDebtorsEnquiry
     AllowDebtorsMode(False)
     PopulateDocumentTypes(False)
 
-    rbSales.Checked = True
+    ' The mode the enquiry was closed in; sales when none was saved.
+    If CStr(ssGetSetting(mdl.AppAndVersion(2), "Account Enquiry", "Module", "SA")) = "PU" Then rbPurchase.Checked = True Else rbSales.Checked = True
 
-    AllowDebtorsMode(True)
+    AllowDebtorsMode(rbSales.Checked)
 
     ' Only an exact "Y" shows performance dates. Otherwise the column keeps its place at zero
     ' width, so column positions do not change.

@@ -141,7 +141,8 @@ Public Class frmReportViewer
 
     ''' <summary>
     ''' This runs when the base form's action is taken. It renders the current document to a PDF
-    ''' named after the document number in the user's temp folder.
+    ''' named after the document number (a statement or remittance after its mode, date and
+    ''' account) in the user's temp folder.
     ''' </summary>
     Private Sub frmReportViewer_TakeActionNow() Handles MyBase.TakeActionNow
         Dim strFolderName As String
@@ -151,7 +152,7 @@ Public Class frmReportViewer
         strFolderName = ssOpSysServices.ssFolderUserTemp()
         ' The folder is joined without a separator, so its value must end with one. Two documents
         ' with the same number share one file name.
-        strFileName = strFolderName & mstrDocumentNo & ".pdf"
+        strFileName = strFolderName & If(mstrDocumentNo = "", mstrPrintMode & " " & Format(mdtStatementDate, "yyyy-MM-dd") & " " & Replace(mstrAccount, "/", "-"), mstrDocumentNo) & ".pdf"
 
         If ssFileServices.ssFileExists(strFileName) Then
             ' If the old file cannot be deleted, a free suffix gives a new name rather than

@@ -48,7 +48,9 @@ Public Module modMain
         Select Case strArg(0).ToLower & "/" & Math.Min(args.Length, 4)
             Case "documents/3"
                 Dim daDocuments As New SqlDataAdapter("SELECT D.DOCUMENT_NO, ISNULL(D.REFERENCE, '') AS REFERENCE, ISNULL(D.DOCUMENT_TITLE, '') AS DOCUMENT_TITLE," &
-                    " S.DESCRIPTION AS STATUS_NAME, I.DESCRIPTION AS INV_STATUS_NAME, D.DOCUMENT_DATE, D.DELIVERY_DATE, D.ACCOUNT_TITLE, NULL AS ELECTRONIC_DOC_TAG" &
+                    " S.DESCRIPTION AS STATUS_NAME, I.DESCRIPTION AS INV_STATUS_NAME, D.DOCUMENT_DATE, D.DELIVERY_DATE, D.ACCOUNT_TITLE," &
+                    " (SELECT TOP 1 H.ELECTRONIC_DOC_TAG FROM PCSDBA.D_DOCUMENT_EHISTORY H WHERE H.COMPANY = D.COMPANY AND H.DOCUMENT_NO = D.DOCUMENT_NO" &
+                    " ORDER BY H.EVENT_DATE DESC) AS ELECTRONIC_DOC_TAG" &
                     " FROM DSDBA.DOCUMENTS D LEFT JOIN DSDBA.DOC_STATUS S ON S.STATUS = D.STATUS LEFT JOIN DSDBA.DOC_STATUS I ON I.STATUS = D.INVOICE_STATUS" &
                     " WHERE D.COMPANY = @Company AND D.LEDGER = @Ledger AND D.ACCOUNT = @Account ORDER BY D.DOCUMENT_NO", dl.ConnectString)
                 daDocuments.SelectCommand.Parameters.AddWithValue("@Company", dl.CompanyCode)
@@ -68,19 +70,35 @@ Public Module modMain
             Case "viewer/2"
                 ShowReportViewer(dl, TemplatePath(My.Settings.DocumentTemplate), strArg(1))
             Case "quote/3"
+                If Not IsNumeric(strArg(2)) Then Return False
                 ShowReportViewer(dl, TemplatePath(My.Settings.QuoteTemplate), strArg(1), intRevisionNo:=CInt(strArg(2)))
             Case "statement/3", "statement/4"
-                ShowReportViewer(dl, TemplatePath(If(strArg(3) = "", My.Settings.StatementTemplate, My.Settings.StatementAsAtTemplate)), "", Date.Today, strArg(1), strArg(2),
-                                 dl.DefaultTranType, dl.HomeCurrency, dl.HomeCurrency, "P", If(strArg(3) = "", Nothing, CDate(strArg(3))))
+                If strArg(3) <> "" AndAlso Not IsDate(strArg(3)) Then Return False
+                ' As the enquiry does: an as-at statement is also dated and aged at its as-at date.
+                Dim dtAsAt As Date = If(strArg(3) = "", Nothing, CDate(strArg(3)))
+                ShowReportViewer(dl, TemplatePath(If(strArg(3) = "", My.Settings.StatementTemplate, My.Settings.StatementAsAtTemplate)), "",
+                                 If(strArg(3) = "", Date.Today, dtAsAt), strArg(1), strArg(2), dl.DefaultTranType, dl.HomeCurrency,
+                                 AccountCurrency(dl, strArg(1), strArg(2)), "P", dtAsAt)
             Case "remittance/4"
                 ShowReportViewer(dl, TemplatePath(My.Settings.RemittanceTemplate), "", Date.Today, strArg(1), strArg(2), dl.DefaultTranType, dl.HomeCurrency,
-                                 dl.HomeCurrency, "P", Nothing, 0, strArg(3), True)
+                                 AccountCurrency(dl, strArg(1), strArg(2)), "P", Nothing, 0, strArg(3), True)
             Case Else
                 Return False
         End Select
         ' The report viewer shows itself, and closes again when it has no data to show.
         If frm Is Nothing Then frm = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) Not f.IsDisposed)
         Return True
+    End Function
+
+    ' The account's own currency (SQSDBA.M_ACCOUNT), the home currency when it has none.
+    Private Function AccountCurrency(dl As clsDatabaseLogon, strLedger As String, strAccount As String) As String
+        Using cn As New SqlConnection(dl.ConnectString), cmd As New SqlCommand("SELECT CURRENCY FROM SQSDBA.M_ACCOUNT WHERE LEDGER = @Ledger AND ACCOUNT = @Account", cn)
+            cmd.Parameters.AddWithValue("@Ledger", strLedger)
+            cmd.Parameters.AddWithValue("@Account", strAccount)
+            cn.Open()
+            Dim strCurrency As String = If(TryCast(cmd.ExecuteScalar(), String), "")
+            Return If(strCurrency = "", dl.HomeCurrency, strCurrency)
+        End Using
     End Function
 
     ' A template named in the settings, in the program's template folder.

@@ -1,4 +1,3 @@
-Imports FenbeNix.Pro.ssMuGlobals
 Imports OL = Microsoft.Office.Interop.Outlook
 
 Public Class ssOLSession

@@ -12,7 +12,8 @@ Public Class BudgetTests
         ' The options are kept in the registry between runs: start from the same ones each time.
         Ctl(frm, "rbNomsNoAcc").Checked = True
         Ctl(frm, "rbTrad").Checked = True
-        Ctl(frm, "txtNomStart").Text = "4"
+        Ctl(frm, "txtNomStart").Text = ""
+        Ctl(frm, "chkExcZeros").Checked = True
         Ctl(frm, "txtNomEnd").Text = ""
         Ctl(frm, "chkRowWithNumbers").Checked = False
         Ctl(frm, "cboDP").Text = "2"
@@ -31,12 +32,8 @@ Public Class BudgetTests
             " WHERE DOCTYPE = 'BUDG' AND NOMINAL = '4000' AND YEARCODE = '2025' AND PERIOD = '01' AND TRANTYPE = 'BUD'"))).ToArray
     End Function
 
-    <Theory>
-    <InlineData(0)>
-    <InlineData(301)>
-    Public Sub CreatesOpensAndPostsABudgetWorkbook(intDreamVersion As Integer)
-        Dim frm = OpenScreen(intDreamVersion)
-        Dim strName = "Budget test " & intDreamVersion
+    ' Creates the workbook strName and opens it.
+    Private Function CreateAndOpen(frm As Form, strName As String) As Object
         Dim strFile = GetPrivate(frm, "mstrDataLocation") & strName & ".xlsx"
         File.Delete(strFile)
         DialogHandler = Sub(f)
@@ -45,21 +42,42 @@ Public Class BudgetTests
                         End Sub
         CallPrivate(frm, "frmBudgetMaintenance_TakeActionNow")
         Assert.True(File.Exists(strFile))
-
         CallPrivate(frm, "GetSpreadsheet", strFile)
-        Dim cx = GetPrivate(frm, "cxlo")
-        Assert.Equal({"FenbeNix", "9999", "2025", "01", "12", "4000", "Sales", "-10000.00", ""},
-                     {cx.GetText(1, 1), cx.GetText(4, 1), cx.GetText(1, 9), cx.GetText(2, 9), cx.GetText(6, 20), cx.GetText(8, 1), cx.GetText(8, 6), cx.GetText(8, 9), cx.GetText(9, 5)})
+        Return GetPrivate(frm, "cxlo")
+    End Function
+
+    ' Nominal 5000 has no figures in 2025 and is skipped; the row with column numbers is not posted.
+    <Theory>
+    <InlineData(0, False)>
+    <InlineData(301, False)>
+    <InlineData(301, True)>
+    Public Sub CreatesOpensAndPostsABudgetWorkbook(intDreamVersion As Integer, blnRowWithNumbers As Boolean)
+        Dim frm = OpenScreen(intDreamVersion)
+        Ctl(frm, "chkRowWithNumbers").Checked = blnRowWithNumbers
+        Dim strName = "Budget test " & intDreamVersion & blnRowWithNumbers
+        Dim cx = CreateAndOpen(frm, strName)
+        Dim r As Integer = If(blnRowWithNumbers, 9, 8)
+        Assert.Equal({"FenbeNix", "9999", "2025", "01", "12", "4000", "Sales", "-10000.00", "7000"},
+                     {cx.GetText(1, 1), cx.GetText(4, 1), cx.GetText(1, 9), cx.GetText(2, 9), cx.GetText(6, 20), cx.GetText(r, 1), cx.GetText(r, 6), cx.GetText(r, 9), cx.GetText(r + 1, 5)})
         CallPrivate(frm, "btnSelect_Click", Nothing, EventArgs.Empty)
         CallPrivate(frm, "bltPost_Click", Nothing, EventArgs.Empty)
         Assert.Contains("Posting Complete", Messages)
         Assert.Equal({1D, -10000D}, Posted())
 
-        ' Posting the cell again replaces its document rather than adding a second.
-        cx.SelectCell(8, 9, True)
+        ' Posting the cell again replaces its document rather than adding a second, and a workbook
+        ' created afterwards shows the ledger's new figure.
+        cx.WriteText(r, 9, "1250")
+        cx.SelectCell(r, 9, True)
         CallPrivate(frm, "bltPost_Click", Nothing, EventArgs.Empty)
         Assert.Equal(2, Messages.Where(Function(m) m = "Posting Complete").Count)
-        Assert.Equal({1D, -10000D}, Posted())
+        Assert.Equal({1D, 1250D}, Posted())
+        cx = CreateAndOpen(frm, strName & " again")
+        Assert.Equal(If(intDreamVersion = 0, "-10000.00", "1250.00"), cx.GetText(r, 9))
+
+        ' The ledger's figure is put back for the other cases.
+        cx.WriteText(r, 9, "-10000")
+        cx.SelectCell(r, 9, True)
+        CallPrivate(frm, "bltPost_Click", Nothing, EventArgs.Empty)
         frm.Close()
     End Sub
 

@@ -58,13 +58,22 @@ Public Class EnquiryTests
         Ctl(Of CheckBox)("chkDebtorsMode").Checked = False
     End Sub
 
-    <Fact>
-    Public Sub PurchaseModeFindsPurchaseAccounts()
+    ' The purchase ledger itself, and <All Ledgers>.
+    <Theory>
+    <InlineData("PL")>
+    <InlineData("ALL")>
+    Public Sub PurchaseModeFindsPurchaseAccounts(strLedger As String)
         Ctl(Of RadioButton)("rbPurchase").Checked = True
-        FenbeNix.Net.ssControls.SetComboValueFromColumn(Ctl(Of ComboBox)("cboLedger"), 1, "PL", False)
+        FenbeNix.Net.ssControls.SetComboValueFromColumn(Ctl(Of ComboBox)("cboLedger"), 1, strLedger, False)
         Assert.Equal({"SUPP01"}, Search("SUPP01"))
         Assert.Equal("Supply Co Ltd", Ctl(Of TextBox)("txtSummaryAccountName").Text)
         Ctl(Of RadioButton)("rbSales").Checked = True
+    End Sub
+
+    <Fact>
+    Public Sub CommentsWithNoDocumentSelectedLeaveTheFormOpen()
+        CallPrivate(frm, "cmsDocumentsViewComments_Click", Nothing, EventArgs.Empty)
+        Assert.True(frm.Visible)
     End Sub
 
     <Fact>

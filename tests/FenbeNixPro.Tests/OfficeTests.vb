@@ -30,15 +30,18 @@ Public Class OfficeTests
         Assert.True(File.Exists(strSaved))
     End Sub
 
+    ' A batch of two: the first message opens the session, the last drops it.
     <Fact>
-    Public Sub OutlookMailReachesTheMailServer()
+    Public Sub OutlookBatchReachesTheMailServer()
         Dim strSubject As String = "Outlook test " & Guid.NewGuid.ToString
         Dim dl = Logon()
-        Assert.Equal("OK", clsAllAppsMessaging.SendAndLogMessage(True, True, dl.AppAndVersion(2), "127.0.0.1", dl.ConnectString, dl.LogonProgram, 0, "O",
-                                                                  strSubject, "Body", dl.UserName, Now, dl.UserEmail, "customer@fenbenix.test"))
+        For Each blnFirst In {True, False}
+            Assert.Equal("OK", clsAllAppsMessaging.SendAndLogMessage(blnFirst, Not blnFirst, dl.AppAndVersion(2), "127.0.0.1", dl.ConnectString, dl.LogonProgram, 0, "O",
+                                                                      strSubject, "Body", dl.UserName, Now, dl.UserEmail, "customer@fenbenix.test"))
+        Next
         Dim strMailFolder As String = Path.Combine(If(Environment.GetEnvironmentVariable("FNX_RUN"), "/tmp/fenbenix-pg"), "mail", "new")
-        Assert.Contains(Directory.GetFiles(strMailFolder), Function(f) File.ReadAllText(f).Contains(strSubject))
-        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM PCSDBA.D_MESSAGING_LOG WHERE MESSAGE_SUBJECT = @P0", strSubject)))
+        Assert.Equal(2, Directory.GetFiles(strMailFolder).Count(Function(f) File.ReadAllText(f).Contains(strSubject)))
+        Assert.Equal(2, CInt(Scalar("SELECT COUNT(*) FROM PCSDBA.D_MESSAGING_LOG WHERE MESSAGE_SUBJECT = @P0", strSubject)))
     End Sub
 
 End Class

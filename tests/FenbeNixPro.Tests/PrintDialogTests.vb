@@ -17,9 +17,9 @@ Public Class PrintDialogTests
         frmList.Close()
     End Sub
 
-    ' Picks SINV1002 and "Print document"; in the dialog the format, the print type, "Save" and the
-    ' e-mail address ("" for Don't Email), then OK. A dialog left open by a check is cancelled.
-    Private Function Print(strFormat As String, strPrintType As String, strEmail As String) As String
+    ' Picks SINV1002 and "Print document"; in the dialog the format, the print type, "PDF", "Save" and
+    ' the e-mail address ("" for Don't Email), then OK. A dialog left open by a check is cancelled.
+    Private Function Print(strFormat As String, strPrintType As String, strEmail As String, Optional blnPdf As Boolean = False) As String
         DirectCast(frmList.Controls.Find("lvwDocuments", True)(0), ListView).FindItemWithText("SINV1002").Selected = True
         Dim ucOptions As ucProPrintOptions = Nothing, blnOK As Boolean
         DialogHandler = Sub(frm)
@@ -30,6 +30,7 @@ Public Class PrintDialogTests
                                                     DirectCast(Find(strFormat), RadioButton).Checked = True
                                                     DirectCast(Find("cboPrintType"), ComboBox).Text = strPrintType
                                                     DirectCast(Find("rbPrint"), RadioButton).Checked = True
+                                                    DirectCast(Find("chkPDF"), CheckBox).Checked = blnPdf
                                                     If strEmail = "" Then DirectCast(Find("rbEmailNone"), RadioButton).Checked = True Else Find("txtEmailManual").Text = strEmail
                                                     frm.DialogResult = DialogResult.OK
                                                     blnOK = True
@@ -52,11 +53,14 @@ Public Class PrintDialogTests
     <InlineData("rbOtherUDO", "Invoice (HTML)")>
     <InlineData("rbOtherUDO", "Invoice (XML, electronic)")>
     <InlineData("rbExcel", "Invoice (Excel)")>
-    Public Sub EachKindPrintsTheDocumentOnce(strFormat As String, strPrintType As String)
+    <InlineData("rbExcel", "Invoice (Excel)", True)>
+    Public Sub EachKindPrintsTheDocumentOnce(strFormat As String, strPrintType As String, Optional blnPdf As Boolean = False)
         Dim intCopies As Integer = Copies()
-        Dim strFile As String = Print(strFormat, strPrintType, "")
+        Dim strFile As String = Print(strFormat, strPrintType, "", blnPdf)
         Dim strText As String
-        If strFormat = "rbExcel" Then
+        If blnPdf Then
+            strText = File.ReadAllText(Path.ChangeExtension(strFile, ".pdf"), Text.Encoding.GetEncoding(28591))
+        ElseIf strFormat = "rbExcel" Then
             Dim cxl As New clsExcelApp
             cxl.StartSession(False, True)
             cxl.OpenWorkbook(strFile, True)
@@ -68,7 +72,7 @@ Public Class PrintDialogTests
         Assert.Contains("SINV1002", strText)
         Assert.Contains("Acme Depot", strText)
         Assert.Contains("WIDGET", strText)
-        Assert.DoesNotContain("<<", strText)
+        If Not blnPdf Then Assert.DoesNotContain("<<", strText)
         Assert.Equal(intCopies + 1, Copies())
     End Sub
 

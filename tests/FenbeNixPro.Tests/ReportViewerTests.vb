@@ -19,6 +19,16 @@ Public Class ReportViewerTests
         Assert.Equal(strBound, Bound(Viewer()))
     End Sub
 
+    ' The euro account's invoice, aged at the as-at date.
+    <Fact>
+    Public Sub StatementOfAForeignAccountAsAtADate()
+        Assert.True(modMain.CreateScreen(Logon(), {"statement", "SL", "EURO03", "28/02/2025"}, Nothing))
+        Dim frm As Form = Viewer()
+        Dim dtAgeing As DataTable = frm.Controls.OfType(Of ReportViewer).Single.LocalReport.DataSources.Single(Function(ds) ds.Name.EndsWith("Ageing")).Value
+        Assert.Equal(#2/28/2025#, dtAgeing.Rows(0)("STATEMENT_DATE"))
+        Assert.Equal("dsStatementsAsAt_Details=1 dsStatementsAsAt_Ageing=1", Bound(frm))
+    End Sub
+
     <Fact>
     Public Sub SimplePreviewShowsThePurchaseOrder()
         Dim dl = Logon()
@@ -29,7 +39,7 @@ Public Class ReportViewerTests
 
     <Fact>
     Public Sub ActionButtonSavesTheStatementAsPdf()
-        Dim strFile As String = Path.Combine(Path.GetTempPath(), ".pdf")
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), "Statements " & Format(Today, "yyyy-MM-dd") & " BETA02.pdf")
         File.Delete(strFile)
         modMain.CreateScreen(Logon(), {"statement", "SL", "BETA02"}, Nothing)
         Dim frm As Form = Viewer()

@@ -35,9 +35,11 @@ Namespace FenbeNix.Common
             Return If(ShowDialog("Comment for document " & strDocumentNo, txt, 500, 300), txt.Text, FenbeNix.Net.ssStrings.ssUserCancelledString())
         End Function
 
-        ' Shows the document's comments (PCSDBA.D_DOCUMENT_COMMENTS) read-only. The callers' other
-        ' arguments are constant and change nothing here.
+        ' Shows the document's comments (PCSDBA.D_DOCUMENT_COMMENTS) read-only; nothing for a document
+        ' number without a number after its four-letter label. The callers' other arguments are
+        ' constant and change nothing here.
         Public Shared Sub ShowDocumentCommentsViewer(dl As clsDatabaseLogon, strDocumentNo As String, intOption1 As Integer, blnOption1 As Boolean, blnOption2 As Boolean, strOption As String, blnOption3 As Boolean)
+            If Not IsNumeric(Mid(strDocumentNo, 5)) Then Exit Sub
             Dim dt As DataTable = GetTable(dl.ConnectString, "SELECT COMMENT_TYPE, COMMENTS FROM PCSDBA.D_DOCUMENT_COMMENTS" _
                 & " WHERE COMPANY = @Company AND DOCUMENT_LABEL = @Label AND DOCUMENT_NO = @Number",
                 "@Company", dl.CompanyCode, "@Label", Left(strDocumentNo, 4), "@Number", CInt(Mid(strDocumentNo, 5)))

@@ -46,8 +46,8 @@ Namespace FenbeNix.Common
         ' Sets the due date of the ledger document strDocumentNo (type then number, e.g. "SI123");
         ' False when no date was chosen or no such document.
         Public Shared Function ChangeDreamDocument(dl As clsDatabaseLogon, strDocumentNo As String, dtDue As Date, strDebugLog As String) As Boolean
-            If dtDue = Date.MinValue Then Return False
             Dim strDocType As String = strDocumentNo.TrimEnd("0123456789".ToCharArray)
+            If dtDue = Date.MinValue OrElse Not IsNumeric(Mid(strDocumentNo, Len(strDocType) + 1)) Then Return False
             Return Execute(dl.ConnectString, "UPDATE SQSDBA.D_DETAILS SET DUEDATE = @Due WHERE COMPANYCODE = @Company AND DOCTYPE = @DocType AND DOCNUM = @DocNum",
                 "@Due", dtDue, "@Company", dl.CompanyCode, "@DocType", strDocType, "@DocNum", CInt(Mid(strDocumentNo, Len(strDocType) + 1))) > 0
         End Function

@@ -1,6 +1,7 @@
 ' Stand-in for the external posting interface of the Dream ledger, a host program that can't be
 ' had here. It keeps the document being input and, on Post, records it and its lines in the
-' ledger's tables SQSDBA.M_DOCUMENT and SQSDBA.D_DETAILS, which the program reads back.
+' ledger's tables SQSDBA.M_DOCUMENT and SQSDBA.D_DETAILS, which the program reads back, and keeps
+' the balances SQSDBA.M_NPBAL and SQSDBA.M_APBAL.
 Imports System.Data.SqlClient
 
 Namespace FenbeNix.Common
@@ -51,10 +52,12 @@ Namespace FenbeNix.Common
         Public Sub SetOptions(blnOption As Boolean, strOption As String, objOption As Object)
         End Sub
 
+        ' Takes the document's lines off the balances and deletes it.
         Public Sub DeleteDocument(strDocType As String, intDocNum As Integer)
+            Dim args() As Object = {"@Company", DreamCompany, "@DocType", strDocType, "@DocNum", intDocNum}
+            AddToBalances(Nothing, args, -1)
             For Each strTable As String In {"D_DETAILS", "M_DOCUMENT"}
-                Run(Nothing, "DELETE FROM SQSDBA." & strTable & " WHERE COMPANYCODE = @Company AND DOCTYPE = @DocType AND DOCNUM = @DocNum",
-                    "@Company", DreamCompany, "@DocType", strDocType, "@DocNum", intDocNum)
+                Run(Nothing, "DELETE FROM SQSDBA." & strTable & " WHERE COMPANYCODE = @Company AND DOCTYPE = @DocType AND DOCNUM = @DocNum", args)
             Next
         End Sub
 
@@ -115,17 +118,44 @@ Namespace FenbeNix.Common
                 Next
                 Run(tr, "UPDATE SQSDBA.D_DETAILS SET LEDGER = (SELECT N.LEDGER FROM SQSDBA.M_NOMINAL N WHERE N.COMPANYCODE = D_DETAILS.COMPANYCODE AND N.NOMINAL = D_DETAILS.NOMINAL)" _
                     & " WHERE COMPANYCODE = @Company AND DOCTYPE = @DocType AND DOCNUM = @DocNum AND ACCOUNT IS NOT NULL", args)
+                AddToBalances(tr, args, 1)
                 tr.Commit()
                 mdtDocument = Nothing
                 Return mstrDocType & intDocNum
             End Using
         End Function
 
-        Private Sub Run(tr As SqlTransaction, strSQL As String, ParamArray args() As Object)
+        ' Adds (intSign 1) or takes off (-1) each line of the document in its nominal's balance
+        ' (M_NPBAL) and, for a line on a ledger's account, the account's (M_APBAL), for the line's
+        ' year, period and transaction type; a missing balance row is made.
+        Private Sub AddToBalances(tr As SqlTransaction, args() As Object, intSign As Integer)
+            Dim cmd As SqlCommand = NewCommand(mcn, "SELECT NOMINAL, LEDGER, ACCOUNT, YEARCODE, PERIOD, TRANTYPE, VALUE FROM SQSDBA.D_DETAILS" _
+                & " WHERE COMPANYCODE = @Company AND DOCTYPE = @DocType AND DOCNUM = @DocNum", args)
+            cmd.Transaction = tr
+            Dim dtLines As New DataTable
+            Using rdr As SqlDataReader = cmd.ExecuteReader
+                dtLines.Load(rdr)
+            End Using
+            For Each dr As DataRow In dtLines.Rows
+                Dim lineArgs() As Object = {"@Company", DreamCompany, "@Nominal", dr("NOMINAL"), "@Ledger", dr("LEDGER"), "@Account", dr("ACCOUNT"),
+                                            "@Year", dr("YEARCODE"), "@Period", dr("PERIOD"), "@TranType", dr("TRANTYPE"), "@Value", intSign * CDbl(dr("VALUE"))}
+                For Each blnAccount As Boolean In If(IsDBNull(dr("LEDGER")) OrElse IsDBNull(dr("ACCOUNT")), {False}, {False, True})
+                    Dim strTable As String = If(blnAccount, "SQSDBA.M_APBAL", "SQSDBA.M_NPBAL")
+                    If Run(tr, "UPDATE " & strTable & " SET BALANCE = BALANCE + @Value WHERE COMPANYCODE = @Company AND NOMINAL = @Nominal" _
+                           & If(blnAccount, " AND LEDGER = @Ledger AND ACCOUNT = @Account", "") & " AND YEARCODE = @Year AND PERIOD = @Period AND TRANTYPE = @TranType", lineArgs) = 0 Then
+                        Run(tr, "INSERT INTO " & strTable & " (COMPANYCODE, NOMINAL, " & If(blnAccount, "LEDGER, ACCOUNT, ", "") & "YEARCODE, PERIOD, TRANTYPE, BALANCE)" _
+                            & " VALUES (@Company, @Nominal, " & If(blnAccount, "@Ledger, @Account, ", "") & "@Year, @Period, @TranType, @Value)", lineArgs)
+                    End If
+                Next
+            Next
+        End Sub
+
+        ' The number of rows changed.
+        Private Function Run(tr As SqlTransaction, strSQL As String, ParamArray args() As Object) As Integer
             Dim cmd As SqlCommand = NewCommand(mcn, strSQL, args)
             cmd.Transaction = tr
-            cmd.ExecuteNonQuery()
-        End Sub
+            Return cmd.ExecuteNonQuery()
+        End Function
 
     End Class
 

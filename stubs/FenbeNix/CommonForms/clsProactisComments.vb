@@ -5,8 +5,9 @@ Namespace FenbeNix.Common
     Public Class clsProactisComments
 
         ' A dunning comment on the document (label = first four characters of the number, as the
-        ' print engine reads it back), stamped with date and user.
+        ' print engine reads it back), stamped with date and user; none for a number it can't read.
         Public Shared Sub AddDunningComment(dl As clsDatabaseLogon, strDocumentNo As String, strComment As String)
+            If Not IsNumeric(Mid(strDocumentNo, 5)) Then Exit Sub
             Dim args() As Object = {"@Company", dl.CompanyCode, "@Label", Left(strDocumentNo, 4), "@Number", CInt(Mid(strDocumentNo, 5))}
             Dim intSeq As Integer = GetTable(dl.ConnectString, "SELECT ISNULL(MAX(COMMENT_SEQ), 0) + 1 FROM PCSDBA.D_DOCUMENT_COMMENTS" _
                 & " WHERE COMPANY = @Company AND DOCUMENT_LABEL = @Label AND DOCUMENT_NO = @Number", args).Rows(0)(0)

@@ -1,5 +1,5 @@
 ' Stand-in for the operating-system helpers of the maker's FenbeNix.Net library (not available
-' here): this machine's folders, and files handed to the desktop's opener and to the printer.
+' here): this machine's folders, and files handed to the desktop's opener and to the print folder.
 Imports System.IO
 
 Namespace FenbeNix.Net
@@ -23,20 +23,18 @@ Namespace FenbeNix.Net
             Return If(StartProcess("xdg-open", strFile) Is Nothing, 0, 1)
         End Function
 
-        ' Copies the file into the folder named by FENBENIX_PRINT_FOLDER when that is set, else
-        ' hands it to lp: 1 when done, 0 when not.
+        ' Copies the file into the print folder: FENBENIX_PRINT_FOLDER when that is set, else
+        ' <temp>/FenbeNixPrints as for the Office stand-in. 1 when done, 0 when not.
         Public Function ssShellPrint(strFile As String) As Integer
             Dim strFolder As String = Environment.GetEnvironmentVariable("FENBENIX_PRINT_FOLDER")
-            If Not String.IsNullOrEmpty(strFolder) Then
-                Try
-                    File.Copy(strFile, Path.Combine(strFolder, Path.GetFileName(strFile)), True)
-                    Return 1
-                Catch ex As Exception
-                    Return 0
-                End Try
-            End If
-            Dim p As Diagnostics.Process = StartProcess("lp", strFile)
-            Return If(p IsNot Nothing AndAlso p.WaitForExit(10000) AndAlso p.ExitCode = 0, 1, 0)
+            If String.IsNullOrEmpty(strFolder) Then strFolder = Path.Combine(Path.GetTempPath(), "FenbeNixPrints")
+            Try
+                Directory.CreateDirectory(strFolder)
+                File.Copy(strFile, Path.Combine(strFolder, Path.GetFileName(strFile)), True)
+                Return 1
+            Catch ex As Exception
+                Return 0
+            End Try
         End Function
 
         ' Other programs get the path with this machine's separator.
