@@ -34,12 +34,14 @@ Partial Public Class clsExcelApp
             'there is no drill format line
         End If
 
+        Dim wbFormat As xl.Workbook = Nothing
+
         Try
             With mxl
                 ' Suppresses Excel prompts while sheets change and the format file closes unsaved.
                 .DisplayAlerts = False
 
-                .Workbooks.Open(strFormatFilePath)
+                wbFormat = .Workbooks.Open(strFormatFilePath)
 
                 If blnHasDrill Then
                     .Workbooks(strFormatFileName).Worksheets("FORMAT").Activate()
@@ -181,6 +183,7 @@ Partial Public Class clsExcelApp
 
                 .Workbooks(strFormatFileName).Activate()
                 .ActiveWorkbook.Close(False)
+                wbFormat = Nothing
 
                 .DisplayAlerts = True
             End With
@@ -190,6 +193,14 @@ Partial Public Class clsExcelApp
             If FenbeNix.Net.ssTesting.AllowTestMode Then System.Windows.Forms.MessageBox.Show("Error in ApplyFormatFromFile: " & ex.Message)
             Dim strMsg As String = CStr(Date.Now) & "***Error in ApplyFormatFromFile: " & ex.Message
             FenbeNix.Net.ssLogFiles.AddToFile(strErrorLogFile, strMsg)
+        Finally
+            If wbFormat IsNot Nothing Then
+                Try
+                    wbFormat.Close(False)
+                Catch
+                End Try
+            End If
+            mxl.DisplayAlerts = True
         End Try
 
     End Sub
