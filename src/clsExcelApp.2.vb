@@ -13,7 +13,7 @@ Partial Public Class clsExcelApp
     Public Sub DeleteSheetsExcept(ByVal strLeave As String)
 
         Dim shtNumber As Short
-        Dim Sheet As Microsoft.Office.Interop.Excel.Worksheet
+        Dim Sheet As Object
         Dim shtName As String
 
         With mxl
@@ -36,7 +36,7 @@ Partial Public Class clsExcelApp
     Public Sub DeleteSheetsWithNamesLike(ByVal strDelete As String)
 
         Dim shtNumber As Short
-        Dim Sheet As Microsoft.Office.Interop.Excel.Worksheet
+        Dim Sheet As Object
         Dim shtName As String
 
         With mxl
