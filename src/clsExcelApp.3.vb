@@ -30,7 +30,7 @@ Partial Public Class clsExcelApp
                 ' The last cell of the used range can lie beyond the data, for example where
                 ' content was cleared but formatting remains. If that cell is empty, the row
                 ' and column are found separately by searching backwards for any content.
-                If .Range("A1").SpecialCells(XlCellType.xlCellTypeLastCell).Value = "" Then
+                If Convert.ToString(.Range("A1").SpecialCells(XlCellType.xlCellTypeLastCell).Value) = "" Then
 
                     ' The row and column come from two searches, so the selected cell may
                     ' itself be empty. For example, if the last content is in C12 and in F3,
@@ -85,7 +85,7 @@ Partial Public Class clsExcelApp
 
             lngCol = 0
 
-            If .Range("A1").SpecialCells(XlCellType.xlCellTypeLastCell).Value = "" Then
+            If Convert.ToString(.Range("A1").SpecialCells(XlCellType.xlCellTypeLastCell).Value) = "" Then
 
                 .Cells(.Cells.Find("*", .ActiveCell.SpecialCells(XlCellType.xlCellTypeLastCell), , , XlSearchOrder.xlByRows, XlSearchDirection.xlPrevious).Row, .Cells.Find("*", .ActiveCell.SpecialCells(XlCellType.xlCellTypeLastCell), , , XlSearchOrder.xlByColumns, XlSearchDirection.xlPrevious).Column).Select()
 
