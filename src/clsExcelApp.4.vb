@@ -117,11 +117,11 @@ Partial Public Class clsExcelApp
                 ' on hover.
                 .Range(.Cells(intRow, shtCol), .Cells(intRow, shtCol)).Comment.Text(strComment1 & vbLf & strComment2)
 
-                If blnLocked Then LockWorksheet()
-
             Catch ex As Exception
 
             End Try
+
+            If blnLocked Then LockWorksheet()
 
         End With
 
@@ -252,6 +252,7 @@ Partial Public Class clsExcelApp
                 Next
                 intRow += 1
             Next
+            DumpData = True
 
         End With
 
@@ -314,6 +315,7 @@ Partial Public Class clsExcelApp
 
                 End Select
             End If
+            WriteText = True
 
 
         Catch ex As Exception
@@ -482,7 +484,7 @@ Partial Public Class clsExcelApp
         mxl.Worksheets(strFindOnSheet).Activate()
 
         ' Returns the first matching row number, or 0 when no row up to intLastRow matches.
-        Do Until intRow = intLastRow + 1
+        Do Until intRow > intLastRow
             If GetText(intRow, intColumn) = strFind Then
                 intRet = intRow
                 Exit Do 'found ok now move on 
