@@ -122,9 +122,11 @@ Partial Public Class clsExcelApp
 
         Catch ex As Exception
             'Handle any error
+            mxl.DisplayAlerts = True
+            strLocalFileName = ""
         End Try
 
-        ' Returned even if the save threw, since the exception is swallowed.
+        ' "" when the save threw, as the other SaveReport returns False.
         Return strLocalFileName
 
     End Function
@@ -146,6 +148,7 @@ Partial Public Class clsExcelApp
 
         Catch ex As Exception
             'Handle any error
+            mxl.DisplayAlerts = True
         End Try
 
         ' False only when Save threw. Alerts are suppressed so no prompt can block it.
@@ -198,7 +201,7 @@ Partial Public Class clsExcelApp
                 .Selection.Font.Bold = True
                 For Each objColumn As clsExcelColumn In autosizecolumns
                     If intWidthFromTitlesOnCol > 0 And objColumn.Index = intWidthFromTitlesOnCol Then
-                        .Cells(mshtHeadingRow, 1).Select()
+                        .Cells(mshtHeadingRow, objColumn.Index).Select()
                         ' End(xlDown) stops at the first blank cell, so only the contiguous block
                         ' from the heading row down is measured. Titles above the heading row do
                         ' not widen the column.
