@@ -48,8 +48,8 @@ Partial Public Class clsExcelApp
         Try
 
             With mxl
-                For Each docProp In .ActiveWorkbook.CustomDocumentProperties
-                    docProp.delete()
+                For iProp As Integer = .ActiveWorkbook.CustomDocumentProperties.Count To 1 Step -1
+                    .ActiveWorkbook.CustomDocumentProperties(iProp).delete()
                 Next
                 bSuccess = True
             End With
@@ -70,8 +70,8 @@ Partial Public Class clsExcelApp
             With mxl
                 ' All existing properties are deleted first, so any property missing from dtProps
                 ' is gone afterwards.
-                For Each docProp In .ActiveWorkbook.CustomDocumentProperties
-                    docProp.delete()
+                For iProp As Integer = .ActiveWorkbook.CustomDocumentProperties.Count To 1 Step -1
+                    .ActiveWorkbook.CustomDocumentProperties(iProp).delete()
                 Next
 
                 ' The Int16 counter overflows past 32767 rows, which lands in the Catch and
@@ -84,7 +84,7 @@ Partial Public Class clsExcelApp
                     Else
                         ' A property that cannot be written is skipped silently inside the Add
                         ' subs, so this still returns True.
-                        AddCustomWorkbookStringProperty(CStr(dtProps.Rows(i)(0)), CStr(dtProps.Rows(i)(1)))
+                        AddCustomWorkbookStringProperty(CStr(dtProps.Rows(i)(0)), dtProps.Rows(i)(1).ToString())
                     End If
                 Next
 
@@ -125,7 +125,7 @@ Partial Public Class clsExcelApp
                 .ActiveWorkbook.CustomDocumentProperties(strName).Value = strValue
             Catch ex As Exception 'otherwise create the property
                 Try
-                    .ActiveWorkbook.CustomDocumentProperties.Add(Name:=strName, LinkToContent:=False, Type:=MsoDocProperties.msoPropertyTypeNumber, Value:=strValue)
+                    .ActiveWorkbook.CustomDocumentProperties.Add(Name:=strName, LinkToContent:=False, Type:=If(CDbl(strValue) = Math.Truncate(CDbl(strValue)), MsoDocProperties.msoPropertyTypeNumber, MsoDocProperties.msoPropertyTypeFloat), Value:=strValue)
                 Catch exp As Exception
                 End Try
             End Try

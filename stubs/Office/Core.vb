@@ -5,6 +5,7 @@ Namespace Microsoft.Office.Core
     Public Enum MsoDocProperties
         msoPropertyTypeNumber = 1
         msoPropertyTypeString = 4
+        msoPropertyTypeFloat = 5
     End Enum
 
     Public Class COMAddIn
@@ -20,13 +21,15 @@ Namespace Microsoft.Office.Core
         End Sub
     End Class
 
-    ' Built-in and custom properties of a workbook, found by name; a built-in one is made on first set.
+    ' Built-in and custom properties of a workbook, found by name or by position from 1; a built-in
+    ' one is made on first set.
     Public Class DocumentProperties
         Implements IEnumerable
         Friend List As New List(Of DocumentProperty)
 
         Default Public Property Item(Index As Object) As Object
             Get
+                If TypeOf Index Is Integer Then Return List(CInt(Index) - 1)
                 Dim p = List.FirstOrDefault(Function(x) String.Equals(x.Name, CStr(Index), StringComparison.OrdinalIgnoreCase))
                 If p Is Nothing Then Throw New ArgumentException("Invalid property name: " & CStr(Index))
                 Return p
@@ -43,6 +46,12 @@ Namespace Microsoft.Office.Core
             List.Add(p)
             Return p
         End Function
+
+        Public ReadOnly Property Count As Integer
+            Get
+                Return List.Count
+            End Get
+        End Property
 
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return List.ToList().GetEnumerator()
