@@ -190,8 +190,10 @@ Partial Public Class clsExcelApp
       .StartSession()
       .HostAppAndVersion = mstrHostAppAndVersion
       ' strPath is joined directly to the file names, so it must end with a path separator.
-      .OpenWorkbook(strPath & strFileXLS)
-      .SaveAsCSV(strPath & strFileCSV)
+      If .OpenWorkbook(strPath & strFileXLS) Then
+        .SaveAsCSV(strPath & strFileCSV)
+        blnOK = True
+      End If
     End With
     Return (blnOK)
   End Function
@@ -229,6 +231,9 @@ Partial Public Class clsExcelApp
         blnDone = True
       End With
     Catch e
+      If blnSilent AndAlso mxl IsNot Nothing Then
+        mxl.DisplayAlerts = True
+      End If
     End Try
     Return (blnDone)
   End Function
@@ -369,6 +374,9 @@ Partial Public Class clsExcelApp
         End If
       End With    ' Application
     Catch e
+      If mxl IsNot Nothing Then
+        mxl.DisplayAlerts = True
+      End If
       Dim strError As String
       strError = "Error Code: " & e.Message
       MessageBox.Show("An Error occurred adding a worksheet:" & vbCrLf & strError, dl.AppAndVersion(2), MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -452,9 +460,10 @@ Partial Public Class clsExcelApp
       For ii = 1 To .Worksheets.Count
         If Microsoft.VisualBasic.Left(.Worksheets(ii).Name, Len(strSht)) = strSht Then
           ' A matching name whose remainder is not an integer, including a name equal to strSht,
-          ' makes Convert.ToInt32 throw, and nothing here catches it.
-          intThis = Convert.ToInt32(Microsoft.VisualBasic.Right(.Worksheets(ii).Name, Len(.Worksheets(ii).Name) - Len(strSht)))
-          If intThis > intCur Then intCur = intThis
+          ' adds no suffix value and only counts as a match.
+          If Integer.TryParse(Microsoft.VisualBasic.Right(.Worksheets(ii).Name, Len(.Worksheets(ii).Name) - Len(strSht)), intThis) Then
+            If intThis > intCur Then intCur = intThis
+          End If
         End If
       Next ii
     End With    'app
