@@ -40,10 +40,10 @@ Public Class clsGridToExcel
 
 		'use existing workbook but new worksheet
 
-		If mstrSheetName.Length > 32 Then
+		If Len(mstrSheetName) > 31 Then
 			' This check runs before any Excel session starts, so nothing needs closing on this
 			' return.
-			MessageBox.Show("Cannot use a sheet name of more than 32 characters!", mstrAppAndVersion, MessageBoxButtons.OK, MessageBoxIcon.Error)
+			MessageBox.Show("Cannot use a sheet name of more than 31 characters!", mstrAppAndVersion, MessageBoxButtons.OK, MessageBoxIcon.Error)
 			Return blnReturn
 		End If
 
@@ -223,7 +223,7 @@ Public Class clsGridToExcel
 					Else
 						intValues.Add("No")
 					End If
-				Else
+				ElseIf TypeOf grdGrid.Columns(shtCol) Is DataGridViewTextBoxColumn OrElse TypeOf grdGrid.Columns(shtCol) Is DataGridViewComboBoxColumn Then
 					'04/08/09 following replaces as occured with Bills that NUMBER GROUPCODE rceord is empty
 					intValues.Add(grdGrid.Rows(shtRow).Cells(shtCol).Value)
 				End If
@@ -274,6 +274,9 @@ Public Class clsGridToExcel
 
 				For shtCol = 0 To grdGrid.ColumnCount - 1
 					If grdGrid.Columns(shtCol).Visible = False Then
+						Continue For
+					End If
+					If Not (TypeOf grdGrid.Columns(shtCol) Is DataGridViewCheckBoxColumn OrElse TypeOf grdGrid.Columns(shtCol) Is DataGridViewTextBoxColumn OrElse TypeOf grdGrid.Columns(shtCol) Is DataGridViewComboBoxColumn) Then
 						Continue For
 					End If
 
@@ -527,7 +530,7 @@ Public Class clsGridToExcel
 						' A data column named Emphasised, in any case, holding "True" colours its
 						' whole row yellow. The column itself is hidden further down.
 						If UCase(mdsGridData.Tables(0).Columns(shtCounter - 1).ColumnName) = "EMPHASISED" Then
-							If drCurrRow(shtCounter - 1) = "True" Then
+							If drCurrRow(shtCounter - 1).ToString = "True" Then
 								.SetRangeColour(intCurrExcelRow, intCurrExcelRow, 1, .AddedColumnCount, False, clsExcelColours.xlColourYellow)
 							End If
 						End If
@@ -547,7 +550,7 @@ Public Class clsGridToExcel
 						'move to the next excel row
 						intCurrExcelRow += 1
 						'go through dataset col1 and apply formatting to row
-						Dim strFmtStr As String = FenbeNix.Net.ssStrings.ssLeftOfChar(drCurrRow(0), "|")
+						Dim strFmtStr As String = FenbeNix.Net.ssStrings.ssLeftOfChar(drCurrRow(0), "|") & FenbeNix.Net.ssStrings.ssLeftOfChar(drCurrRow(drCurrRow.Table.Columns.Count - 1), "|")
 						If strFmtStr.Contains("B") Then .SetRowBold(intCurrExcelRow)
 
 						For shtCounter = 1 To .AddedColumnCount
@@ -659,8 +662,8 @@ Public Class clsGridToExcel
 				Next
 
 				If blnPDF Then
-					' The PDF name is the saved file name with ".xlsx" swapped for ".pdf".
-					Dim strPDF As String = strFileToSaveAs.Replace(".xlsx", ".pdf")
+					' The PDF name is the saved file name with its extension swapped for ".pdf".
+					Dim strPDF As String = System.IO.Path.ChangeExtension(strFileToSaveAs, ".pdf")
 					' An existing PDF is deleted first. If it cannot be deleted, a free suffixed
 					' name is used instead, and the export goes to that name.
 					If FenbeNix.Net.ssFileServices.ssFileExists(strPDF) Then
