@@ -142,9 +142,9 @@ Partial Public Class clsNewUDO
 
         Catch ex As Exception
 
+        Finally
+            sqlConn.Close()
         End Try
-
-        sqlConn.Close()
 
     End Function
 
@@ -166,7 +166,7 @@ Partial Public Class clsNewUDO
             strNewFile = VB.Space(260)
             lngRet = GetTempFileNameA(strTempPath, "dsd", 0, strNewFile)
             If lngRet > 0 Then
-                GetTempFileName = strNewFile
+                GetTempFileName = strNewFile.Split(ChrW(0))(0).TrimEnd()
             Else
                 GetTempFileName = ""
             End If
