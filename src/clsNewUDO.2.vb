@@ -99,16 +99,16 @@ Partial Public Class clsNewUDO
         'replace the dataset into the excel sheet
         Dim blnReturn As Boolean
 
-        ' ReplaceAddress returns False for requirements and price lists, so for those
-        ' documents this chain stops here and the header and footer are not replaced either.
+        ' The address steps return False for requirements and price lists, so for those
+        ' documents their result is not checked and the header and footer are still replaced.
         blnReturn = ReplaceAddress()
-        If blnReturn = False Then Exit Function
+        If blnReturn = False AndAlso Not (mblnIsRequirement OrElse mblnIsPriceList) Then Exit Function
         blnReturn = ReplaceDeliveryAddress()
-        If blnReturn = False Then Exit Function
+        If blnReturn = False AndAlso Not (mblnIsRequirement OrElse mblnIsPriceList) Then Exit Function
         ' Any step returning False ends the function with its default False. ReplaceFooter's
         ' result is not checked, so only the first four steps can fail the whole replacement.
         blnReturn = ReplaceInvoiceAddress()
-        If blnReturn = False Then Exit Function
+        If blnReturn = False AndAlso Not (mblnIsRequirement OrElse mblnIsPriceList) Then Exit Function
         blnReturn = ReplaceHeader()
         If blnReturn = False Then Exit Function
         ReplaceFooter()
