@@ -307,13 +307,21 @@ Partial Public Class clsNewUDO
                 If Not drRow.IsNull("packed_with_doc") Then strPackedWithDoc = drRow("packed_with_doc")
             End If
             'replace tags with variables
-            mstrData = Replace(mstrData, strTagPrefix & "PackedWithDoc" & strTagSuffix, cFormat.ReplaceControls(strPackedWithDoc))
+            If mblnUseExcel Then
+                mxl.Cells.Replace(strTagPrefix & "PackedWithDoc" & strTagSuffix, cFormat.ReplaceControls(strPackedWithDoc), Missing.Value, Missing.Value, True, Missing.Value, False, False)
+            Else
+                mstrData = Replace(mstrData, strTagPrefix & "PackedWithDoc" & strTagSuffix, cFormat.ReplaceControls(strPackedWithDoc))
+            End If
 
             'load Transaction Type
             strTransactionType = ""
             If Not drRow.IsNull("transaction_type") Then strTransactionType = drRow("transaction_type")
             'replace tags with variables
-            mstrData = Replace(mstrData, strTagPrefix & "TransactionType" & strTagSuffix, cFormat.ReplaceControls(strTransactionType))
+            If mblnUseExcel Then
+                mxl.Cells.Replace(strTagPrefix & "TransactionType" & strTagSuffix, cFormat.ReplaceControls(strTransactionType), Missing.Value, Missing.Value, True, Missing.Value, False, False)
+            Else
+                mstrData = Replace(mstrData, strTagPrefix & "TransactionType" & strTagSuffix, cFormat.ReplaceControls(strTransactionType))
+            End If
 
             'load CountryOfOrigin
             strCountryOfOrigin = ""
@@ -331,13 +339,21 @@ Partial Public Class clsNewUDO
                 Next
             End If
             'replace tags with variables
-            mstrData = Replace(mstrData, strTagPrefix & "CountryOfOrigin" & strTagSuffix, cFormat.ReplaceControls(strCountryOfOrigin))
+            If mblnUseExcel Then
+                mxl.Cells.Replace(strTagPrefix & "CountryOfOrigin" & strTagSuffix, cFormat.ReplaceControls(strCountryOfOrigin), Missing.Value, Missing.Value, True, Missing.Value, False, False)
+            Else
+                mstrData = Replace(mstrData, strTagPrefix & "CountryOfOrigin" & strTagSuffix, cFormat.ReplaceControls(strCountryOfOrigin))
+            End If
 
             'load CountryOfOriginName
             strCountryOfOriginName = ""
             If Not drRow.IsNull("country_of_origin_name") Then strCountryOfOriginName = drRow("country_of_origin_name")
             'replace tags with variables
-            mstrData = Replace(mstrData, strTagPrefix & "CountryOfOriginName" & strTagSuffix, cFormat.ReplaceControls(strCountryOfOriginName))
+            If mblnUseExcel Then
+                mxl.Cells.Replace(strTagPrefix & "CountryOfOriginName" & strTagSuffix, cFormat.ReplaceControls(strCountryOfOriginName), Missing.Value, Missing.Value, True, Missing.Value, False, False)
+            Else
+                mstrData = Replace(mstrData, strTagPrefix & "CountryOfOriginName" & strTagSuffix, cFormat.ReplaceControls(strCountryOfOriginName))
+            End If
 
             'load EUCountry
             strEUCountry = ""
@@ -352,13 +368,21 @@ Partial Public Class clsNewUDO
                 Next
             End If
             'replace tags with variables
-            mstrData = Replace(mstrData, strTagPrefix & "EUCountry" & strTagSuffix, cFormat.ReplaceControls(strEUCountry))
+            If mblnUseExcel Then
+                mxl.Cells.Replace(strTagPrefix & "EUCountry" & strTagSuffix, cFormat.ReplaceControls(strEUCountry), Missing.Value, Missing.Value, True, Missing.Value, False, False)
+            Else
+                mstrData = Replace(mstrData, strTagPrefix & "EUCountry" & strTagSuffix, cFormat.ReplaceControls(strEUCountry))
+            End If
 
             'load EUCountryName
             strEUCountryName = ""
             If Not drRow.IsNull("eu_country_name") Then strEUCountryName = drRow("eu_country_name")
             'replace tags with variables
-            mstrData = Replace(mstrData, strTagPrefix & "EUCountryName" & strTagSuffix, cFormat.ReplaceControls(strEUCountryName))
+            If mblnUseExcel Then
+                mxl.Cells.Replace(strTagPrefix & "EUCountryName" & strTagSuffix, cFormat.ReplaceControls(strEUCountryName), Missing.Value, Missing.Value, True, Missing.Value, False, False)
+            Else
+                mstrData = Replace(mstrData, strTagPrefix & "EUCountryName" & strTagSuffix, cFormat.ReplaceControls(strEUCountryName))
+            End If
 
             'get quoting parameters from setup
             If mstrUseQuoting = "Y" Then
