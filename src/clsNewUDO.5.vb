@@ -10,7 +10,7 @@ Partial Public Class clsNewUDO
         ' Returns True when there is nothing to fill, or when the text template has been rebuilt.
         ' The Excel branch never sets the value, so that path returns False.
         Dim blnReturnValue As Boolean = False
-        If mdsDocument.Tables(0).Rows.Count = 0 Then Return blnReturnValue
+        If mdsDocument.Tables(0).Rows.Count = 0 Then Return True
 
         ' Declare its variables.
         Dim dsBatches As DataSet
