@@ -40,6 +40,7 @@ Partial Public Class clsNewUDO
 
         cn.ConnectionString = mdl.ConnectString
         cn.Open()
+        Try
         Dim cmdSurcharges As New SqlCommand(strSQL, cn)
         ' The full document number, label included, feeds the two subqueries.
         cmdSurcharges.Parameters.AddWithValue("@DOCUMENT_NO", If(mstrDocumentNo, ""))
@@ -80,6 +81,7 @@ Partial Public Class clsNewUDO
                         ' the earlier surcharges.
                         If rsUDOs("PRINT_SEQ") >= mintPretaxB4Seq And intCount1 <= intCount - 1 Then
                             If blnBalanceDue = False Then
+                                intEventualCreditorRow = intLoopStart + intCount1 * intDivide
                                 .Rows(intEventualCreditorRow + 1).Select()
                                 .Selection.Insert(Shift:=Excel.XlDirection.xlDown)
                                 .Rows(intEventualCreditorRow + 2).copy()
@@ -149,8 +151,6 @@ Partial Public Class clsNewUDO
                             dblTotalBalance = dblTotalBalance - rsUDOs("SURCHARGE_VALUE")
                         End If
                         ReplaceUDOtag(strDescription, "SurchargeDetails", rsUDOs, "SURCHARGE_DETAIL", "", False, False, "", False, "", strSign, "")
-                        ' Anchor row for the balance-due insert on a later iteration.
-                        intEventualCreditorRow = ((intLoopStart + (intCount1 * intDivide)) + 1)
                     Next
                 End If
                 ' Deletes the template rows plus the end-marker row, intDivide + 1 rows in all.
@@ -196,7 +196,6 @@ Partial Public Class clsNewUDO
                         rng.Activate()
                         intEventualCreditorRow = rng.Row
                         .Rows(intEventualCreditorRow).delete
-                    End If
                     .Cells(intEventualCreditorRow - 1, 2).select
                     ' Extends the selection from column B to the last contiguous non-blank cell on
                     ' the right.
@@ -221,12 +220,15 @@ Partial Public Class clsNewUDO
                         .Weight = Excel.XlBorderWeight.xlMedium
                         .ColorIndex = Excel.Constants.xlAutomatic
                     End With
+                    End If
                 End If
             End If
         End With
         adpReportTotals.Dispose()
         ds.Dispose()
+        Finally
         cn.Close()
+        End Try
         ' Always returns 1.
         Return 1
     End Function
