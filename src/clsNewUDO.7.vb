@@ -125,6 +125,7 @@ Partial Public Class clsNewUDO
 
         sqlConn.ConnectionString = mdl.ConnectString
         sqlConn.Open()
+        Try
 
         If mblnIsRequirement = True Then
             strSQL = "SELECT COMMENTS" & vbCrLf
@@ -187,8 +188,11 @@ Partial Public Class clsNewUDO
 
         sqlDA = Nothing
         dsComments = Nothing
+        blnSuccess = True
 
+        Finally
         sqlConn.Close()
+        End Try
         Return blnSuccess
     End Function
 
