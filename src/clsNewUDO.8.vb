@@ -107,11 +107,11 @@ Partial Public Class clsNewUDO
         ' rate totals 20, null and 5 gives VAT 25 and gross 125, while a null net gives a null
         ' gross.
         strQuery &= " D.HOME_NET_VALUE + ISNULL(D.VAT_TOTAL_RATE1,0) + ISNULL(D.VAT_TOTAL_RATE2,0) + ISNULL(D.VAT_TOTAL_RATE3,0) AS HOME_GROSS_VALUE," & vbNewLine
-        ' These three totals filter on QUOTATION_NO only, not REVISION_NO, so they add up lines
-        ' from every revision of the quotation.
-        strQuery &= " (SELECT SUM(ISNULL(ORIGINAL_NET_PRICE,0)) FROM PCSDBA.D_QUOTATION_ITEMS WHERE QUOTATION_NO = D.QUOTATION_NO) AS ORIGINAL_TOTAL_NET_VALUE," & vbNewLine
-        strQuery &= " (SELECT SUM((ISNULL(PRICE,0)*ISNULL(QUANTITY,0))) FROM PCSDBA.D_QUOTATION_ITEMS WHERE QUOTATION_NO = D.QUOTATION_NO) AS CALC_HOME_NET_VALUE," & vbNewLine
-        strQuery &= " (SELECT SUM(ISNULL(MASS,0)) FROM PCSDBA.D_QUOTATION_ITEMS WHERE QUOTATION_NO = D.QUOTATION_NO) AS TOTAL_MASS," & vbNewLine
+        ' These three totals filter on QUOTATION_NO and REVISION_NO, so they add up lines
+        ' from the printed revision of the quotation only.
+        strQuery &= " (SELECT SUM(ISNULL(ORIGINAL_NET_PRICE,0)) FROM PCSDBA.D_QUOTATION_ITEMS WHERE QUOTATION_NO = D.QUOTATION_NO AND REVISION_NO = D.REVISION_NO) AS ORIGINAL_TOTAL_NET_VALUE," & vbNewLine
+        strQuery &= " (SELECT SUM((ISNULL(PRICE,0)*ISNULL(QUANTITY,0))) FROM PCSDBA.D_QUOTATION_ITEMS WHERE QUOTATION_NO = D.QUOTATION_NO AND REVISION_NO = D.REVISION_NO) AS CALC_HOME_NET_VALUE," & vbNewLine
+        strQuery &= " (SELECT SUM(ISNULL(MASS,0)) FROM PCSDBA.D_QUOTATION_ITEMS WHERE QUOTATION_NO = D.QUOTATION_NO AND REVISION_NO = D.REVISION_NO) AS TOTAL_MASS," & vbNewLine
         strQuery &= " D.DOCUMENT_NET_VALUE," & vbNewLine
         strQuery &= " D.DOCUMENT_CURRENCY," & vbNewLine
         strQuery &= " D.DOCUMENT_VAT_TOTAL_RATE1," & vbNewLine
@@ -192,9 +192,9 @@ Partial Public Class clsNewUDO
         strQuery &= " DI.PRICE AS ITEM_PRICE," & vbNewLine
         strQuery &= " DI.ORIGINAL_NET_PRICE AS ORIGINAL_ITEM_PRICE," & vbNewLine
         ' This undoes the line discount. For example, a document price of 90 with a trade discount
-        ' of 10 gives 90/90*100 = 100. A discount of exactly 100 makes the divisor zero, and SQL
-        ' Server then fails the whole query.
-        strQuery &= " DI.DOCUMENT_PRICE/(100-ISNULL(DI.TRADE_DISCOUNT,0))*100 AS ORIGINAL_GROSS_PRICE," & vbNewLine
+        ' of 10 gives 90/90*100 = 100. A discount of exactly 100 makes the divisor zero, and the
+        ' column is then null.
+        strQuery &= " DI.DOCUMENT_PRICE/NULLIF(100-ISNULL(DI.TRADE_DISCOUNT,0),0)*100 AS ORIGINAL_GROSS_PRICE," & vbNewLine
         strQuery &= " ISNULL(DI.TRADE_DISCOUNT,0) AS TRADE_DISCOUNT," & vbNewLine
         ' This is the percentage left after discount; a discount of 10 gives 90.
         strQuery &= " (100 - ISNULL(DI.TRADE_DISCOUNT,0)) AS TRADE_COMMISSION," & vbNewLine
@@ -320,8 +320,8 @@ Partial Public Class clsNewUDO
             Dim odaMain As New SqlDataAdapter
             Dim odsMain As New DataSet
             odaMain.SelectCommand = cmdData
-            ' Any error from the command or the fill is caught, and the method then returns
-            ' Nothing. A failed Open above is outside the Try and reaches the caller.
+            ' Any error from the command or the fill is passed on to the caller once the
+            ' connection is closed. A failed Open above is outside the Try and reaches the caller.
             odaMain.Fill(odsMain, "Print")
 
             If Not odsMain Is Nothing Then
@@ -330,9 +330,9 @@ Partial Public Class clsNewUDO
             odaMain = Nothing
             odsMain = Nothing
 
-        Catch ex As Exception
+        Finally
+            cnData.Close()
         End Try
-        cnData.Close()
 
         Return dt
 
@@ -453,10 +453,10 @@ Partial Public Class clsNewUDO
         strQuery &= " WHERE AI.COMPANY = '" & Replace(mdl.CompanyCode, "'", "''") & "'" & vbNewLine
         strQuery &= " AND AI.LEDGER = '" & Replace(mstrLedger, "'", "''") & "'" & vbNewLine
         strQuery &= " AND AI.ACCOUNT = '" & Replace(mstrAccount, "'", "''") & "'" & vbNewLine
-        ' The date is written as day, full month name and year using the current culture's month
-        ' names. SQL Server must read it in its own language, and it only matches rows whose
+        ' The date is written as yyyyMMdd, which SQL Server reads the same in any language,
+        ' and it only matches rows whose
         ' EFFECTIVE_FROM equals that day exactly.
-        strQuery &= " AND AI.EFFECTIVE_FROM = '" & Format(mdtEffectiveFrom, "dd MMMM yyyy") & "'" & vbNewLine
+        strQuery &= " AND AI.EFFECTIVE_FROM = '" & mdtEffectiveFrom.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'" & vbNewLine
         ' Items with no module row are kept along with sales module items.
         strQuery &= " AND ISNULL(MI.MODULE,'SA') = 'SA'"
 
