@@ -139,8 +139,8 @@ Partial Public Class clsNewUDO
             full = full + " FROM DSDBA.DOCUMENT_ITEMS SDI INNER JOIN DSDBA.ITEMS SI" + vbCrLf
             full = full + " ON SDI.COMPANY = SI.COMPANY AND SDI.ITEM_ID = SI.ITEM_ID" + vbCrLf
             ' Under SQL rules, NOT IN matches nothing if the subquery returns a NULL
-            ' INTRASTAT_CODE. Any such NULL makes the ex-carriage totals 0.
-            full = full + " AND (ISNULL(SI.CARRIAGE_ITEM,'N') = 'N' AND SI.ITEM_ID NOT IN (SELECT INTRASTAT_CODE FROM DSDBA.DELIVERY_MSGS))" + vbCrLf
+            ' INTRASTAT_CODE, so NULL codes are left out of the subquery.
+            full = full + " AND (ISNULL(SI.CARRIAGE_ITEM,'N') = 'N' AND SI.ITEM_ID NOT IN (SELECT INTRASTAT_CODE FROM DSDBA.DELIVERY_MSGS WHERE INTRASTAT_CODE IS NOT NULL))" + vbCrLf
             full = full + " WHERE SDI.DOCUMENT_NO = D.DOCUMENT_NO)" + vbCrLf
             full = full + " AS TOTAL_NET_VALUE_EX_CARR," + vbCrLf
             full = full + " (SELECT ISNULL(SUM(ISNULL(SDI.PRICE,0) * ISNULL(SDI.QUANTITY,0)),0)" + vbCrLf
@@ -154,7 +154,7 @@ Partial Public Class clsNewUDO
             full = full + " (SELECT ISNULL(SUM(ISNULL(SDI.DOCUMENT_PRICE,0) * ISNULL(SDI.QUANTITY,0)),0)" + vbCrLf
             full = full + " FROM DSDBA.DOCUMENT_ITEMS SDI INNER JOIN DSDBA.ITEMS SI" + vbCrLf
             full = full + " ON SDI.COMPANY = SI.COMPANY AND SDI.ITEM_ID = SI.ITEM_ID" + vbCrLf
-            full = full + " AND (ISNULL(SI.CARRIAGE_ITEM,'N') = 'N' AND SI.ITEM_ID NOT IN (SELECT INTRASTAT_CODE FROM DSDBA.DELIVERY_MSGS))" + vbCrLf
+            full = full + " AND (ISNULL(SI.CARRIAGE_ITEM,'N') = 'N' AND SI.ITEM_ID NOT IN (SELECT INTRASTAT_CODE FROM DSDBA.DELIVERY_MSGS WHERE INTRASTAT_CODE IS NOT NULL))" + vbCrLf
             full = full + " WHERE SDI.DOCUMENT_NO = D.DOCUMENT_NO)" + vbCrLf
             full = full + " AS DOCUMENT_NET_VALUE_EX_CARR," + vbCrLf
             full = full + " (SELECT ISNULL(SUM(ISNULL(SDI.DOCUMENT_PRICE,0) * ISNULL(SDI.QUANTITY,0)),0)" + vbCrLf
@@ -245,6 +245,7 @@ Partial Public Class clsNewUDO
                 full = full + " LEFT(DI.DESCRIPTION,40) AS SHORT_DESCRIPTION," + vbCrLf
                 full = full + " ISNULL(DI.PRINT_DESCRIPTION, DI.DESCRIPTION) AS PRINT_DESCRIPTION," + vbCrLf
                 full = full + " 0 AS ITEM_DELIVERY_DATE," + vbCrLf
+                full = full + " 0 AS COMBINED_DELIVERY_DATE," + vbCrLf
                 full = full + " '' AS ITEM_COMMENTS," + vbCrLf
                 full = full + " '' AS ITEM_INTERNAL_COMMENTS," + vbCrLf
                 full = full + " '' AS ITEM_REFERENCE," + vbCrLf
@@ -361,7 +362,7 @@ Partial Public Class clsNewUDO
                 full = full + " DI.ORIGINAL_NET_PRICE AS ORIGINAL_ITEM_PRICE," + vbCrLf
                 ' Grosses the document price back up before the trade discount: price 90 with a 10
                 ' percent discount gives 90 / 90 * 100 = 100. A NULL discount counts as 0.
-                full = full + " DI.DOCUMENT_PRICE/(100-ISNULL(DI.TRADE_DISCOUNT,0))*100," + vbCrLf
+                full = full + " DI.DOCUMENT_PRICE/NULLIF(100-ISNULL(DI.TRADE_DISCOUNT,0),0)*100," + vbCrLf
                 full = full + " ISNULL(DI.TRADE_DISCOUNT,0) AS TRADE_DISCOUNT," + vbCrLf
                 ' This is the percent of the price that is kept: a 10 percent discount gives 90.
                 full = full + " (100 - ISNULL(DI.TRADE_DISCOUNT,0)) AS TRADE_COMMISSION," + vbCrLf
@@ -480,12 +481,12 @@ Partial Public Class clsNewUDO
             full = full + " (SELECT LEDGER FROM DSDBA.DOCUMENTS WHERE DOCUMENT_NO = DII.TARGET_ITEM_PURCH_DOC_NO) AS SUPPLYING_LEDGER," + vbCrLf
             full = full + " (SELECT ACCOUNT FROM DSDBA.DOCUMENTS WHERE DOCUMENT_NO = DII.TARGET_ITEM_PURCH_DOC_NO) AS SUPPLYING_ACCOUNT," + vbCrLf
             full = full + " (SELECT ACCOUNT_TITLE FROM DSDBA.DOCUMENTS WHERE DOCUMENT_NO = DII.TARGET_ITEM_PURCH_DOC_NO) AS SUPPLYING_ACC_TITLE," + vbCrLf
-            full = full + " (SELECT TEXT_FIELD_1 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID) AS DELY_ITEM_TF1," + vbCrLf
-            full = full + " (SELECT TEXT_FIELD_2 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID) AS DELY_ITEM_TF2," + vbCrLf
-            full = full + " (SELECT TEXT_FIELD_3 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID) AS DELY_ITEM_TF3," + vbCrLf
-            full = full + " (SELECT TEXT_FIELD_4 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID) AS DELY_ITEM_TF4," + vbCrLf
-            full = full + " (SELECT TEXT_FIELD_5 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID) AS DELY_ITEM_TF5," + vbCrLf
-            full = full + " (SELECT TEXT_FIELD_6 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID) AS DELY_ITEM_TF6," + vbCrLf
+            full = full + " (SELECT TEXT_FIELD_1 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF1," + vbCrLf
+            full = full + " (SELECT TEXT_FIELD_2 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF2," + vbCrLf
+            full = full + " (SELECT TEXT_FIELD_3 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF3," + vbCrLf
+            full = full + " (SELECT TEXT_FIELD_4 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF4," + vbCrLf
+            full = full + " (SELECT TEXT_FIELD_5 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF5," + vbCrLf
+            full = full + " (SELECT TEXT_FIELD_6 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF6," + vbCrLf
             full = full + " DCD.CONFIRMATION_DATE," + vbCrLf
             ' When mstrSeafoodCurrency is set, the name-account table with that suffix is read.
             ' The FROM clause below makes the same choice, so the consignor name and account
@@ -600,12 +601,14 @@ Partial Public Class clsNewUDO
             End If
             ' Without finishing orders the column is still present, as '', so reports that read
             ' ISSUE_ITEM_QTY keep working.
-            If mstrUseFinishingOrders = "Y" Then
+            If mstrUseFinishingOrders = "Y" AndAlso blnUseReplica = False Then
                 full = full + " (SELECT ISSUE_QUANTITY" + vbCrLf
                 full = full + " FROM PCSDBA.D_DOCUMENT_ITEM_FINISHING" + vbCrLf
                 full = full + " WHERE DOCUMENT_NO = DI.DOCUMENT_NO" + vbCrLf
                 full = full + " AND ITEM_ID = DI.ITEM_ID" + vbCrLf
                 full = full + " AND REPLICA_ITEM_SEQ = DI.REPLICA_ITEM_SEQ) AS ISSUE_ITEM_QTY," + vbCrLf
+            ElseIf mstrUseFinishingOrders = "Y" Then
+                full = full + " NULL AS ISSUE_ITEM_QTY," + vbCrLf
             Else
                 full = full + " '' AS ISSUE_ITEM_QTY," + vbCrLf
             End If
@@ -753,6 +756,12 @@ Partial Public Class clsNewUDO
                                 ' Any non-aggregated column added to the summary pass must be
                                 ' added here as well, or SQL Server rejects the query.
                                 full = full + " GROUP BY D.COMPANY," + vbCrLf
+                                full = full + " DI.COMPANY," + vbCrLf
+                                full = full + " D.CONTACT_ID," + vbCrLf
+                                If mblnWithTerms = True Then full = full + " D.PAYMENT_TERM_CODE," + vbCrLf
+                                full = full + " CTRYO.COUNTRY," + vbCrLf
+                                full = full + " CTRYD.COUNTRY," + vbCrLf
+                                full = full + " I.BARCODE," + vbCrLf
                                 full = full + " D.DOCUMENT_NO," + vbCrLf
                                 full = full + " D.DOCUMENT_TYPE," + vbCrLf
                                 full = full + " D.DOCUMENT_TITLE," + vbCrLf

@@ -159,7 +159,7 @@ Partial Public Class clsUDO
             strSummaryStart += " (SELECT ISNULL(SUM(ISNULL(SDI.PRICE,0) * ISNULL(SDI.QUANTITY,0)),0)" & vbCrLf
             strSummaryStart += " FROM DSDBA.DOCUMENT_ITEMS SDI INNER JOIN DSDBA.ITEMS SI" & vbCrLf
             strSummaryStart += " ON SDI.COMPANY = SI.COMPANY AND SDI.ITEM_ID = SI.ITEM_ID" & vbCrLf
-            strSummaryStart += " AND (ISNULL(SI.CARRIAGE_ITEM,'N') = 'N' AND SI.ITEM_ID NOT IN (SELECT INTRASTAT_CODE FROM DSDBA.DELIVERY_MSGS))" & vbCrLf
+            strSummaryStart += " AND (ISNULL(SI.CARRIAGE_ITEM,'N') = 'N' AND SI.ITEM_ID NOT IN (SELECT INTRASTAT_CODE FROM DSDBA.DELIVERY_MSGS WHERE INTRASTAT_CODE IS NOT NULL))" & vbCrLf
             strSummaryStart += " WHERE SDI.DOCUMENT_NO = D.DOCUMENT_NO)" & vbCrLf
             strSummaryStart += " AS TOTAL_NET_VALUE_EX_CARR," & vbCrLf
             ' The carriage condition is written as the opposite of the ex-carriage one, so the
@@ -174,7 +174,7 @@ Partial Public Class clsUDO
             strSummaryStart += " (SELECT ISNULL(SUM(ISNULL(SDI.DOCUMENT_PRICE,0) * ISNULL(SDI.QUANTITY,0)),0)" & vbCrLf
             strSummaryStart += " FROM DSDBA.DOCUMENT_ITEMS SDI INNER JOIN DSDBA.ITEMS SI" & vbCrLf
             strSummaryStart += " ON SDI.COMPANY = SI.COMPANY AND SDI.ITEM_ID = SI.ITEM_ID" & vbCrLf
-            strSummaryStart += " AND (ISNULL(SI.CARRIAGE_ITEM,'N') = 'N' AND SI.ITEM_ID NOT IN (SELECT INTRASTAT_CODE FROM DSDBA.DELIVERY_MSGS))" & vbCrLf
+            strSummaryStart += " AND (ISNULL(SI.CARRIAGE_ITEM,'N') = 'N' AND SI.ITEM_ID NOT IN (SELECT INTRASTAT_CODE FROM DSDBA.DELIVERY_MSGS WHERE INTRASTAT_CODE IS NOT NULL))" & vbCrLf
             strSummaryStart += " WHERE SDI.DOCUMENT_NO = D.DOCUMENT_NO)" & vbCrLf
             strSummaryStart += " AS DOCUMENT_NET_VALUE_EX_CARR," & vbCrLf
             strSummaryStart += " (SELECT ISNULL(SUM(ISNULL(SDI.DOCUMENT_PRICE,0) * ISNULL(SDI.QUANTITY,0)),0)" & vbCrLf
@@ -274,6 +274,7 @@ Partial Public Class clsUDO
                 ' PRINT_DESCRIPTION falls back to DESCRIPTION when it is null.
                 strSummaryStart += " ISNULL(DI.PRINT_DESCRIPTION, DI.DESCRIPTION) as PRINT_DESCRIPTION," & vbCrLf 'P-11499
                 strSummaryStart += " 0 AS ITEM_DELIVERY_DATE," & vbCrLf
+                strSummaryStart += " 0 AS COMBINED_DELIVERY_DATE," & vbCrLf
                 strSummaryStart += " '' AS ITEM_COMMENTS," & vbCrLf
                 strSummaryStart += " '' AS ITEM_INTERNAL_COMMENTS," & vbCrLf
                 strSummaryStart += " '' AS ITEM_REFERENCE," & vbCrLf
@@ -412,9 +413,8 @@ Partial Public Class clsUDO
                 strSummaryStart += " DI.PRICE AS ITEM_PRICE," & vbCrLf '1.6.4
                 strSummaryStart += " DI.ORIGINAL_NET_PRICE AS ORIGINAL_ITEM_PRICE," & vbCrLf 'P-4871
                 ' Works the discount back out of the net price. For example, a price of 90 at
-                ' 10% discount gives 90 / 90 * 100 = 100. A discount of exactly 100 makes the
-                ' divisor 0 and the statement fails.
-                strSummaryStart += " DI.DOCUMENT_PRICE/(100-ISNULL(DI.TRADE_DISCOUNT,0))*100 AS PRICE_BEFORE_DISCOUNT," & vbCrLf
+                ' 10% discount gives 90 / 90 * 100 = 100. A discount of exactly 100 gives NULL.
+                strSummaryStart += " DI.DOCUMENT_PRICE/NULLIF(100-ISNULL(DI.TRADE_DISCOUNT,0),0)*100 AS PRICE_BEFORE_DISCOUNT," & vbCrLf
                 strSummaryStart += " ISNULL(DI.TRADE_DISCOUNT,0) AS TRADE_DISCOUNT," & vbCrLf
                 ' The share of the price kept after discount. For example, a 10% discount
                 ' gives 90.
@@ -560,12 +560,12 @@ Partial Public Class clsUDO
             strSummaryStart += " (SELECT LEDGER FROM DSDBA.DOCUMENTS WHERE DOCUMENT_NO = DII.TARGET_ITEM_PURCH_DOC_NO) AS SUPPLYING_LEDGER," & vbCrLf 'P-1070
             strSummaryStart += " (SELECT ACCOUNT FROM DSDBA.DOCUMENTS WHERE DOCUMENT_NO = DII.TARGET_ITEM_PURCH_DOC_NO) AS SUPPLYING_ACCOUNT," & vbCrLf 'P-1070
             strSummaryStart += " (SELECT ACCOUNT_TITLE FROM DSDBA.DOCUMENTS WHERE DOCUMENT_NO = DII.TARGET_ITEM_PURCH_DOC_NO) AS SUPPLYING_ACC_TITLE," & vbCrLf 'P-1070
-            strSummaryStart += " (SELECT TEXT_FIELD_1 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID) AS DELY_ITEM_TF1," & vbCrLf 'P-173 Delivery Item Text Fields
-            strSummaryStart += " (SELECT TEXT_FIELD_2 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID) AS DELY_ITEM_TF2," & vbCrLf 'P-174 Delivery Item Text Fields
-            strSummaryStart += " (SELECT TEXT_FIELD_3 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID) AS DELY_ITEM_TF3," & vbCrLf 'P-320 Delivery Item Text Fields
-            strSummaryStart += " (SELECT TEXT_FIELD_4 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID) AS DELY_ITEM_TF4," & vbCrLf 'P-320 Delivery Item Text Fields
-            strSummaryStart += " (SELECT TEXT_FIELD_5 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID) AS DELY_ITEM_TF5," & vbCrLf 'P-4702 Delivery Item Text Fields
-            strSummaryStart += " (SELECT TEXT_FIELD_6 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID) AS DELY_ITEM_TF6," & vbCrLf 'P-4702 Delivery Item Text Fields
+            strSummaryStart += " (SELECT TEXT_FIELD_1 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF1," & vbCrLf 'P-173 Delivery Item Text Fields
+            strSummaryStart += " (SELECT TEXT_FIELD_2 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF2," & vbCrLf 'P-174 Delivery Item Text Fields
+            strSummaryStart += " (SELECT TEXT_FIELD_3 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF3," & vbCrLf 'P-320 Delivery Item Text Fields
+            strSummaryStart += " (SELECT TEXT_FIELD_4 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF4," & vbCrLf 'P-320 Delivery Item Text Fields
+            strSummaryStart += " (SELECT TEXT_FIELD_5 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF5," & vbCrLf 'P-4702 Delivery Item Text Fields
+            strSummaryStart += " (SELECT TEXT_FIELD_6 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF6," & vbCrLf 'P-4702 Delivery Item Text Fields
             strSummaryStart += " DCD.CONFIRMATION_DATE," & vbCrLf
             strSummaryStart += " (SELECT ADDRESSNAME FROM SQSDBA.M_NAMEACCOUNT" & vbCrLf
             strSummaryStart += " WHERE(LEDGER = DCD.CONSIGNOR_LEDGER)" & vbCrLf 'P-3598
@@ -661,12 +661,14 @@ Partial Public Class clsUDO
                 End If
             End If
             'P-4832 Finishing orders
-            If cPXWF.UseFinishingOrders = "Y" Then
+            If cPXWF.UseFinishingOrders = "Y" AndAlso blnSummariseItem = False Then
                 strSummaryStart += " (SELECT ISSUE_QUANTITY" & vbCrLf
                 strSummaryStart += " FROM PCSDBA.D_DOCUMENT_ITEM_FINISHING" & vbCrLf
                 strSummaryStart += " WHERE DOCUMENT_NO = DI.DOCUMENT_NO" & vbCrLf
                 strSummaryStart += " AND ITEM_ID = DI.ITEM_ID" & vbCrLf
                 strSummaryStart += " AND REPLICA_ITEM_SEQ = DI.REPLICA_ITEM_SEQ) AS ISSUE_ITEM_QTY," & vbCrLf
+            ElseIf cPXWF.UseFinishingOrders = "Y" Then
+                strSummaryStart += " NULL AS ISSUE_ITEM_QTY," & vbCrLf
             Else
                 strSummaryStart += " '' AS ISSUE_ITEM_QTY," & vbCrLf
             End If
@@ -827,6 +829,12 @@ Partial Public Class clsUDO
                             ' block is rejected once a summary text field is set.
                             If blnSummariseItem = True Then
                                 strSummaryStart += " GROUP BY D.COMPANY," & vbCrLf
+                                strSummaryStart += " DI.COMPANY," & vbCrLf
+                                strSummaryStart += " D.CONTACT_ID," & vbCrLf
+                                If blnWithTerms Then strSummaryStart += " D.PAYMENT_TERM_CODE," & vbCrLf
+                                strSummaryStart += " CTRYO.COUNTRY," & vbCrLf
+                                strSummaryStart += " CTRYD.COUNTRY," & vbCrLf
+                                strSummaryStart += " I.BARCODE," & vbCrLf
                                 strSummaryStart += " D.DOCUMENT_NO," & vbCrLf
                                 strSummaryStart += " D.DOCUMENT_TYPE," & vbCrLf
                                 strSummaryStart += " D.DOCUMENT_TITLE," & vbCrLf
