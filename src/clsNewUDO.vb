@@ -323,6 +323,8 @@ Partial Public Class clsNewUDO
                     Try
                         .ActiveWorkbook.SaveAs(mstrSavedName, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, Microsoft.Office.Interop.Excel.XlSaveAsAccessMode.xlNoChange, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value)
                     Catch ex As Exception
+                        .ActiveWorkbook.Close(False)
+                        .Quit()
                         MessageBox.Show("Can't overwrite the existing Excel file - it may be open/locked", mdl.AppAndVersion(2), MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Return blnSuccess
                     End Try
@@ -334,6 +336,8 @@ Partial Public Class clsNewUDO
                     ' Replace all of the tags in the header section with the database information
                     If Not ReplaceHeaderAndFooter() Then
                         cFormat = Nothing
+                        .ActiveWorkbook.Close(False)
+                        .Quit()
                         MessageBox.Show("Excel header and footer information not replaced.", mdl.AppAndVersion(2), MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Return blnSuccess
                     End If
@@ -343,6 +347,8 @@ Partial Public Class clsNewUDO
                     If mblnIsPriceList Then
                         If ReplacePriceListItems() = 0 Then
                             cFormat = Nothing
+                            .ActiveWorkbook.Close(False)
+                            .Quit()
                             MessageBox.Show("Price List items not replaced.", mdl.AppAndVersion(2), MessageBoxButtons.OK, MessageBoxIcon.Error)
                             Return blnSuccess
                         End If
@@ -463,6 +469,8 @@ Partial Public Class clsNewUDO
                             Return blnSuccess
                         Case Else
                             'Do Nothing
+                            .ActiveWorkbook.Close(False)
+                            .Quit()
                             cFormat = Nothing
                             Return blnSuccess
                     End Select
@@ -480,7 +488,7 @@ Partial Public Class clsNewUDO
             If ssStreamReadTextFile(mstrTemplateFile, mstrData, blnUseText, blnOpenInWord) < 1 Then
                 cFormat = Nothing
                 MessageBox.Show("The template file could not be read.", mdl.AppAndVersion(2), MessageBoxButtons.OK, MessageBoxIcon.Error)
-                Return True
+                Return blnSuccess
             End If
 
             ' Replace all of the tags in the header section with the database information
@@ -509,13 +517,13 @@ Partial Public Class clsNewUDO
             Select Case mstrOutputType
                 Case "PREVIEW"
                     blnSuccess = (lngResult = 1)
-                    blnSuccess = (ssShellOpen(mstrOutputFile) > 0)
+                    If blnSuccess Then blnSuccess = (ssShellOpen(mstrOutputFile) > 0)
                 Case "SAVE"
                     'Saved, so a return value of the new doc path and file name
                     blnSuccess = (lngResult = 1)
                 Case "PRINT"
                     blnSuccess = (lngResult = 1)
-                    blnSuccess = (ssShellPrint(mstrOutputFile) <> 0)
+                    If blnSuccess Then blnSuccess = (ssShellPrint(mstrOutputFile) <> 0)
                     Return blnSuccess
                 Case Else
                     'Do Nothing
