@@ -121,7 +121,7 @@ Public Class clsPrintDatasets
                 Select Case Left(strNominal, 1)
                     Case "v"  '## Get by VAT Nominal
                         strSQL = strSQL & " AND D.NOMINAL LIKE '%' + @NOMINAL" & vbCrLf
-                        strNominalValue = Replace(strNominal, Left(strNominal, 1), "")
+                        strNominalValue = Mid(strNominal, 2)
                     Case Else
                         strSQL = strSQL & " AND D.NOMINAL = @NOMINAL" & vbCrLf
                         strNominalValue = strNominal
@@ -239,7 +239,7 @@ Public Class clsPrintDatasets
                 Select Case Left(strNominal, 1)
                     Case "v"  '## Get by VAT Nominal
                         strSQL = strSQL & " AND D.NOMINAL LIKE '%' + @NOMINAL" & vbCrLf
-                        strNominalValue = Replace(strNominal, Left(strNominal, 1), "")
+                        strNominalValue = Mid(strNominal, 2)
                     Case Else
                         strSQL = strSQL & " AND D.NOMINAL = @NOMINAL" & vbCrLf
                         strNominalValue = strNominal
