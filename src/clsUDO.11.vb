@@ -415,7 +415,7 @@ Partial Public Class clsUDO
                     If lbPrintDescription Then ReplaceUDOTag(dl, ls_table_data, "PrintDescription", dr_doc_item, "print_description")
                     'format the qty to the mask sent in the argument list.
                     If dr_doc_item.IsNull("document_qty") Then
-                        'NOP
+                        ldocument_qty = 0
                     Else
                         ldocument_qty = dr_doc_item("document_qty")
                     End If
@@ -499,11 +499,15 @@ Partial Public Class clsUDO
                     End If
                     If lbVATAmount Then ReplaceUDOTag(dl, ls_table_data, "VATAmount", dr_doc_item, "DummyQueryEndField", as_pricemask, , , , , ldec_tot_sta_val.ToString)
                     ' get the net_value of the row
-                    If dr_doc_item.IsNull("item_home_net_value") Then
-                        ldec_net_val = 0
-                    Else
-                        If ast_print.Currency_report = "Y" Then
+                    If ast_print.Currency_report = "Y" Then
+                        If dr_doc_item.IsNull("item_document_net_value") Then
+                            ldec_net_val = 0
+                        Else
                             ldec_net_val = dr_doc_item("item_document_net_value")
+                        End If
+                    Else
+                        If dr_doc_item.IsNull("item_home_net_value") Then
+                            ldec_net_val = 0
                         Else
                             ldec_net_val = dr_doc_item("item_home_net_value")
                         End If
