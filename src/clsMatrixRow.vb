@@ -21,9 +21,8 @@ Public Class clsMatrixRow
         m_Desc = ""
         m_Comment = ""
         ReDim m_Col(intCols)
-        ' Only indexes 1 to intCols - 1 are set to empty; with 5 that is 1 to 4, and indexes 0
-        ' and 5 stay Nothing.
-        For i As Int16 = 1 To intCols - 1
+        ' Indexes 1 to intCols are set to empty; index 0 stays Nothing.
+        For i As Int16 = 1 To intCols
             m_Col(i) = ""
         Next
         m_Qty = ""

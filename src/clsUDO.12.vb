@@ -197,7 +197,7 @@ Partial Public Class clsUDO
         ReplaceUDOtag(dl, uf_AddMatrixRow, "M_Code", Nothing, "DummyQueryEndField", "", False, False, "", False, cMR.m_Code, "", "", True)
         ReplaceUDOtag(dl, uf_AddMatrixRow, "M_Desc", Nothing, "DummyQueryEndField", "", False, False, "", False, cMR.m_Desc, "", "", True)
         'Having done the item descriptions, carry out a replace for each row (columns)
-        For i = 1 To ai_columns - 1
+        For i = 1 To ai_columns
             ' Only the exact text "0" is blanked. A masked zero such as "0.00" still prints.
             If cMR.m_Col(i) = "0" Then
                 cMR.m_Col(i) = ""
