@@ -68,6 +68,7 @@ Partial Public Class clsUDO
 
         sqlc_1.ConnectionString = dl.ConnectString
         sqlc_1.Open()
+        Try
 
         Dim sqlcmd_1 As New SqlCommand(strSQL, sqlc_1)
         sqlcmd_1.Parameters.AddWithValue("@DocNumber", strDocNumber)
@@ -116,6 +117,7 @@ Partial Public Class clsUDO
                     If drw_LoopRow("PRINT_SEQ") >= sort_order And (ll_loop <= ll_count - 1) Then
                         If Not bFirstTotalsSheet Then
                             
+                            ll_row = ll_start + ll_loop * ll_totallines
                             .Rows(ll_row + 1).Select
                             .Selection.Insert(Shift:=Excel.XlDirection.xlDown)
                             .Rows(ll_row + 2).copy
@@ -267,6 +269,7 @@ Partial Public Class clsUDO
                 
                 ' The row above the removed creditor line is boxed from column 2 to the last used
                 ' column. It gets medium left, right and bottom edges and a thin top edge.
+                If ll_creditorRow > 0 Then
                 .Range(.Cells(ll_creditorRow - 1, 2), .Cells(ll_creditorRow - 1, ll_col)).Select()
                 With .Selection.Borders(Excel.XlBordersIndex.xlEdgeLeft)
                     .LineStyle = Excel.XlLineStyle.xlContinuous
@@ -288,6 +291,7 @@ Partial Public Class clsUDO
                     .Weight = Excel.XlBorderWeight.xlMedium
                     .ColorIndex = Excel.Constants.xlAutomatic
                 End With
+                End If
             End If
         End With
         
@@ -295,7 +299,9 @@ Partial Public Class clsUDO
 
         sqlda_1 = Nothing
         ds_1 = Nothing
+        Finally
         sqlc_1.Close()
+        End Try
 
         Return 1
     
