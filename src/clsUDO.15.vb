@@ -58,6 +58,7 @@ Partial Public Class clsUDO
 
         conn.ConnectionString = dl.ConnectString
         conn.Open()
+        Try
         If mst_print.blnIsRequirement Then
             'Document Type Is A Requirement
             strsql = "SELECT COMMENTS" & vbCrLf
@@ -182,8 +183,8 @@ Partial Public Class clsUDO
                                       rsComments, "COMMENTS", "", False, False, "", False, "", "", "", False)
                         as_data &= strChangeText
                     Next i
-                    as_data &= tmp3
                 End If
+                as_data &= tmp3
             End If
         End If
 
@@ -192,6 +193,9 @@ Partial Public Class clsUDO
 
         conn.Close()
         Return 1
+        Finally
+            conn.Close()
+        End Try
     End Function
 
     ''' <summary>
@@ -353,8 +357,8 @@ Partial Public Class clsUDO
                                           drClauses, "CLAUSE_TEXT", "", False, False, "", False, "", "", "", False)
                             as_data = as_data & strChangeText
                         Next i
-                        as_data = as_data & tmp3
                     End If
+                    as_data = as_data & tmp3
                 End If
             End If
             ' Reached only when nothing threw, including when the text tags were absent.
