@@ -249,6 +249,7 @@ Partial Public Class clsUDO
 
 		sqlDa.SelectCommand = sqlcomm
 		sqlDa.Fill(ds_lookup, "Tax")
+		sqlcon.Close()
 
 		x = ds_lookup.Tables(0).Rows.Count
 
@@ -383,13 +384,12 @@ Partial Public Class clsUDO
 			ls_newrow = as_BetweenText
 			ls_vatc = CStr(r.Item("vat_code_rate" & Format(j)))
 			ls_vatrate = CStr(20)
+			ld_vattotal += r.Item("vat_total_rate" & Format(j))
 
 			For innerer_loop = 0 To ids_Document.Tables(0).Rows.Count - 1 Step 1
-				r = ids_Document.Tables(0).Rows(0)
+				r = ids_Document.Tables(0).Rows(innerer_loop)
 
-				ld_vattotal += r.Item("vat_total_rate" & Format(j))
-
-				If r.Item("vat_code_rate" & Format(innerer_loop + 1)) = ls_vatc Then
+				If r.Item("item_tax_code") = ls_vatc Then
 					r = ids_Document.Tables(0).Rows(innerer_loop)
 
 					ll_vatcount += 1
@@ -462,6 +462,7 @@ Partial Public Class clsUDO
 
 		sqlda.SelectCommand = sqlcomm
 		sqlda.Fill(ds_lookup, "Lookup")
+		sqlcon.Close()
 
 		Dim r As DataRow
 
@@ -471,6 +472,7 @@ Partial Public Class clsUDO
 			r = ds_lookup.Tables(0).Rows(0)
 			ls_value = "Terms "
 			For li_rowno = 1 To li_rows
+				r = ds_lookup.Tables(0).Rows(CInt(li_rowno - 1))
 				If li_rowno > 1 Then ls_value += " or "
 				ls_value &= r.Item("rate_desc") & " " & r.Item("rate_days")
 			Next
