@@ -181,10 +181,10 @@ Partial Public Class clsUDO
             Else
                 If strMask = "0%" Then
                     ' "0%" takes a whole percent and divides by 100, e.g. "15" becomes 0.15 and
-                    ' formats as "15%". Only whole numbers in Int16 range convert. Others throw
-                    ' into the Catch below, and the tag is left in place.
+                    ' formats as "15%". A value with a fractional part is rounded to a whole
+                    ' percent by the mask.
                     If IsNumeric(strTemp) Then                          'changed to convert to currency 01/03/2007
-                        strTemp = Format(Convert.ToInt16(strTemp) / 100, strMask)
+                        strTemp = Format(Convert.ToDouble(strTemp) / 100, strMask)
                     End If
                 ElseIf strMask = "0.0%" Then
                     ' "0.0%" keeps decimals, e.g. "12.5" becomes 0.125 and formats as "12.5%".
