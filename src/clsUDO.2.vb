@@ -99,10 +99,10 @@ Partial Public Class clsUDO
         strSQLQuery += " D.HOME_NET_VALUE + ISNULL(D.VAT_TOTAL_RATE1,0) + ISNULL(D.VAT_TOTAL_RATE2,0) + ISNULL(D.VAT_TOTAL_RATE3,0) AS HOME_GROSS_VALUE," & vbCrLf
         ' Inside each product, a NULL price or quantity adds zero. For example, price 2.5 times
         ' quantity 4 adds 10.
-        strSQLQuery += " (SELECT SUM((ISNULL(ORIGINAL_NET_PRICE,0) * ISNULL(QUANTITY,0))) FROM PCSDBA.D_QUOTATION_ITEMS WHERE QUOTATION_NO = D.QUOTATION_NO) AS ORIGINAL_TOTAL_NET_VALUE," & vbCrLf
-        strSQLQuery += " (SELECT SUM((ISNULL(PRICE,0) * ISNULL(QUANTITY,0))) FROM PCSDBA.D_QUOTATION_ITEMS WHERE QUOTATION_NO = D.QUOTATION_NO) AS CALC_HOME_NET_VALUE," & vbCrLf
+        strSQLQuery += " (SELECT SUM((ISNULL(ORIGINAL_NET_PRICE,0) * ISNULL(QUANTITY,0))) FROM PCSDBA.D_QUOTATION_ITEMS WHERE QUOTATION_NO = D.QUOTATION_NO AND REVISION_NO = D.REVISION_NO) AS ORIGINAL_TOTAL_NET_VALUE," & vbCrLf
+        strSQLQuery += " (SELECT SUM((ISNULL(PRICE,0) * ISNULL(QUANTITY,0))) FROM PCSDBA.D_QUOTATION_ITEMS WHERE QUOTATION_NO = D.QUOTATION_NO AND REVISION_NO = D.REVISION_NO) AS CALC_HOME_NET_VALUE," & vbCrLf
         ' Mass is summed as stored per line and is not multiplied by quantity.
-        strSQLQuery += " (SELECT SUM(ISNULL(MASS,0)) FROM PCSDBA.D_QUOTATION_ITEMS WHERE QUOTATION_NO = D.QUOTATION_NO) AS TOTAL_MASS," & vbCrLf
+        strSQLQuery += " (SELECT SUM(ISNULL(MASS,0)) FROM PCSDBA.D_QUOTATION_ITEMS WHERE QUOTATION_NO = D.QUOTATION_NO AND REVISION_NO = D.REVISION_NO) AS TOTAL_MASS," & vbCrLf
         strSQLQuery += " D.DOCUMENT_NET_VALUE," & vbCrLf
         strSQLQuery += " D.DOCUMENT_CURRENCY," & vbCrLf
         strSQLQuery += " D.DOCUMENT_VAT_TOTAL_RATE1," & vbCrLf
@@ -176,8 +176,8 @@ Partial Public Class clsUDO
         strSQLQuery += " DI.PRICE AS ITEM_PRICE," & vbCrLf
         strSQLQuery += " DI.ORIGINAL_NET_PRICE AS ORIGINAL_ITEM_PRICE," & vbCrLf
         ' Reverses the trade discount. For example, a price of 90 at 10 percent gives 90 / 90 *
-        ' 100 = 100. A 100 percent discount divides by zero, which fails the whole fill.
-        strSQLQuery += " DI.DOCUMENT_PRICE/(100-ISNULL(DI.TRADE_DISCOUNT,0))*100 AS ORIGINAL_GROSS_PRICE," & vbCrLf
+        ' 100 = 100. A 100 percent discount gives NULL.
+        strSQLQuery += " DI.DOCUMENT_PRICE/NULLIF(100-ISNULL(DI.TRADE_DISCOUNT,0),0)*100 AS ORIGINAL_GROSS_PRICE," & vbCrLf
 
         strSQLQuery += " ISNULL(DI.TRADE_DISCOUNT,0) AS TRADE_DISCOUNT," & vbCrLf
         ' This is the percentage kept after discount. For example, a 10 percent discount gives 90.
@@ -311,6 +311,8 @@ Partial Public Class clsUDO
             sqlConn.Close()
         Catch exSql As Exception
             ' Do nothing
+        Finally
+            sqlConn.Dispose()
         End Try
         Return dsPrintDetails
     End Function

@@ -13,9 +13,11 @@ Public Class PrintDataTests
     <Fact>
     Public Sub QuotationPrintDataHasTheQuotationsLines()
         Dim stp As New clsPrintShared.stPrint With {.blnIsQuotation = True, .strQuotationNo = "QUOT1001", .intQuotationRevNo = 1, .strModule = "SA", .PrintOrder = "L"}
-        Assert.Equal(2, clsUDO.GetQuotationPrintDataset(Logon(), stp).Tables("Print").Rows.Count)
+        Dim dt As DataTable = clsUDO.GetQuotationPrintDataset(Logon(), stp).Tables("Print")
+        Assert.Equal({2, 1100, 2.25}, {dt.Rows.Count, CInt(dt.Rows(0)("CALC_HOME_NET_VALUE")), CDbl(dt.Rows(0)("TOTAL_MASS"))})
         Dim cOptions As New clsUDOOptions With {.DatabaseLogon = Logon(), .DocumentNo = "QUOT1001", .RevisionNo = 1, .ProgramModule = "SA", .PrintOrder = "L"}
-        Assert.Equal(2, New clsNewUDO(cOptions).GetQuotationPrintDataTable().Rows.Count)
+        dt = New clsNewUDO(cOptions).GetQuotationPrintDataTable()
+        Assert.Equal({2, 1100, 2.25}, {dt.Rows.Count, CInt(dt.Rows(0)("CALC_HOME_NET_VALUE")), CDbl(dt.Rows(0)("TOTAL_MASS"))})
     End Sub
 
 End Class

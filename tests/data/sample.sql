@@ -179,12 +179,17 @@ INSERT INTO PCSDBA.M_QUOTATIONS (COMPANY, QUOTATION_NO, REVISION_NO, DOCUMENT_TY
 ('MAIN', 'QUOT1001', 1, 'QT', 'Quotation', '2025-03-01', '2025-03-20', 'SLS', 'NTH', 'Spring range', 'A', '2025-03-01',
     '2025-03-02', 'JSMITH', 'MANAGER', 'John Smith', 30, 'SL', 'BETA02', 1100, 0, 'S', 220, 1100, 'GBP', 220, 'GBP', 1, '1', '3', 1, 0,
     'Beta Retail plc', '22 Market Square', 'York', 'YO1 7CD', 'United Kingdom', 'Beta Retail plc', '22 Market Square', 'York',
+    'YO1 7CD', 'Beta Retail plc', '22 Market Square', 'York', 'YO1 7CD'),
+('MAIN', 'QUOT1001', 2, 'QT', 'Quotation', '2025-03-10', '2025-03-30', 'SLS', 'NTH', 'Spring range', 'A', '2025-03-10',
+    '2025-03-10', 'JSMITH', 'MANAGER', 'John Smith', 30, 'SL', 'BETA02', 900, 0, 'S', 180, 900, 'GBP', 180, 'GBP', 1, '1', '3', 1, 0,
+    'Beta Retail plc', '22 Market Square', 'York', 'YO1 7CD', 'United Kingdom', 'Beta Retail plc', '22 Market Square', 'York',
     'YO1 7CD', 'Beta Retail plc', '22 Market Square', 'York', 'YO1 7CD');
 INSERT INTO PCSDBA.D_QUOTATION_ITEMS (QUOTATION_NO, REVISION_NO, COMPANY, ITEM_ID, REPLICA_ITEM_SEQ, LINE_NO, SPOOF_ITEM,
     DESCRIPTION, STATUS, QUANTITY, PRICE, DOCUMENT_PRICE, ORIGINAL_NET_PRICE, TRADE_DISCOUNT, HOME_NET_VALUE, DOCUMENT_NET_VALUE,
     TAX_CODE, TAX_RATE, VAT_VALUE, DOCUMENT_VAT_VALUE, UOM_CODE, MASS) VALUES
 ('QUOT1001', 1, 'MAIN', 'WIDGET', 1, 1, 'N', 'Widget', 'O', 10, 50, 50, 50, 0, 500, 500, 'S', 0.2, 100, 100, 'EA', 1.25),
-('QUOT1001', 1, 'MAIN', 'GADGET', 1, 2, 'N', 'Gadget', 'O', 5, 120, 120, 120, 0, 600, 600, 'S', 0.2, 120, 120, 'EA', 1.0);
+('QUOT1001', 1, 'MAIN', 'GADGET', 1, 2, 'N', 'Gadget', 'O', 5, 120, 120, 120, 0, 600, 600, 'S', 0.2, 120, 120, 'EA', 1.0),
+('QUOT1001', 2, 'MAIN', 'WIDGET', 1, 1, 'N', 'Widget', 'O', 20, 45, 45, 45, 0, 900, 900, 'S', 0.2, 180, 180, 'EA', 2.5);
 INSERT INTO PCSDBA.D_QUOTATION_CLAUSES VALUES
 ('QUOT1001', 1, 1, 'This quotation is valid for 30 days.'),
 ('QUOT1001', 1, 2, 'Delivery within 10 working days of order.');
