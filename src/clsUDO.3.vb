@@ -305,7 +305,7 @@ Partial Public Class clsUDO
         & " AND D.ITEM_ID = DIPD.ITEM_ID" & vbCrLf _
         & " AND D.REPLICA_ITEM_SEQ = DIPD.REPLICA_ITEM_SEQ)" & vbCrLf _
         & " )" & vbCrLf _
-        & " WHERE D.REQUIREMENT_ID = " & stpPrintStructure.intRequirementID & vbCrLf _
+        & " WHERE (D.REQUIREMENT_ID = " & stpPrintStructure.intRequirementID & vbCrLf _
         & " OR REQUIREMENT_ID IN" & vbCrLf _
         & " (SELECT REQUIREMENT_ID" & vbCrLf _
         & " FROM PCSDBA.D_REQUIREMENTS" & vbCrLf _
@@ -313,7 +313,7 @@ Partial Public Class clsUDO
         & " (SELECT REQUIREMENT_BATCH" & vbCrLf _
         & " FROM PCSDBA.D_REQUIREMENTS" & vbCrLf _
         & " WHERE REQUIREMENT_ID = " & stpPrintStructure.intRequirementID & ")" & vbCrLf _
-        & " AND REQUIREMENT_BATCH <> 0)"
+        & " AND REQUIREMENT_BATCH <> 0))"
 
         strQuery = strQuery & " AND MI.MODULE = @Module" & vbCrLf
 
@@ -333,10 +333,15 @@ Partial Public Class clsUDO
             dapGetData = Nothing
             cnData.Close()
         Catch excError As Exception
+            If dl.TestMode Then
+                MessageBox.Show("Testing error: " & excError.Message)
+            End If
+        Finally
+            cnData.Dispose()
         End Try
 
         ' Returns Nothing if the connection cannot be opened. If Fill fails, it returns the empty
-        ' DataSet already created. Errors are not reported.
+        ' DataSet already created. Errors are reported only in TestMode.
         Return ds
 
     End Function
@@ -391,6 +396,8 @@ Partial Public Class clsUDO
             If dl.TestMode Then
                 MessageBox.Show("Testing error: " & excError.Message)
             End If
+        Finally
+            cnData.Dispose()
         End Try
 
         Return ds
