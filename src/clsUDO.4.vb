@@ -85,6 +85,8 @@ Partial Public Class clsUDO
             cn.Close()
         Catch ex As Exception
 
+        Finally
+            cn.Dispose()
         End Try
         Return resDS
     End Function
@@ -131,6 +133,9 @@ Partial Public Class clsUDO
             cn.Close()
         Catch ex As Exception
             Console.WriteLine(ex.Message)
+            Throw
+        Finally
+            cn.Dispose()
         End Try
         Return resDS
     End Function
