@@ -106,6 +106,7 @@ Partial Public Class clsUDO
 
 		If dsPrintTypes.Tables(0).Rows.Count = 0 Then
 			MessageBox.Show("Print type information could not be found.", strTitleToUse, MessageBoxButtons.OK, MessageBoxIcon.Error)
+			sqlConAppplicationt.Close()
 			Return -1
 		End If
 
@@ -162,6 +163,7 @@ Partial Public Class clsUDO
 		If iu_format.Retrieve(ldr_print_type("print_type_format"), blnIsPx2) < 0 Then
 			MessageBox.Show("Print type format information could not be found", strTitleToUse, MessageBoxButtons.OK, MessageBoxIcon.Error)
 			iu_format = Nothing
+			sqlConAppplicationt.Close()
 			Return -1
 		End If
 
@@ -287,6 +289,7 @@ Partial Public Class clsUDO
 						.ActiveWorkbook.SaveAs(as_savedname)
 					Catch myEx As Exception
 						MessageBox.Show("Can't overwrite the existing Excel file - it may be open/locked", dl.AppAndVersion(2), MessageBoxButtons.OK, MessageBoxIcon.Error)
+						CloseExcelAfterFailure()
 						Return -1
 					End Try
 					' Manual calculation stops Excel recalculating after every tag write. It is
@@ -298,6 +301,7 @@ Partial Public Class clsUDO
 					If li_rc < 1 Then
 						iu_format = Nothing
 						MessageBox.Show("Excel header and footer information not replaced.", strTitleToUse, MessageBoxButtons.OK, MessageBoxIcon.Error)
+						CloseExcelAfterFailure()
 						Return -1
 					End If
 
@@ -305,6 +309,7 @@ Partial Public Class clsUDO
 					If li_rc < 1 Then
 						iu_format = Nothing
 						MessageBox.Show("Excel item information not replaced.", strTitleToUse, MessageBoxButtons.OK, MessageBoxIcon.Error)
+						CloseExcelAfterFailure()
 						Return -1
 					End If
 
@@ -324,6 +329,7 @@ Partial Public Class clsUDO
 					If li_rc < 1 Then
 						iu_format = Nothing
 						MessageBox.Show("Excel surcharge data not replaced.", strTitleToUse, MessageBoxButtons.OK, MessageBoxIcon.Error)
+						CloseExcelAfterFailure()
 						Return -1
 					End If
 
@@ -331,11 +337,13 @@ Partial Public Class clsUDO
 						If Not ReplaceWorksOrderUpdateTags(dl, mst_print.document_no, ls_date_format, ls_price_format) Then
 							iu_format = Nothing
 							MessageBox.Show("Excel works order update data not replaced.", strTitleToUse, MessageBoxButtons.OK, MessageBoxIcon.Error)
+							CloseExcelAfterFailure()
 							Return -1
 						End If
 						If Not ReplaceWorksOrderMadeFromTags(dl, mst_print.document_no) Then
 							iu_format = Nothing
 							MessageBox.Show("Excel works order 'made from' data not replaced.", strTitleToUse, MessageBoxButtons.OK, MessageBoxIcon.Error)
+							CloseExcelAfterFailure()
 							Return -1
 						End If
 					End If
@@ -345,6 +353,7 @@ Partial Public Class clsUDO
 							If Not ReplaceFinishingOrderItems(dl, mst_print.document_no) Then
 								iu_format = Nothing
 								MessageBox.Show("Excel finishing order item data not replaced.", strTitleToUse, MessageBoxButtons.OK, MessageBoxIcon.Error)
+								CloseExcelAfterFailure()
 								Return -1
 							End If
 						End If
@@ -356,6 +365,7 @@ Partial Public Class clsUDO
 															 mst_print.intQuotationRevNo, "") Then
 								iu_format = Nothing
 								MessageBox.Show("Excel quotation clauses not replaced.", strTitleToUse, MessageBoxButtons.OK, MessageBoxIcon.Error)
+								CloseExcelAfterFailure()
 								Return -1
 							End If
 						End If
@@ -509,6 +519,9 @@ Partial Public Class clsUDO
 					End Select
 				End If
 
+			Else
+				iu_format = Nothing
+				Return -1
 			End If
 			mxl = Nothing
 
@@ -599,6 +612,13 @@ Partial Public Class clsUDO
 							End With
 						Catch ex As Exception
 							strPDFError = ex.Message
+							Try
+								wd.Quit(False)
+							Catch
+							End Try
+							wd = Nothing
+							iu_format = Nothing
+							Return -1
 						End Try
 						wd = Nothing
 						' delete file just saved
@@ -675,6 +695,9 @@ Partial Public Class clsUDO
 									End With
 									wd = Nothing
 									Return li_BackGroundPrint
+								Else
+									iu_format = Nothing
+									Return -1
 								End If
 							Else
 								li_BackGroundPrint = Net.ssOpSysServices.ssShellPrint(as_savedname)
@@ -700,6 +723,17 @@ Partial Public Class clsUDO
 		Return 1
 
 	End Function
+
+	Private Sub CloseExcelAfterFailure()
+		Try
+			If mxl.Workbooks.Count > 0 Then
+				mxl.ActiveWorkbook.Close(False)
+			End If
+			mxl.Quit()
+		Catch ex As Exception
+		End Try
+		mxl = Nothing
+	End Sub
 
 #End Region
 
