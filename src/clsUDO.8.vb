@@ -166,14 +166,16 @@ Partial Public Class clsUDO
 
                 lda_totalnet = 0
                 For ll_loop = 1 To ll_linecount
-                    ldb_value = CDbl(dr_temp("document_qty"))
-                    If IsDBNull(ldb_value) Then
+                    If IsDBNull(ads_document.Tables(0).Rows(CInt(ll_loop - 1))("document_qty")) Then
                         ldb_value = 0
+                    Else
+                        ldb_value = CDbl(ads_document.Tables(0).Rows(CInt(ll_loop - 1))("document_qty"))
                     End If
 
-                    ldb_value2 = CDbl(dr_temp("line_no"))
-                    If IsDBNull(ldb_value2) Then
+                    If IsDBNull(ads_document.Tables(0).Rows(CInt(ll_loop - 1))("line_no")) Then
                         ldb_value2 = 0
+                    Else
+                        ldb_value2 = CDbl(ads_document.Tables(0).Rows(CInt(ll_loop - 1))("line_no"))
                     End If
 
                     lda_totalnet = lda_totalnet + (ldb_value * ldb_value2)
@@ -304,9 +306,10 @@ Partial Public Class clsUDO
                     Dim ldb_value2 As Double
                     ldb_value2 = CDbl(dr_temp("document_exch_rate"))
                     ' In document-currency mode, the converted goods value is what the discount,
-                    ' Total and settlement discount below are based on. lda_TotalNet stays in home
-                    ' currency.
+                    ' Total and settlement discount below are based on. lda_TotalNet is converted
+                    ' to document currency as well.
                     lda_OriginalTotalNet = lda_OriginalTotalNet * ldb_value2
+                    lda_TotalNet = lda_TotalNet * ldb_value2
                     ls_TotalGoods = lda_OriginalTotalNet.ToString
                     ReplaceUDOtag(dl, as_data, "TotalGoods", dr_temp, "DummyQueryEndField", as_pricemask, , , , , ls_TotalGoods)
 
