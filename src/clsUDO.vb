@@ -275,7 +275,7 @@ Partial Public Class clsUDO
                 ' the first.
                 Select Case Left(strNominal, 1)
                     Case "v"
-                        strNominalParam = Replace(strNominal, Left(strNominal, 1), "")
+                        strNominalParam = Mid(strNominal, 2)
                         sSQL += " AND D.NOMINAL LIKE '%' + @Nominal" & vbCrLf
                     Case Else
                         strNominalParam = strNominal
@@ -396,11 +396,16 @@ Partial Public Class clsUDO
             sSQL += " ON D.YEARCODE = P.YEARCODE" & vbCrLf
             sSQL += " AND D.PERIOD = P.PERIOD" & vbCrLf
             sSQL += " AND D.COMPANYCODE = P.COMPANYCODE" & vbCrLf
+            sSQL += " LEFT JOIN DSDBA.DOCUMENTS PD" & vbCrLf
+            sSQL += " ON PD.COMPANY = D.COMPANYCODE" & vbCrLf
+            sSQL += " AND PD.DOCUMENT_NO = D.DOCTYPE + CAST(D.DOCNUM AS VARCHAR)" & vbCrLf
             sSQL += " WHERE D.LEDGER = @Ledger" & vbCrLf
             sSQL += " AND D.ACCOUNT = @Account" & vbCrLf
             sSQL += " AND D.COMPANYCODE = @CompanyCode" & vbCrLf
             sSQL += " AND D.TRANTYPE = @TranType" & vbCrLf
             sSQL += " AND ISNULL(M.CURRENCY,@HomeCurrency) = @Currency" & vbCrLf
+            'We must now not report transactions which have been zzed
+            sSQL += " AND ISNULL(PD.STATUS,'') <> 'ZZ'" & vbCrLf
             If blnShowAll Then
 
             Else
@@ -419,7 +424,7 @@ Partial Public Class clsUDO
             If strNominal <> "" Then
                 Select Case Left(strNominal, 1)
                     Case "v"
-                        strNominalParam = Replace(strNominal, Left(strNominal, 1), "")
+                        strNominalParam = Mid(strNominal, 2)
                         sSQL += " AND D.NOMINAL LIKE '%' + @Nominal" & vbCrLf
                     Case Else
                         strNominalParam = strNominal
