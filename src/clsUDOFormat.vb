@@ -30,8 +30,8 @@ Public Class clsUDOFormat
     ''' <summary>
     ''' Loads format ai_format and returns its row count. Without blnPX the inner join gives one
     ''' row per replacement control, so a format with no replacements returns 0. With blnPX
-    ''' there is one row, and constant values sit in the CONTROL, REPLACEMENT and SHUFFLE_BLANKS
-    ''' places by position only.
+    ''' there is one row, and constant values sit in the CONTROL and REPLACEMENT places by
+    ''' position only, with SHUFFLE_BLANKS named.
     ''' </summary>
     Public Function Retrieve(ByVal ai_format As Integer, ByVal blnPX As Boolean) As Integer
         '
@@ -48,6 +48,7 @@ Public Class clsUDOFormat
         cnnFormat = New SqlClient.SqlConnection
         cnnFormat.ConnectionString = mdl.ConnectString
         cnnFormat.Open()
+        Try
         '
         ' Changes for Infor M3
         mblnPX = blnPX
@@ -61,7 +62,7 @@ Public Class clsUDOFormat
             as_sql += " F.FORMAT_EXTENSION," + vbCrLf
             as_sql += " 'JaneQSample'," + vbCrLf
             as_sql += " 'JaneQSample'," + vbCrLf
-            as_sql += " 'N'," + vbCrLf
+            as_sql += " 'N' AS SHUFFLE_BLANKS," + vbCrLf
             as_sql += " F.NEWLINE," + vbCrLf
             as_sql += " F.TAGPREFIX," + vbCrLf
             as_sql += " F.TAGSUFFIX" + vbCrLf
@@ -104,14 +105,15 @@ Public Class clsUDOFormat
         Retrieve = lngRowCount
         ' 
         adpFormat = Nothing
-        cnnFormat.Close()
+        Finally
+            cnnFormat.Close()
+        End Try
         '
     End Function
 
     ''' <summary>
     ''' Returns FORMAT_EXTENSION from the first row, or "" when there are no rows. It also
-    ''' replaces mdsFormat but not mdrFormat, so afterwards the two can come from different
-    ''' queries.
+    ''' replaces mdsFormat, and mdrFormat when rows come back.
     ''' </summary>
     Public Function GetExtension(ByVal ai_format As Integer, ByVal blnPX As Boolean) As String
         '
@@ -127,6 +129,7 @@ Public Class clsUDOFormat
         cnnFormat = New SqlClient.SqlConnection
         cnnFormat.ConnectionString = mdl.ConnectString
         cnnFormat.Open()
+        Try
         '
         If blnPX Then
             as_sql = "SELECT" + vbTab + "F.FORMAT_ID," + vbCrLf
@@ -134,7 +137,7 @@ Public Class clsUDOFormat
             as_sql += " F.FORMAT_EXTENSION," + vbCrLf
             as_sql += " 'JaneQSample'," + vbCrLf
             as_sql += " 'JaneQSample'," + vbCrLf
-            as_sql += " 'N'," + vbCrLf
+            as_sql += " 'N' AS SHUFFLE_BLANKS," + vbCrLf
             as_sql += " F.NEWLINE," + vbCrLf
             as_sql += " F.TAGPREFIX," + vbCrLf
             as_sql += " F.TAGSUFFIX" + vbCrLf
@@ -163,11 +166,14 @@ Public Class clsUDOFormat
         adpFormat.Fill(mdsFormat, "Format")
         '
         If mdsFormat.Tables(0).Rows.Count > 0 Then
-            GetExtension = mdsFormat.Tables(0).Rows(0).Item("FORMAT_EXTENSION")
+            mdrFormat = mdsFormat.Tables(0).Rows(0)
+            GetExtension = mdrFormat.Item("FORMAT_EXTENSION")
         End If
         '
         adpFormat = Nothing
-        cnnFormat.Close()
+        Finally
+            cnnFormat.Close()
+        End Try
         '
     End Function
 
@@ -175,13 +181,13 @@ Public Class clsUDOFormat
         '
         Dim ln_pos As Integer
         '
-        If mdsFormat Is Nothing Then
+        If mdsFormat IsNot Nothing Then
             If mdsFormat.Tables(0).Rows.Count > 0 Then
                 ln_pos = InStr(as_file, ".")
                 If ln_pos > 0 Then
-                    SetExtension = ssStrings.ssLeftOfChar(as_file, ".") & mdrFormat.Item("extension")
+                    SetExtension = System.IO.Path.ChangeExtension(as_file, mdrFormat.Item("FORMAT_EXTENSION"))
                 Else
-                    SetExtension = as_file & "." & mdrFormat.Item("extension")
+                    SetExtension = as_file & "." & mdrFormat.Item("FORMAT_EXTENSION")
                 End If
             Else
                 SetExtension = as_file
@@ -237,7 +243,7 @@ Public Class clsUDOFormat
             ln_length = Len(as_value)
             as_array = as_value.ToCharArray
             For ln_pos = 0 To ln_length - 1
-                ln_find = 0
+                ln_find = -1
                 ' The loop does not stop at a match, so when several rows have the same
                 ' control, the last one wins.
                 For li_arr_pos = 0 To ln_count - 1
@@ -251,7 +257,7 @@ Public Class clsUDOFormat
                 '
                 ' Found a match with a known control character
                 '
-                If ln_find > 0 Then
+                If ln_find >= 0 Then
                     lrw_replace = mdsFormat.Tables(0).Rows(ln_find)
                     as_current += lrw_replace.Item("replacement")
                 Else
