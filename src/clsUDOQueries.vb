@@ -188,7 +188,7 @@ Public Class clsUDOQueries
 		' no address matches.
 		strSQL &= " CASE D.IDType WHEN 'Developer' THEN D.DELY_ADDRESS_NAME ELSE DAD.ADDRESS_NAME END AS DELY_ADDRESS_NAME," & vbCrLf
 		strSQL &= " CASE D.IDType WHEN 'Developer' THEN D.DELY_ADDRESS1 ELSE DAD.ADDRESS1 END AS DELY_ADDRESS1," & vbCrLf
-		strSQL &= " CASE D.IDType WHEN 'Developer' THEN D.DELY_ADDRESS2 ELSE DAD.ADDRESS3 END AS DELY_ADDRESS2," & vbCrLf
+		strSQL &= " CASE D.IDType WHEN 'Developer' THEN D.DELY_ADDRESS2 ELSE DAD.ADDRESS2 END AS DELY_ADDRESS2," & vbCrLf
 		strSQL &= " CASE D.IDType WHEN 'Developer' THEN D.DELY_ADDRESS3 ELSE DAD.ADDRESS3 END AS DELY_ADDRESS3," & vbCrLf
 		strSQL &= " CASE D.IDType WHEN 'Developer' THEN D.DELY_POST_TOWN ELSE DAD.POST_TOWN END AS DELY_POST_TOWN," & vbCrLf
 		strSQL &= " CASE D.IDType WHEN 'Developer' THEN D.DELY_POST_CODE ELSE DAD.POSTCODE END AS DELY_POST_CODE," & vbCrLf
@@ -357,6 +357,7 @@ Public Class clsUDOQueries
 			scn.Close()
 		Catch ex As Exception
 			If dl.TestMode Then MessageBox.Show("Testing error in GetDocumentPrintDataTable: " & ex.Message)
+			scn.Close()
 		End Try
 
 		Return dt
