@@ -526,6 +526,10 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
                             & mdl.LogonProgram _
                             & " budget upload file!", mdl.AppAndVersion(2), _
                             MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        .HideRows(1, 3)
+                        .HideColumns("A", "D")
+                        .ResetSelection()
+                        .LockWorksheet()
                         Exit Sub
                     End If
                 End If
@@ -792,6 +796,7 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
             .HostAppAndVersion = mdl.AppAndVersion(2)
             ' A failed session start exits without a message.
             If Not .StartSession(False, False) Then
+                cnJalrano.Close()
                 Exit Sub
             End If
             .ScreenUpdating = False
@@ -803,6 +808,7 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
                 Case 2
                 Case Else
                     MessageBox.Show("Failed to create Excel worksheet.", mdl.AppAndVersion(2), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    cnJalrano.Close()
                     Exit Sub
             End Select
 
@@ -951,8 +957,6 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
                             strSQL &= ControlChars.NewLine
                             strSQL &= " AND A.ACCOUNT = B.ACCOUNT"
                             strSQL &= ControlChars.NewLine
-                            strSQL &= " WHERE N.COMPANY = @CompanyCode"
-                            strSQL &= ControlChars.NewLine
                             strSQL &= " AND ISNULL(B.YEARCODE,@YearCode) = @YearCode"
                             strSQL &= ControlChars.NewLine
                             ' An "ALL YEAR" period matches year-level budgets, which have no
@@ -966,6 +970,8 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
                             End If
                             strSQL &= ControlChars.NewLine
                             strSQL &= " AND B.BUDGETCODE = @TranType"
+                            strSQL &= ControlChars.NewLine
+                            strSQL &= " WHERE N.COMPANY = @CompanyCode"
                             strSQL &= ControlChars.NewLine
                             If strNom <> "" Then
                                 ' The filter text only ever travels as a parameter. The
@@ -1039,10 +1045,6 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
                             strSQL &= ControlChars.NewLine
                             strSQL &= " AND N.COMPANY = B.COMPANY"
                             strSQL &= ControlChars.NewLine
-                            strSQL &= " WHERE N.COMPANY = @CompanyCode"
-                            strSQL &= ControlChars.NewLine
-                            strSQL &= " AND N.LEDGER IS NULL"
-                            strSQL &= ControlChars.NewLine
                             strSQL &= " AND B.YEARCODE = @YearCode"
                             strSQL &= ControlChars.NewLine
                             If drJalrano(1) = "ALL YEAR" Then
@@ -1054,6 +1056,10 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
                             End If
                             strSQL &= ControlChars.NewLine
                             strSQL &= " AND B.BUDGETCODE = @TranType"
+                            strSQL &= ControlChars.NewLine
+                            strSQL &= " WHERE N.COMPANY = @CompanyCode"
+                            strSQL &= ControlChars.NewLine
+                            strSQL &= " AND N.LEDGER IS NULL"
                             strSQL &= ControlChars.NewLine
                             If strNom <> "" Then
                                 strSQL &= " AND N.NOMINAL " & arrFilter(0) & " @NomStart + '%'"
@@ -1350,6 +1356,7 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
 
                         ' format the report. 
                         .FormatReport(False, "A1", False, False, "", "", "", 0, 0, 0, 0, False, False, False, False, False, 0, False, False, False, 0.0F, "")
+                        cnJalrano.Close()
                         Exit Sub
 
                     End If
@@ -1445,16 +1452,19 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
             End If
 
         End With
+        cnJalrano.Close()
 
     End Sub
 #End Region
 
     ''' <summary>
     ''' Opens the file in a new Excel session held by cxlo, replacing any earlier one, and records
-    ''' the workbook and the sheet on top. Exceptions are swallowed; both callers ignore the result.
+    ''' the workbook and the sheet on top. Exceptions are reported; both callers ignore the result.
     ''' </summary>
     Private Function GetSpreadsheet(ByVal strFile As String) As Boolean
-        GetSpreadsheet = True
+        GetSpreadsheet = False
+        strOpenedWorkbook = ""
+        strOpenedWorksheet = ""
         Try
             cxlo = New clsExcelApp
             With cxlo
@@ -1470,7 +1480,10 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
                 End If
             End With
         Catch e As Exception
-
+            cxlo = Nothing
+            strOpenedWorkbook = ""
+            strOpenedWorksheet = ""
+            MessageBox.Show(e.Message, mdl.AppAndVersion(2), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
 
@@ -1632,6 +1645,7 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
             adpLookup.SelectCommand = cmdJalrano9
             adpLookup.Fill(dsLookup, "Lookup")
             If dsLookup.Tables(0).Rows.Count = 0 Then
+                cnJalrano.Close()
                 Return blnSuccess
             End If
 
@@ -1668,6 +1682,7 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
             adpLookup.SelectCommand = cmdJalrano9
             adpLookup.Fill(dsLookup, "Lookup")
             If dsLookup.Tables(0).Rows.Count = 0 Then
+                cnJalrano.Close()
                 Return blnSuccess
             End If
 
@@ -1792,6 +1807,7 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
                     MessageBox.Show("Sorry, could not connect to Dream!", mdl.AppAndVersion(2), MessageBoxButtons.OK, MessageBoxIcon.Error)
                     .DisconnectExternal()
                     front = Nothing
+                    FenbeNix.Net.ssFileServices.ssSetCurrentFolder(strCurrentFolder)
                     Exit Sub
                 End If
             End If
@@ -1821,6 +1837,7 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
 
             ' Reset widths of contents:
             .RememberSelection()
+            Try
             For Each objCell As Object In cxlo.SelectedCells
 
                 'Update the progress bar before each call to the external
@@ -1921,6 +1938,7 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
                     front.StopInput()
                     front.DisconnectExternal()
                     front = Nothing
+                    FenbeNix.Net.ssFileServices.ssSetCurrentFolder(strCurrentFolder)
                     Exit Sub
                 End If
 
@@ -1966,6 +1984,7 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
                     front.StopInput()
                     front.DisconnectExternal()
                     front = Nothing
+                    FenbeNix.Net.ssFileServices.ssSetCurrentFolder(strCurrentFolder)
                     Exit Sub
                 End If
 
@@ -1976,10 +1995,20 @@ Public Class frmBudgetMaintenance : Inherits Net.frmMasterWorkForm
                     front.StopInput()
                     front.DisconnectExternal()
                     front = Nothing
+                    FenbeNix.Net.ssFileServices.ssSetCurrentFolder(strCurrentFolder)
                     Exit Sub
                 End If
 
             Next objCell
+            Catch ex As Exception
+                If cnJalrano IsNot Nothing Then cnJalrano.Close()
+                MessageBox.Show("Posting failed:" & ControlChars.NewLine & ex.Message, mdl.AppAndVersion(2), MessageBoxButtons.OK, MessageBoxIcon.Error)
+                front.StopInput()
+                front.DisconnectExternal()
+                front = Nothing
+                FenbeNix.Net.ssFileServices.ssSetCurrentFolder(strCurrentFolder)
+                Exit Sub
+            End Try
             ' The selection is restored and the workbook saved only after every cell has posted.
             .ResetSelection()
             .SaveFile()

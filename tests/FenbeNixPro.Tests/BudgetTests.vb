@@ -46,7 +46,8 @@ Public Class BudgetTests
         Return GetPrivate(frm, "cxlo")
     End Function
 
-    ' Nominal 5000 has no figures in 2025 and is skipped; the row with column numbers is not posted.
+    ' Nominal 5000 has no figures in 2025: skipped with zero values left out (301), listed on
+    ' version 0, which has no such option. The row with column numbers is not posted.
     <Theory>
     <InlineData(0, False)>
     <InlineData(301, False)>
@@ -57,7 +58,7 @@ Public Class BudgetTests
         Dim strName = "Budget test " & intDreamVersion & blnRowWithNumbers
         Dim cx = CreateAndOpen(frm, strName)
         Dim r As Integer = If(blnRowWithNumbers, 9, 8)
-        Assert.Equal({"FenbeNix", "9999", "2025", "01", "12", "4000", "Sales", "-10000.00", "7000"},
+        Assert.Equal({"FenbeNix", "9999", "2025", "01", "12", "4000", "Sales", "-10000.00", If(intDreamVersion = 0, "5000", "7000")},
                      {cx.GetText(1, 1), cx.GetText(4, 1), cx.GetText(1, 9), cx.GetText(2, 9), cx.GetText(6, 20), cx.GetText(r, 1), cx.GetText(r, 6), cx.GetText(r, 9), cx.GetText(r + 1, 5)})
         CallPrivate(frm, "btnSelect_Click", Nothing, EventArgs.Empty)
         CallPrivate(frm, "bltPost_Click", Nothing, EventArgs.Empty)
