@@ -395,13 +395,14 @@ Partial Public Class frmDebtorsEnquiry
             txtDocsDays.Focus()
             Exit Sub
         End If
-        If Not IsNumeric(txtDocsDays.Text) Then
+        Dim intDays As Int16
+        If Not IsNumeric(txtDocsDays.Text) OrElse Not Int16.TryParse(txtDocsDays.Text, intDays) Then
             MessageBox.Show("You must enter a valid number of days",
                             mdl.AppAndVersion(2), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             txtDocsDays.Focus()
             Exit Sub
         End If
-        mintDocDays = Convert.ToInt16(txtDocsDays.Text)
+        mintDocDays = intDays
         ' The accepted day count is saved straight away, before any refresh.
         ssSaveSetting(mdl.AppAndVersion(2), "Account Enquiry", "Docs Days", mintDocDays.ToString)
         btnDocsRefresh.Enabled = True
@@ -714,7 +715,7 @@ Partial Public Class frmDebtorsEnquiry
                 PopulateDiaryTab()
             End If
         Catch ex As Exception
-
+            MessageBox.Show("The comment could not be deleted." & vbCrLf & ex.Message, mdl.AppAndVersion(2), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         cnADO.Close()
     End Sub
