@@ -131,7 +131,8 @@ Partial Public Class frmDebtorsEnquiry
 
 		conMore.ConnectionString = mdl.ConnectString
 		' The connection opens outside the Try, so a failed Open propagates to the caller. Errors
-		' during the query are swallowed, which leaves lngCount at zero and skips auto-selection.
+		' during the query are reported to the user, which leaves lngCount at zero and skips
+		' auto-selection.
 		conMore.Open()
 		Try
 			strSQL = "SELECT A.LEDGER,"
@@ -228,6 +229,7 @@ Partial Public Class frmDebtorsEnquiry
 			dstMore = Nothing
 
 		Catch excError As Exception
+			MessageBox.Show(excError.Message, mdl.AppAndVersion(2), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 		End Try
 
 		conMore.Close()
@@ -518,10 +520,12 @@ Partial Public Class frmDebtorsEnquiry
 			dstSummary = Nothing
 
 		Catch excError As Exception
-			' Errors are shown only in test mode. Otherwise the summary is silently left as it
-			' was.
+			' Errors are shown plainly in test mode. Otherwise they are shown with the
+			' application title.
 			If mdl.TestMode Then
 				MessageBox.Show(excError.Message)
+			Else
+				MessageBox.Show(excError.Message, mdl.AppAndVersion(2), MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 			End If
 		End Try
 
