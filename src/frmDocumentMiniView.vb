@@ -133,8 +133,8 @@ Public Class frmDocumentMiniView
         For i = 0 To ds.Tables(0).Rows.Count - 1
             oRow = ds.Tables(0).Rows(i)
             Me.lvwDocuments.Items.Add(oRow("DOCUMENT_NO"))
-            Me.lvwDocuments.Items(i).SubItems.Add(oRow("REFERENCE"))
-            Me.lvwDocuments.Items(i).SubItems.Add(oRow("DOCUMENT_TITLE"))
+            Me.lvwDocuments.Items(i).SubItems.Add(oRow("REFERENCE").ToString())
+            Me.lvwDocuments.Items(i).SubItems.Add(oRow("DOCUMENT_TITLE").ToString())
             If oRow.IsNull("STATUS_NAME") Then
                 Me.lvwDocuments.Items(i).SubItems.Add("Unknown")
             Else
