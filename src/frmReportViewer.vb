@@ -111,6 +111,7 @@ Public Class frmReportViewer
                 Me.Width = CInt(CSng(ssRegistryServices.ssGetSetting(mdl.LogonProgram, "Forms", "ReportViewer Width", System.Convert.ToString(Me.MinimumSize.Width))))
                 Me.WindowState = FormWindowState.Normal
             End If
+            mblnBoundsRestored = True
         End If
 
     End Sub
@@ -119,7 +120,12 @@ Public Class frmReportViewer
 
 #Region "Form Sub / Function: FormClosing"
 
+    ' set once Load has restored the saved window bounds
+    Private mblnBoundsRestored As Boolean
+
     Private Sub frmReportViewer_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' the saved settings are kept when the form closes before Load has restored them
+        If Not mblnBoundsRestored Then Exit Sub
         ' save the current size or if maximised save the setting (Optional code to remember and load window size from the register)
         ssRegistryServices.ssSaveSetting(mdl.LogonProgram, "Forms", "ReportViewer Max", System.Convert.ToString(Me.WindowState = FormWindowState.Maximized))
 
