@@ -193,9 +193,13 @@ L0:
             objFolder = golNamespace.GetDefaultFolder(OL.OlDefaultFolders.olFolderCalendar)
         End If
         objAppts = objFolder.Items
-        ' Every item in the folder is read and filtered here, so run time grows with the whole
-        ' calendar, not with the range.
-        For Each objAppt In objFolder.Items
+        ' Recurring series are expanded into their occurrences, and the collection is narrowed to
+        ' the range before the exact check below.
+        objAppts.Sort("[Start]")
+        objAppts.IncludeRecurrences = True
+        objAppts = objAppts.Restrict("[Start] >= '" & dtDateFrom.ToString("g") & "' AND [Start] <= '" &
+                                     DateAdd(DateInterval.Day, 1, dtDateTo).ToString("g") & "'")
+        For Each objAppt In objAppts
             ' The upper bound is the day after dtDateTo, so a dtDateTo of midnight on day 5 admits
             ' starts up to just before midnight on day 6. The lower bound keeps any time part of
             ' dtDateFrom.
@@ -267,7 +271,7 @@ Public Class ssOLMessage
             If blnHTML Then
                 ' Only HTML messages get these two properties; plain text keeps the item's
                 ' defaults.
-                .Fields(PR_InetMailOverrideFormat) = BODY_ENCODING_TEXT_AND_HTML
+                .Fields(PR_InetMailOverrideFormat) = ENCODING_PREFERENCE Or ENCODING_MIME Or BODY_ENCODING_TEXT_AND_HTML
                 .Fields(PR_MSG_EDITOR_FORMAT) = EDITOR_FORMAT_HTML
             End If
             ' With blnNoSave the first save is skipped, but adding a recipient or attachment saves

@@ -4,6 +4,7 @@
 Imports System.IO
 Imports System.Net.Mail
 Imports System.Runtime.InteropServices
+Imports System.Text.RegularExpressions
 
 Namespace Microsoft.Office.Interop.Outlook
 
@@ -104,6 +105,35 @@ Namespace Microsoft.Office.Interop.Outlook
 
     Public Class Items
         Inherits List(Of Object)
+        Public IncludeRecurrences As Boolean
+
+        ' Sorted on one bracketed property, such as "[Start]".
+        Public Overloads Sub Sort([Property] As String, Optional Descending As Boolean = False)
+            Dim strName As String = [Property].Trim("["c, "]"c)
+            Dim lst = Me.OrderBy(Function(x) CallByName(x, strName, CallType.Get)).ToList()
+            If Descending Then lst.Reverse()
+            Clear() : AddRange(lst)
+        End Sub
+
+        ' The items that meet every "[Property] <op> 'value'" condition joined by AND; values are
+        ' read as the property's type in the current culture.
+        Public Function Restrict(Filter As String) As Items
+            Dim r As New Items With {.IncludeRecurrences = IncludeRecurrences}
+            Dim conds = Regex.Matches(Filter, "\[(\w+)\]\s*(>=|<=|<>|=|>|<)\s*'([^']*)'").Cast(Of Match)()
+            r.AddRange(Me.Where(Function(x) conds.All(Function(m)
+                                                           Dim v As Object = CallByName(x, m.Groups(1).Value, CallType.Get)
+                                                           Dim c As Integer = Comparer.Default.Compare(v, Convert.ChangeType(m.Groups(3).Value, v.GetType()))
+                                                           Select Case m.Groups(2).Value
+                                                               Case ">=" : Return c >= 0
+                                                               Case "<=" : Return c <= 0
+                                                               Case ">" : Return c > 0
+                                                               Case "<" : Return c < 0
+                                                               Case "=" : Return c = 0
+                                                               Case Else : Return c <> 0
+                                                           End Select
+                                                       End Function)))
+            Return r
+        End Function
     End Class
 
     Public Class AppointmentItem
