@@ -906,11 +906,11 @@ Public Class ucProPrintOptions
         blnFoundLine = False
 
         Try
-            ' The whole file is read as ASCII into one string. Every line containing the text is
+            ' The whole file is read byte for byte as Latin-1 into one string. Every line containing the text is
             ' dropped, and each kept line is ended with vbNewLine. For example, lines "A", "Total
-            ' 5", "B" filtered on "Total" become "A" and "B". Any non-ASCII byte is already "?" by
-            ' the time the file is rewritten.
-            myReader = My.Computer.FileSystem.OpenTextFileReader(mstrOutputFile, System.Text.Encoding.ASCII)
+            ' 5", "B" filtered on "Total" become "A" and "B". The same encoding is used to rewrite
+            ' the file, so every other byte is kept as it was.
+            myReader = My.Computer.FileSystem.OpenTextFileReader(mstrOutputFile, System.Text.Encoding.GetEncoding("iso-8859-1"))
 
             While myReader.Peek <> -1
                 strLine = myReader.ReadLine
@@ -926,7 +926,7 @@ Public Class ucProPrintOptions
             ' The file is only rewritten when a line matched, so the original bytes and timestamp
             ' stay unchanged otherwise.
             If blnFoundLine Then            ' avoid redundant disk rewriting of files not needing the process
-                myWriter = New System.IO.StreamWriter(mstrOutputFile)
+                myWriter = New System.IO.StreamWriter(mstrOutputFile, False, System.Text.Encoding.GetEncoding("iso-8859-1"))
                 myWriter.Write(strNewFileString)
                 myWriter.Close()
             End If
