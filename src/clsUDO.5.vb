@@ -20,21 +20,20 @@ Partial Public Class clsUDO
         GetDocumentPrintQuery = ""
         Dim strSummaryStart As String = ""
         Dim intQuery As Short
-        Dim intFromQuery As Short  'P-220
+        Dim intFromQuery As Short
         Dim blnSummariseItem As Boolean = False
-        Dim intRefNo As Short 'P-12273
-        Dim blnOverrideVATCodeExists As Boolean 'P-400
+        Dim intRefNo As Short
+        Dim blnOverrideVATCodeExists As Boolean
 
         ' The result of this check decides two things: whether an override VAT code can
         ' replace TAX_CODE, and whether OVERRIDE_VAT_CODE joins the GROUP BY. Both uses must
         ' follow the same flag.
-        blnOverrideVATCodeExists = ssDatabaseServices.ssFieldExists(dl, "dsdba.document_items", "override_vat_code") 'P-400
+        blnOverrideVATCodeExists = ssDatabaseServices.ssFieldExists(dl, "dsdba.document_items", "override_vat_code")
 
-        'P-220 start
         intFromQuery = 0
         ' A summary block is added only for Excel output with a numeric summary field number
         ' above zero. Every other call builds a single block.
-        If stpPrintStructure.blnUseExcel Then               'P-4701
+        If stpPrintStructure.blnUseExcel Then
             If IsNumeric(stpPrintStructure.strItemTFforSummariseItem) Then
                 If Convert.ToInt16(stpPrintStructure.strItemTFforSummariseItem) > 0 Then
                     intFromQuery = 1
@@ -61,7 +60,6 @@ Partial Public Class clsUDO
                 strSummaryStart += " UNION" & vbCrLf
                 strSummaryStart += " SELECT 1 as SUMMARYSEQ," & vbCrLf
             End If
-            'P-220 end
 
             'Common document and terms fields
 
@@ -74,9 +72,9 @@ Partial Public Class clsUDO
             strSummaryStart += " ISNULL(D.DEPARTMENT,'') AS DEPARTMENT," & vbCrLf
             ' Department and division names are null when there is no matching row for the
             ' company. The codes themselves print as ''.
-            strSummaryStart += " (SELECT DESCRIPTION FROM DSDBA.DEPARTMENTS WHERE DEPARTMENT = D.DEPARTMENT AND COMPANY = D.COMPANY) AS DEPARTMENT_NAME," & vbCrLf 'P-1274
+            strSummaryStart += " (SELECT DESCRIPTION FROM DSDBA.DEPARTMENTS WHERE DEPARTMENT = D.DEPARTMENT AND COMPANY = D.COMPANY) AS DEPARTMENT_NAME," & vbCrLf
             strSummaryStart += " ISNULL(D.DIVISION,'') AS DIVISION," & vbCrLf
-            strSummaryStart += " (SELECT DESCRIPTION FROM DSDBA.DIVISIONS WHERE DIVISION = D.DIVISION AND COMPANY = D.COMPANY) AS DIVISION_NAME," & vbCrLf 'P-1274
+            strSummaryStart += " (SELECT DESCRIPTION FROM DSDBA.DIVISIONS WHERE DIVISION = D.DIVISION AND COMPANY = D.COMPANY) AS DIVISION_NAME," & vbCrLf
             strSummaryStart += " D.REFERENCE," & vbCrLf
             strSummaryStart += " D.REFERENCE_1 AS DOCUMENTS_REFERENCE_1," & vbCrLf
             strSummaryStart += " D.REFERENCE_2 AS DOCUMENTS_REFERENCE_2," & vbCrLf
@@ -112,7 +110,7 @@ Partial Public Class clsUDO
             ' From version 305 the tax country and number come from DSDBA.ACCOUNTS, and before
             ' that from SQSDBA.M_NAMEACCOUNT. The GROUP BY repeats this switch and must match
             ' it.
-            If dl.DreamVersion >= 305 Then 'P-541
+            If dl.DreamVersion >= 305 Then
                 strSummaryStart += " ISNULL(A.TAXCTRYCODE,'No') AS TAXCTRYCODE," & vbCrLf
                 strSummaryStart += " ISNULL(A.TAXNUMBER,'No') AS TAXNUMBER," & vbCrLf
             Else
@@ -133,14 +131,14 @@ Partial Public Class clsUDO
             strSummaryStart += " A.URL as ACCOUNT_URL," & vbCrLf
             strSummaryStart += " D.HOME_NET_VALUE," & vbCrLf
             strSummaryStart += " D.NET_RETAIL_VALUE," & vbCrLf
-            strSummaryStart += " D.TRADE_DISCOUNT AS DOC_TRADE_DISCOUNT," & vbCrLf 'P-4872x
+            strSummaryStart += " D.TRADE_DISCOUNT AS DOC_TRADE_DISCOUNT," & vbCrLf
             strSummaryStart += " D.SETTLEMENT_SEQNO," & vbCrLf
-            strSummaryStart += " D.VAT_CODE_RATE1," & vbCrLf 'P-1203
-            strSummaryStart += " D.VAT_CODE_RATE2," & vbCrLf 'P-1203
-            strSummaryStart += " D.VAT_CODE_RATE3," & vbCrLf 'P-1203
-            strSummaryStart += " D.VAT_TOTAL_RATE1," & vbCrLf 'P-792
-            strSummaryStart += " D.VAT_TOTAL_RATE2," & vbCrLf 'P-792
-            strSummaryStart += " D.VAT_TOTAL_RATE3," & vbCrLf 'P-792
+            strSummaryStart += " D.VAT_CODE_RATE1," & vbCrLf
+            strSummaryStart += " D.VAT_CODE_RATE2," & vbCrLf
+            strSummaryStart += " D.VAT_CODE_RATE3," & vbCrLf
+            strSummaryStart += " D.VAT_TOTAL_RATE1," & vbCrLf
+            strSummaryStart += " D.VAT_TOTAL_RATE2," & vbCrLf
+            strSummaryStart += " D.VAT_TOTAL_RATE3," & vbCrLf
             ' Each rate total is wrapped in ISNULL, so a missing rate adds 0 instead of
             ' nulling the sum. For example, 20 + null + 5 gives 25.
             strSummaryStart += " ISNULL(D.VAT_TOTAL_RATE1,0) + ISNULL(D.VAT_TOTAL_RATE2,0) + ISNULL(D.VAT_TOTAL_RATE3,0) AS HOME_VAT_VALUE," & vbCrLf
@@ -196,56 +194,56 @@ Partial Public Class clsUDO
             ' none.
             strSummaryStart += " COALESCE(C2.SYMBOL,HC.SYMBOL,C1.SYMBOL) AS DOCUMENT_CURRENCY_SYMBOL," & vbCrLf
             strSummaryStart += " D.HOME_CURRENCY," & vbCrLf
-            strSummaryStart += " D.DOCUMENT_EXCH_RATE," & vbCrLf 'P-470
-            strSummaryStart += " D.STOCK_LOCATION," & vbCrLf 'P-569
-            strSummaryStart += " D.STOCK_SUBLOCATION," & vbCrLf 'P-569
-            strSummaryStart += " D.TRANSF_FROM_LOC," & vbCrLf 'P-569
-            strSummaryStart += " D.TRANSF_FROM_SUBLOC," & vbCrLf 'P-569
+            strSummaryStart += " D.DOCUMENT_EXCH_RATE," & vbCrLf
+            strSummaryStart += " D.STOCK_LOCATION," & vbCrLf
+            strSummaryStart += " D.STOCK_SUBLOCATION," & vbCrLf
+            strSummaryStart += " D.TRANSF_FROM_LOC," & vbCrLf
+            strSummaryStart += " D.TRANSF_FROM_SUBLOC," & vbCrLf
             strSummaryStart += " D.OBJECTS," & vbCrLf
-            strSummaryStart += " ISNULL(D.DELIVERY_TERMS,'') AS DELIVERY_TERMS," & vbCrLf 'p-1593
+            strSummaryStart += " ISNULL(D.DELIVERY_TERMS,'') AS DELIVERY_TERMS," & vbCrLf
             ' Delivery terms and transport messages are left-joined, so an unknown code prints
             ' ''.
-            strSummaryStart += " ISNULL(DM.MESSAGE,'') AS TERMS_MESSAGE," & vbCrLf 'P-960
-            strSummaryStart += " ISNULL(D.TRANSPORT,'') AS TRANSPORT," & vbCrLf 'P-218
-            strSummaryStart += " ISNULL(TM.MESSAGE,'') AS TRANSPORT_MESSAGE," & vbCrLf 'P-960
+            strSummaryStart += " ISNULL(DM.MESSAGE,'') AS TERMS_MESSAGE," & vbCrLf
+            strSummaryStart += " ISNULL(D.TRANSPORT,'') AS TRANSPORT," & vbCrLf
+            strSummaryStart += " ISNULL(TM.MESSAGE,'') AS TRANSPORT_MESSAGE," & vbCrLf
             strSummaryStart += " D.TRANSACTION_TYPE," & vbCrLf '1.6.3
             strSummaryStart += " D.COUNTRY_OF_ORIGIN," & vbCrLf '1.6.3
-            strSummaryStart += " ISNULL(CTRYO.COUNTRY,'') AS COUNTRY_OF_ORIGIN_NAME," & vbCrLf 'P-3359, RCS 128
-            strSummaryStart += " D.EU_COUNTRY," & vbCrLf 'P-560
-            strSummaryStart += " ISNULL(CTRYD.COUNTRY,'') AS EU_COUNTRY_NAME," & vbCrLf 'P-3359, RCS 128
+            strSummaryStart += " ISNULL(CTRYO.COUNTRY,'') AS COUNTRY_OF_ORIGIN_NAME," & vbCrLf
+            strSummaryStart += " D.EU_COUNTRY," & vbCrLf
+            strSummaryStart += " ISNULL(CTRYD.COUNTRY,'') AS EU_COUNTRY_NAME," & vbCrLf
             strSummaryStart += " D.PACKED_WITH_DOC," & vbCrLf
             strSummaryStart += " D.REQUISITIONER," & vbCrLf
             strSummaryStart += " D.PARENT_DOCUMENT_NO," & vbCrLf
             strSummaryStart += " D.REPLACES_DOC_NO," & vbCrLf
-            strSummaryStart += " D.COPIES_PRINTED," & vbCrLf 'Ticket 15580
-            strSummaryStart += " D.PROJECT1," & vbCrLf 'P-1310
-            strSummaryStart += " D.PROJECT2," & vbCrLf 'P-1310
-            strSummaryStart += " D.PROJECT3," & vbCrLf 'P-1310
-            strSummaryStart += " D.ADDRESS_NAME," & vbCrLf 'P-1653
-            strSummaryStart += " D.ADDRESS1," & vbCrLf 'P-1653
-            strSummaryStart += " D.ADDRESS2," & vbCrLf 'P-1653
-            strSummaryStart += " D.ADDRESS3," & vbCrLf 'P-1653
-            strSummaryStart += " D.COUNTY," & vbCrLf 'P-1653
-            strSummaryStart += " D.POST_TOWN," & vbCrLf 'P-1653
-            strSummaryStart += " D.POST_CODE," & vbCrLf 'P-1653
-            strSummaryStart += " D.COUNTRY," & vbCrLf 'P-1653
-            strSummaryStart += " D.DELY_ADDRESS_NAME," & vbCrLf 'P-1653
-            strSummaryStart += " D.DELY_ADDRESS1," & vbCrLf 'P-1653
-            strSummaryStart += " D.DELY_ADDRESS2," & vbCrLf 'P-1653
-            strSummaryStart += " D.DELY_ADDRESS3," & vbCrLf 'P-1653
-            strSummaryStart += " D.DELY_POST_TOWN," & vbCrLf 'P-1653
-            strSummaryStart += " D.DELY_COUNTY," & vbCrLf 'P-1653
-            strSummaryStart += " D.DELY_POST_CODE," & vbCrLf 'P-1653
-            strSummaryStart += " D.DELY_COUNTRY," & vbCrLf 'P-1653
-            strSummaryStart += " D.INV_ADDRESS_NAME," & vbCrLf 'P-1653
-            strSummaryStart += " D.INV_ADDRESS1," & vbCrLf 'P-1653
-            strSummaryStart += " D.INV_ADDRESS2," & vbCrLf 'P-1653
-            strSummaryStart += " D.INV_ADDRESS3," & vbCrLf 'P-1653
-            strSummaryStart += " D.INV_POST_TOWN," & vbCrLf 'P-1653
-            strSummaryStart += " D.INV_COUNTY," & vbCrLf 'P-1653
-            strSummaryStart += " D.INV_POST_CODE," & vbCrLf 'P-1653
-            strSummaryStart += " D.INV_COUNTRY," & vbCrLf 'P-1653
-            strSummaryStart += " A_AD.TAG_VALUE," & vbCrLf 'P-1653'P-4450
+            strSummaryStart += " D.COPIES_PRINTED," & vbCrLf
+            strSummaryStart += " D.PROJECT1," & vbCrLf
+            strSummaryStart += " D.PROJECT2," & vbCrLf
+            strSummaryStart += " D.PROJECT3," & vbCrLf
+            strSummaryStart += " D.ADDRESS_NAME," & vbCrLf
+            strSummaryStart += " D.ADDRESS1," & vbCrLf
+            strSummaryStart += " D.ADDRESS2," & vbCrLf
+            strSummaryStart += " D.ADDRESS3," & vbCrLf
+            strSummaryStart += " D.COUNTY," & vbCrLf
+            strSummaryStart += " D.POST_TOWN," & vbCrLf
+            strSummaryStart += " D.POST_CODE," & vbCrLf
+            strSummaryStart += " D.COUNTRY," & vbCrLf
+            strSummaryStart += " D.DELY_ADDRESS_NAME," & vbCrLf
+            strSummaryStart += " D.DELY_ADDRESS1," & vbCrLf
+            strSummaryStart += " D.DELY_ADDRESS2," & vbCrLf
+            strSummaryStart += " D.DELY_ADDRESS3," & vbCrLf
+            strSummaryStart += " D.DELY_POST_TOWN," & vbCrLf
+            strSummaryStart += " D.DELY_COUNTY," & vbCrLf
+            strSummaryStart += " D.DELY_POST_CODE," & vbCrLf
+            strSummaryStart += " D.DELY_COUNTRY," & vbCrLf
+            strSummaryStart += " D.INV_ADDRESS_NAME," & vbCrLf
+            strSummaryStart += " D.INV_ADDRESS1," & vbCrLf
+            strSummaryStart += " D.INV_ADDRESS2," & vbCrLf
+            strSummaryStart += " D.INV_ADDRESS3," & vbCrLf
+            strSummaryStart += " D.INV_POST_TOWN," & vbCrLf
+            strSummaryStart += " D.INV_COUNTY," & vbCrLf
+            strSummaryStart += " D.INV_POST_CODE," & vbCrLf
+            strSummaryStart += " D.INV_COUNTRY," & vbCrLf
+            strSummaryStart += " A_AD.TAG_VALUE," & vbCrLf
             strSummaryStart += " I_AD.TAG_VALUE as INV_TAG_VALUE," & vbCrLf
             strSummaryStart += " D_AD.TAG_VALUE as DELY_TAG_VALUE," & vbCrLf
 
@@ -255,7 +253,7 @@ Partial Public Class clsUDO
                 strSummaryStart += " D.PAYMENT_TERM_CODE," & vbCrLf '1.6.4
                 ' With no matching term for the code and company, the fixed text 'Standard
                 ' Terms Apply' prints.
-                strSummaryStart += " (SELECT ISNULL((SELECT PAYMENT_TERM FROM DSDBA.PAYMENT_TERMS WHERE PAYMENT_TERM_CODE = D.PAYMENT_TERM_CODE AND COMPANY = D.COMPANY),'Standard Terms Apply')) AS PAYMENT_TERM," & vbCrLf 'Ticket 15830 
+                strSummaryStart += " (SELECT ISNULL((SELECT PAYMENT_TERM FROM DSDBA.PAYMENT_TERMS WHERE PAYMENT_TERM_CODE = D.PAYMENT_TERM_CODE AND COMPANY = D.COMPANY),'Standard Terms Apply')) AS PAYMENT_TERM," & vbCrLf
             End If
 
 
@@ -267,25 +265,25 @@ Partial Public Class clsUDO
                 ' with its detail counterpart.
                 strSummaryStart += " DI.ITEM_ID," & vbCrLf
                 ' Summary rows carry replica 0, which keeps them apart in the replica sort.
-                strSummaryStart += " 0 as REPLICA_ITEM_SEQ," & vbCrLf 'Ticket 14867
+                strSummaryStart += " 0 as REPLICA_ITEM_SEQ," & vbCrLf
                 strSummaryStart += " MIN(LINE_NO) AS LINE_NO," & vbCrLf
                 strSummaryStart += " DI.DESCRIPTION," & vbCrLf
                 strSummaryStart += " LEFT(DI.DESCRIPTION,40) AS SHORT_DESCRIPTION," & vbCrLf
                 ' PRINT_DESCRIPTION falls back to DESCRIPTION when it is null.
-                strSummaryStart += " ISNULL(DI.PRINT_DESCRIPTION, DI.DESCRIPTION) as PRINT_DESCRIPTION," & vbCrLf 'P-11499
+                strSummaryStart += " ISNULL(DI.PRINT_DESCRIPTION, DI.DESCRIPTION) as PRINT_DESCRIPTION," & vbCrLf
                 strSummaryStart += " 0 AS ITEM_DELIVERY_DATE," & vbCrLf
                 strSummaryStart += " 0 AS COMBINED_DELIVERY_DATE," & vbCrLf
                 strSummaryStart += " '' AS ITEM_COMMENTS," & vbCrLf
                 strSummaryStart += " '' AS ITEM_INTERNAL_COMMENTS," & vbCrLf
                 strSummaryStart += " '' AS ITEM_REFERENCE," & vbCrLf
                 strSummaryStart += " '' AS ITEM_DEPARTMENT," & vbCrLf
-                strSummaryStart += " '' AS ACCOUNT," & vbCrLf 'P-4070
-                strSummaryStart += " '' AS L3_ACCOUNT," & vbCrLf 'P-4070
+                strSummaryStart += " '' AS ACCOUNT," & vbCrLf
+                strSummaryStart += " '' AS L3_ACCOUNT," & vbCrLf
                 strSummaryStart += " DI.NOMINAL AS ITEM_NOMINAL," & vbCrLf
                 strSummaryStart += " '' AS ITEM_STATUS," & vbCrLf
                 strSummaryStart += " '' AS ITEM_INVOICE_STATUS," & vbCrLf
-                strSummaryStart += " '' AS ITEM_STATUS_NAME," & vbCrLf 'P-1274
-                strSummaryStart += " '' AS ITEM_INV_STATUS_NAME," & vbCrLf 'P-1274
+                strSummaryStart += " '' AS ITEM_STATUS_NAME," & vbCrLf
+                strSummaryStart += " '' AS ITEM_INV_STATUS_NAME," & vbCrLf
                 'Site specifics.
                 If dl.LicenceDetails.CompanyName = clsPeppersConstants.LicenceName Then
                     strSummaryStart += " ISNULL(DI.CUSTOMER_ITEM_ID,'') AS CUSTOMER_ITEM_ID," & vbCrLf
@@ -298,21 +296,21 @@ Partial Public Class clsUDO
                 strSummaryStart += " ISNULL(DI.LINE_NO,1) AS LINE_NO," & vbCrLf
                 strSummaryStart += " DI.DESCRIPTION," & vbCrLf
                 strSummaryStart += " LEFT(DI.DESCRIPTION,40) AS SHORT_DESCRIPTION," & vbCrLf
-                strSummaryStart += " ISNULL(DI.PRINT_DESCRIPTION, DI.DESCRIPTION) as PRINT_DESCRIPTION," & vbCrLf 'P-11499
+                strSummaryStart += " ISNULL(DI.PRINT_DESCRIPTION, DI.DESCRIPTION) as PRINT_DESCRIPTION," & vbCrLf
                 strSummaryStart += " DI.DELIVERY_DATE AS ITEM_DELIVERY_DATE," & vbCrLf
                 ' A line without its own delivery date takes the document's date.
-                strSummaryStart += " ISNULL(DI.DELIVERY_DATE, D.DELIVERY_DATE) AS COMBINED_DELIVERY_DATE," & vbCrLf 'P-520
+                strSummaryStart += " ISNULL(DI.DELIVERY_DATE, D.DELIVERY_DATE) AS COMBINED_DELIVERY_DATE," & vbCrLf
                 strSummaryStart += " DI.COMMENTS AS ITEM_COMMENTS," & vbCrLf
                 strSummaryStart += " DI.INTERNAL_COMMENTS AS ITEM_INTERNAL_COMMENTS," & vbCrLf
                 strSummaryStart += " DI.REFERENCE AS ITEM_REFERENCE," & vbCrLf
-                strSummaryStart += " DI.DEPARTMENT AS ITEM_DEPARTMENT," & vbCrLf 'P-1445
-                strSummaryStart += " DI.ACCOUNT," & vbCrLf 'P-4070
-                strSummaryStart += " DI.L3_ACCOUNT," & vbCrLf 'P-4070
+                strSummaryStart += " DI.DEPARTMENT AS ITEM_DEPARTMENT," & vbCrLf
+                strSummaryStart += " DI.ACCOUNT," & vbCrLf
+                strSummaryStart += " DI.L3_ACCOUNT," & vbCrLf
                 strSummaryStart += " DI.NOMINAL AS ITEM_NOMINAL," & vbCrLf
                 strSummaryStart += " DI.STATUS AS ITEM_STATUS," & vbCrLf
                 strSummaryStart += " DI.INVOICE_STATUS AS ITEM_INVOICE_STATUS," & vbCrLf
-                strSummaryStart += " (SELECT ISNULL((SELECT S.DESCRIPTION FROM DSDBA.DOC_ITEM_STATUS S WHERE S.STATUS = DI.STATUS),'')) AS ITEM_STATUS_NAME," & vbCrLf 'P-1274
-                strSummaryStart += " (SELECT ISNULL((SELECT S.DESCRIPTION FROM DSDBA.DOC_ITEM_STATUS S WHERE S.STATUS = DI.INVOICE_STATUS),'')) AS ITEM_INV_STATUS_NAME," & vbCrLf 'P-1274
+                strSummaryStart += " (SELECT ISNULL((SELECT S.DESCRIPTION FROM DSDBA.DOC_ITEM_STATUS S WHERE S.STATUS = DI.STATUS),'')) AS ITEM_STATUS_NAME," & vbCrLf
+                strSummaryStart += " (SELECT ISNULL((SELECT S.DESCRIPTION FROM DSDBA.DOC_ITEM_STATUS S WHERE S.STATUS = DI.INVOICE_STATUS),'')) AS ITEM_INV_STATUS_NAME," & vbCrLf
                 'Site specifics.
                 If dl.LicenceDetails.CompanyName = clsPeppersConstants.LicenceName Then
                     strSummaryStart += " ISNULL(DI.CUSTOMER_ITEM_ID,'') AS CUSTOMER_ITEM_ID," & vbCrLf
@@ -337,9 +335,8 @@ Partial Public Class clsUDO
                 End If
             End If
 
-            'P-520 moved the below fields from above replacement summarised product information by GROUP_ID
-            If blnSummariseItem = True Then 'P-4450
-                'P-8539.
+            'moved the below fields from above replacement summarised product information by GROUP_ID
+            If blnSummariseItem = True Then
                 If blnUseQuantityAndPriceAsEntered Then
                     ' With quantities as entered, DI.QUANTITY is taken to be in the line's
                     ' unit and is multiplied up. Otherwise it is divided down. For example,
@@ -358,27 +355,26 @@ Partial Public Class clsUDO
                 strSummaryStart += " SUM(ISNULL(DI.OUTSTANDING_QTY,0)) AS OUTSTANDING_QTY," & vbCrLf
                 ' Manufactured means ordered minus outstanding. For example, 10 - 4 gives 6.
                 ' This uses DI.QUANTITY before any unit conversion.
-                strSummaryStart += " SUM(DI.QUANTITY) - SUM(ISNULL(DI.OUTSTANDING_QTY,0)) AS MANUFACTURED_QTY," & vbCrLf 'P-2076
-                strSummaryStart += " SUM(ISNULL(DI.STOCKTAKE_QUANTITY,0)) AS STOCKTAKE_QTY," & vbCrLf 'P-3471
+                strSummaryStart += " SUM(DI.QUANTITY) - SUM(ISNULL(DI.OUTSTANDING_QTY,0)) AS MANUFACTURED_QTY," & vbCrLf
+                strSummaryStart += " SUM(ISNULL(DI.STOCKTAKE_QUANTITY,0)) AS STOCKTAKE_QTY," & vbCrLf
                 ' Summary rows do not look at the parent document.
                 strSummaryStart += " 0 AS PARENT_UNDELIVERED," & vbCrLf
             Else
-                'P-8539
                 If blnUseQuantityAndPriceAsEntered Then
                     ' The same conversion as the summary block, applied per line: 24 entered
                     ' at factor 12 prints QUANTITY 288.
-                    strSummaryStart += " DI.QUANTITY * UOM.CONV_FACTOR AS QUANTITY," & vbCrLf 'P-1251
+                    strSummaryStart += " DI.QUANTITY * UOM.CONV_FACTOR AS QUANTITY," & vbCrLf
                     strSummaryStart += " DI.QUANTITY AS DOCUMENT_QTY," & vbCrLf
                 Else
-                    strSummaryStart += " DI.QUANTITY," & vbCrLf 'P-1251
+                    strSummaryStart += " DI.QUANTITY," & vbCrLf
                     strSummaryStart += " DI.QUANTITY / UOM.CONV_FACTOR AS DOCUMENT_QTY," & vbCrLf
                 End If
 
                 strSummaryStart += " ISNULL(DI.DELIVERED_QUANTITY,0) AS DELIVERED_QTY," & vbCrLf
                 strSummaryStart += " ISNULL(DI.OUTSTANDING_QTY,0) AS OUTSTANDING_QTY," & vbCrLf
                 ' The same rule per line: 10 ordered with 4 outstanding gives 6.
-                strSummaryStart += " DI.QUANTITY - ISNULL(DI.OUTSTANDING_QTY,0) AS MANUFACTURED_QTY," & vbCrLf 'P-2076
-                strSummaryStart += " ISNULL(DI.STOCKTAKE_QUANTITY,0) AS STOCKTAKE_QTY," & vbCrLf 'P-3471
+                strSummaryStart += " DI.QUANTITY - ISNULL(DI.OUTSTANDING_QTY,0) AS MANUFACTURED_QTY," & vbCrLf
+                strSummaryStart += " ISNULL(DI.STOCKTAKE_QUANTITY,0) AS STOCKTAKE_QTY," & vbCrLf
                 ' Reads the undelivered quantity from the parent document found through
                 ' PARENT_DOCUMENT_NO. It is null without a parent. As a scalar subquery it
                 ' must return at most one row, or the statement fails.
@@ -386,15 +382,15 @@ Partial Public Class clsUDO
                 strSummaryStart += " FROM DSDBA.DOCUMENT_ITEMS" & vbCrLf
                 strSummaryStart += " WHERE DOCUMENT_NO = (SELECT PARENT_DOCUMENT_NO" & vbCrLf
                 strSummaryStart += " FROM DSDBA.DOCUMENTS" & vbCrLf
-                strSummaryStart += " WHERE DOCUMENT_NO = DI.DOCUMENT_NO" & vbCrLf 'P-1135
-                strSummaryStart += " AND ITEM_ID = DI.ITEM_ID" & vbCrLf 'P-1135
-                strSummaryStart += " AND REPLICA_ITEM_SEQ = DI.REPLICA_ITEM_SEQ)) AS PARENT_UNDELIVERED," & vbCrLf 'P-1074, P-1135
+                strSummaryStart += " WHERE DOCUMENT_NO = DI.DOCUMENT_NO" & vbCrLf
+                strSummaryStart += " AND ITEM_ID = DI.ITEM_ID" & vbCrLf
+                strSummaryStart += " AND REPLICA_ITEM_SEQ = DI.REPLICA_ITEM_SEQ)) AS PARENT_UNDELIVERED," & vbCrLf
             End If
 
-            If blnSummariseItem = True Then 'p-4870
+            If blnSummariseItem = True Then
                 strSummaryStart += " 0 AS DOCUMENT_PRICE," & vbCrLf
                 strSummaryStart += " 0 AS ITEM_PRICE," & vbCrLf
-                strSummaryStart += " 0 AS ORIGINAL_ITEM_PRICE," & vbCrLf 'P-4871
+                strSummaryStart += " 0 AS ORIGINAL_ITEM_PRICE," & vbCrLf
                 ' This unnamed column fills the position of PRICE_BEFORE_DISCOUNT in the
                 ' detail block.
                 strSummaryStart += " 0," & vbCrLf
@@ -409,9 +405,9 @@ Partial Public Class clsUDO
                 strSummaryStart += " SUM(DI.PRICE * DI.QUANTITY) AS ITEM_HOME_PREDISC_VALUE," & vbCrLf
                 strSummaryStart += " SUM(DI.DOCUMENT_PRICE * DI.QUANTITY) AS ITEM_DOCUMENT_PREDISC_VALUE," & vbCrLf
             Else
-                strSummaryStart += " DI.DOCUMENT_PRICE," & vbCrLf 'P-350
+                strSummaryStart += " DI.DOCUMENT_PRICE," & vbCrLf
                 strSummaryStart += " DI.PRICE AS ITEM_PRICE," & vbCrLf '1.6.4
-                strSummaryStart += " DI.ORIGINAL_NET_PRICE AS ORIGINAL_ITEM_PRICE," & vbCrLf 'P-4871
+                strSummaryStart += " DI.ORIGINAL_NET_PRICE AS ORIGINAL_ITEM_PRICE," & vbCrLf
                 ' Works the discount back out of the net price. For example, a price of 90 at
                 ' 10% discount gives 90 / 90 * 100 = 100. A discount of exactly 100 gives NULL.
                 strSummaryStart += " DI.DOCUMENT_PRICE/NULLIF(100-ISNULL(DI.TRADE_DISCOUNT,0),0)*100 AS PRICE_BEFORE_DISCOUNT," & vbCrLf
@@ -428,7 +424,7 @@ Partial Public Class clsUDO
             ' A non-empty override code wins over the line's TAX_CODE. Both columns then
             ' appear in the summary GROUP BY.
             If blnOverrideVATCodeExists Then
-                strSummaryStart += " CASE WHEN ISNULL(DI.OVERRIDE_VAT_CODE,'') <> '' THEN DI.OVERRIDE_VAT_CODE ELSE DI.TAX_CODE END AS ITEM_TAX_CODE," & vbCrLf 'P-400
+                strSummaryStart += " CASE WHEN ISNULL(DI.OVERRIDE_VAT_CODE,'') <> '' THEN DI.OVERRIDE_VAT_CODE ELSE DI.TAX_CODE END AS ITEM_TAX_CODE," & vbCrLf
             Else
                 strSummaryStart += " DI.TAX_CODE AS ITEM_TAX_CODE," & vbCrLf
             End If
@@ -450,162 +446,160 @@ Partial Public Class clsUDO
             strSummaryStart += " DT.MODULE," & vbCrLf
             ' This expression is repeated exactly in the GROUP BY. Change both together. The
             ' column has no name.
-            strSummaryStart += " CASE DT.MODULE" & vbCrLf 'P-520
-            strSummaryStart += " WHEN 'PU' THEN I.PURCH_UOM" & vbCrLf 'P-520
-            strSummaryStart += " WHEN 'SA' THEN I.SALES_UOM" & vbCrLf 'P-520
-            strSummaryStart += " ELSE I.SKU_UNITS END," & vbCrLf 'P-520
+            strSummaryStart += " CASE DT.MODULE" & vbCrLf
+            strSummaryStart += " WHEN 'PU' THEN I.PURCH_UOM" & vbCrLf
+            strSummaryStart += " WHEN 'SA' THEN I.SALES_UOM" & vbCrLf
+            strSummaryStart += " ELSE I.SKU_UNITS END," & vbCrLf
             If blnSummariseItem = True Then
-                strSummaryStart += " '' AS STOCK_SUBLOCATION," & vbCrLf 'P-4454
-                strSummaryStart += " '' AS TRANSF_FROM_SUBLOC," & vbCrLf 'P-4454
-                strSummaryStart += " '' AS ITEM_LOCATION," & vbCrLf 'P-222
-                strSummaryStart += " '' AS TF_ITEM_LOCATION," & vbCrLf 'P-222
-                strSummaryStart += " '' AS OBJECTS," & vbCrLf 'P-538
-                strSummaryStart += " '' AS SPEC_ID," & vbCrLf 'p-1216
+                strSummaryStart += " '' AS STOCK_SUBLOCATION," & vbCrLf
+                strSummaryStart += " '' AS TRANSF_FROM_SUBLOC," & vbCrLf
+                strSummaryStart += " '' AS ITEM_LOCATION," & vbCrLf
+                strSummaryStart += " '' AS TF_ITEM_LOCATION," & vbCrLf
+                strSummaryStart += " '' AS OBJECTS," & vbCrLf
+                strSummaryStart += " '' AS SPEC_ID," & vbCrLf
                 strSummaryStart += " SUM(DI.MASS) AS MASS," & vbCrLf
                 strSummaryStart += " '' AS ITEM_COUNTRY_OF_ORIGIN," & vbCrLf '1.6.3
                 strSummaryStart += " '' AS COMMODITY_CODE," & vbCrLf '1.6.3
-                strSummaryStart += " '' AS REQUISITIONER," & vbCrLf 'P-423
-                strSummaryStart += " '' AS REQUIRED_BY," & vbCrLf 'P-424
+                strSummaryStart += " '' AS REQUISITIONER," & vbCrLf
+                strSummaryStart += " '' AS REQUIRED_BY," & vbCrLf
                 strSummaryStart += " '' AS ITEM_PARENT_DOCUMENT_NO," & vbCrLf
                 ' The summary block adds matrix placeholders under the same flag as the detail
                 ' block, so the column counts stay aligned.
                 If blnMatrixPrint Then
                     strSummaryStart += " '' AS ITEM_PARENT_REFERENCE," & vbCrLf
-                    strSummaryStart += " '' AS ITEM_PARENT_REFERENCE_1," & vbCrLf 'P-1367
-                    strSummaryStart += " '' AS ITEM_PARENT_REFERENCE_2," & vbCrLf 'P-1367
-                    strSummaryStart += " '' AS ITEM_PARENT_REFERENCE_3," & vbCrLf 'P-1367
-                    strSummaryStart += " '' AS ITEM_PARENT_DELIVERY_DATE," & vbCrLf 'P-316
-                    strSummaryStart += " '' AS MATRIX_CODE," & vbCrLf 'P-316
-                    strSummaryStart += " '' AS ATTRIBUTE_1," & vbCrLf 'P-316
-                    strSummaryStart += " '' AS ATTRIBUTE_2," & vbCrLf 'P-316
+                    strSummaryStart += " '' AS ITEM_PARENT_REFERENCE_1," & vbCrLf
+                    strSummaryStart += " '' AS ITEM_PARENT_REFERENCE_2," & vbCrLf
+                    strSummaryStart += " '' AS ITEM_PARENT_REFERENCE_3," & vbCrLf
+                    strSummaryStart += " '' AS ITEM_PARENT_DELIVERY_DATE," & vbCrLf
+                    strSummaryStart += " '' AS MATRIX_CODE," & vbCrLf
+                    strSummaryStart += " '' AS ATTRIBUTE_1," & vbCrLf
+                    strSummaryStart += " '' AS ATTRIBUTE_2," & vbCrLf
                 End If
             Else
-                strSummaryStart += " DI.STOCK_SUBLOCATION," & vbCrLf 'P-4454
-                strSummaryStart += " DI.TRANSF_FROM_SUBLOC," & vbCrLf 'P-4454
-                strSummaryStart += " (SELECT DESCRIPTION FROM DSDBA.STOCK_LOCATIONS" & vbCrLf 'P-222
-                strSummaryStart += " WHERE COMPANY = D.COMPANY " & vbCrLf 'P-1135
-                strSummaryStart += " AND STOCK_LOCATION = DI.STOCK_SUBLOCATION) AS ITEM_LOCATION," & vbCrLf 'P-222, P-4454
-                strSummaryStart += " (SELECT DESCRIPTION FROM DSDBA.STOCK_LOCATIONS" & vbCrLf 'P-222
-                strSummaryStart += " WHERE COMPANY = D.COMPANY " & vbCrLf 'P-1135
-                strSummaryStart += " AND STOCK_LOCATION = DI.TRANSF_FROM_SUBLOC) AS TF_ITEM_LOCATION," & vbCrLf 'P-222, P-4454
-                strSummaryStart += " DI.OBJECTS," & vbCrLf 'P-538
-                strSummaryStart += " DI.SPEC_ID," & vbCrLf 'P-1216
+                strSummaryStart += " DI.STOCK_SUBLOCATION," & vbCrLf
+                strSummaryStart += " DI.TRANSF_FROM_SUBLOC," & vbCrLf
+                strSummaryStart += " (SELECT DESCRIPTION FROM DSDBA.STOCK_LOCATIONS" & vbCrLf
+                strSummaryStart += " WHERE COMPANY = D.COMPANY " & vbCrLf
+                strSummaryStart += " AND STOCK_LOCATION = DI.STOCK_SUBLOCATION) AS ITEM_LOCATION," & vbCrLf
+                strSummaryStart += " (SELECT DESCRIPTION FROM DSDBA.STOCK_LOCATIONS" & vbCrLf
+                strSummaryStart += " WHERE COMPANY = D.COMPANY " & vbCrLf
+                strSummaryStart += " AND STOCK_LOCATION = DI.TRANSF_FROM_SUBLOC) AS TF_ITEM_LOCATION," & vbCrLf
+                strSummaryStart += " DI.OBJECTS," & vbCrLf
+                strSummaryStart += " DI.SPEC_ID," & vbCrLf
                 strSummaryStart += " DI.MASS," & vbCrLf
                 ' Country of origin falls back to the document's. The commodity code falls
                 ' back to the item's.
                 strSummaryStart += " ISNULL(DI.COUNTRY_OF_ORIGIN,D.COUNTRY_OF_ORIGIN) AS ITEM_COUNTRY_OF_ORIGIN," & vbCrLf '1.6.3
-                strSummaryStart += " ISNULL(DI.COMMODITY_CODE,I.COMMODITY_CODE) AS COMMODITY_CODE," & vbCrLf '1.6.3 'P-3614
-                strSummaryStart += " DI.REQUISITIONER," & vbCrLf 'P-423
-                strSummaryStart += " DI.REQUIRED_BY," & vbCrLf 'P-424
+                strSummaryStart += " ISNULL(DI.COMMODITY_CODE,I.COMMODITY_CODE) AS COMMODITY_CODE," & vbCrLf
+                strSummaryStart += " DI.REQUISITIONER," & vbCrLf
+                strSummaryStart += " DI.REQUIRED_BY," & vbCrLf
                 strSummaryStart += " DI.PARENT_DOCUMENT_NO AS ITEM_PARENT_DOCUMENT_NO," & vbCrLf
                 If blnMatrixPrint Then
                     strSummaryStart += " (SELECT REFERENCE FROM DSDBA.DOCUMENTS WHERE COMPANY = D.COMPANY AND DOCUMENT_NO = DI.PARENT_DOCUMENT_NO) AS ITEM_PARENT_REFERENCE," & vbCrLf
-                    strSummaryStart += " (SELECT REFERENCE_1 FROM DSDBA.DOCUMENTS WHERE COMPANY = D.COMPANY AND DOCUMENT_NO = DI.PARENT_DOCUMENT_NO) AS ITEM_PARENT_REFERENCE_1," & vbCrLf 'P-1367
-                    strSummaryStart += " (SELECT REFERENCE_2 FROM DSDBA.DOCUMENTS WHERE COMPANY = D.COMPANY AND DOCUMENT_NO = DI.PARENT_DOCUMENT_NO) AS ITEM_PARENT_REFERENCE_2," & vbCrLf 'P-1367
-                    strSummaryStart += " (SELECT REFERENCE_3 FROM DSDBA.DOCUMENTS WHERE COMPANY = D.COMPANY AND DOCUMENT_NO = DI.PARENT_DOCUMENT_NO) AS ITEM_PARENT_REFERENCE_3," & vbCrLf 'P-1367
-                    strSummaryStart += " (SELECT DELIVERY_DATE FROM DSDBA.DOCUMENTS WHERE COMPANY = D.COMPANY AND DOCUMENT_NO = DI.PARENT_DOCUMENT_NO) AS ITEM_PARENT_DELIVERY_DATE," & vbCrLf 'P-316
-                    strSummaryStart += " ISNULL(IG.MATRIX_CODE,'') AS MATRIX_CODE," & vbCrLf 'p-316
-                    strSummaryStart += " ISNULL(ME1.ENTRY_CODE,'') AS ATTRIBUTE_1," & vbCrLf 'p-316
-                    strSummaryStart += " ISNULL(ME2.ENTRY_CODE,'') AS ATTRIBUTE_2," & vbCrLf 'p-316
+                    strSummaryStart += " (SELECT REFERENCE_1 FROM DSDBA.DOCUMENTS WHERE COMPANY = D.COMPANY AND DOCUMENT_NO = DI.PARENT_DOCUMENT_NO) AS ITEM_PARENT_REFERENCE_1," & vbCrLf
+                    strSummaryStart += " (SELECT REFERENCE_2 FROM DSDBA.DOCUMENTS WHERE COMPANY = D.COMPANY AND DOCUMENT_NO = DI.PARENT_DOCUMENT_NO) AS ITEM_PARENT_REFERENCE_2," & vbCrLf
+                    strSummaryStart += " (SELECT REFERENCE_3 FROM DSDBA.DOCUMENTS WHERE COMPANY = D.COMPANY AND DOCUMENT_NO = DI.PARENT_DOCUMENT_NO) AS ITEM_PARENT_REFERENCE_3," & vbCrLf
+                    strSummaryStart += " (SELECT DELIVERY_DATE FROM DSDBA.DOCUMENTS WHERE COMPANY = D.COMPANY AND DOCUMENT_NO = DI.PARENT_DOCUMENT_NO) AS ITEM_PARENT_DELIVERY_DATE," & vbCrLf
+                    strSummaryStart += " ISNULL(IG.MATRIX_CODE,'') AS MATRIX_CODE," & vbCrLf
+                    strSummaryStart += " ISNULL(ME1.ENTRY_CODE,'') AS ATTRIBUTE_1," & vbCrLf
+                    strSummaryStart += " ISNULL(ME2.ENTRY_CODE,'') AS ATTRIBUTE_2," & vbCrLf
                 End If
             End If
             If blnSummariseItem = True Then
-                strSummaryStart += " 0 as BATCH_NO," & vbCrLf 'P-5250
-                strSummaryStart += " 'N' AS MULTIPLE_BATCHES," & vbCrLf 'P-5250
+                strSummaryStart += " 0 as BATCH_NO," & vbCrLf
+                strSummaryStart += " 'N' AS MULTIPLE_BATCHES," & vbCrLf
             Else
-                strSummaryStart += " DI.BATCH_NO," & vbCrLf 'P-423
+                strSummaryStart += " DI.BATCH_NO," & vbCrLf
                 ' 'Y' when at least one batch row exists for the line, including a single row.
-                strSummaryStart += " CASE WHEN EXISTS(SELECT 'X'" & vbCrLf 'P-5250
+                strSummaryStart += " CASE WHEN EXISTS(SELECT 'X'" & vbCrLf
                 ' Versions 0 and above use the plain table. Only a negative version adds the
                 ' index hint.
-                If dl.DreamVersion >= 304 Then 'P-4450
-                    strSummaryStart += " FROM dsdba.doc_item_batches dib" & vbCrLf 'P-4450
+                If dl.DreamVersion >= 304 Then
+                    strSummaryStart += " FROM dsdba.doc_item_batches dib" & vbCrLf
                 Else
                     If dl.DreamVersion >= 0 Then
                         strSummaryStart += " FROM dsdba.doc_item_batches dib" & vbCrLf
                     Else
-                        strSummaryStart += " FROM dsdba.doc_item_batches dib (index = pk_doc_item_batches)" & vbCrLf 'P-3580
+                        strSummaryStart += " FROM dsdba.doc_item_batches dib (index = pk_doc_item_batches)" & vbCrLf
                     End If
                 End If
-                strSummaryStart += " WHERE(dib.company = d.company)" & vbCrLf 'P-5250
-                strSummaryStart += " AND dib.document_no = d.document_no" & vbCrLf 'P-5250
-                strSummaryStart += " AND dib.item_id = di.item_id" & vbCrLf 'P-5250
-                strSummaryStart += " AND dib.replica_item_seq = di.replica_item_seq" & vbCrLf 'P-5250
-                strSummaryStart += " ) THEN 'Y' ELSE 'N' END AS MULTIPLE_BATCHES," & vbCrLf 'P-5250
+                strSummaryStart += " WHERE(dib.company = d.company)" & vbCrLf
+                strSummaryStart += " AND dib.document_no = d.document_no" & vbCrLf
+                strSummaryStart += " AND dib.item_id = di.item_id" & vbCrLf
+                strSummaryStart += " AND dib.replica_item_seq = di.replica_item_seq" & vbCrLf
+                strSummaryStart += " ) THEN 'Y' ELSE 'N' END AS MULTIPLE_BATCHES," & vbCrLf
             End If
-            strSummaryStart += " I.EXTERNAL_ID," & vbCrLf 'P-203
+            strSummaryStart += " I.EXTERNAL_ID," & vbCrLf
             ' Null text fields print as 'No'. The summary filters below rely on the same 'No'
             ' default.
-            strSummaryStart += " ISNULL(I.TEXT_FIELD_1,'No') AS TEXT_FIELD_1," & vbCrLf 'P-220
-            strSummaryStart += " ISNULL(I.TEXT_FIELD_2,'No') AS TEXT_FIELD_2," & vbCrLf 'P-220
-            strSummaryStart += " ISNULL(I.TEXT_FIELD_3,'No') AS TEXT_FIELD_3," & vbCrLf 'P-320
-            strSummaryStart += " ISNULL(I.TEXT_FIELD_4,'No') AS TEXT_FIELD_4," & vbCrLf 'P-320
-            strSummaryStart += " ISNULL(I.TEXT_FIELD_5,'No') AS TEXT_FIELD_5," & vbCrLf 'P-574, Ticket9471
-            strSummaryStart += " ISNULL(I.TEXT_FIELD_6,'No') AS TEXT_FIELD_6," & vbCrLf 'P-4702
+            strSummaryStart += " ISNULL(I.TEXT_FIELD_1,'No') AS TEXT_FIELD_1," & vbCrLf
+            strSummaryStart += " ISNULL(I.TEXT_FIELD_2,'No') AS TEXT_FIELD_2," & vbCrLf
+            strSummaryStart += " ISNULL(I.TEXT_FIELD_3,'No') AS TEXT_FIELD_3," & vbCrLf
+            strSummaryStart += " ISNULL(I.TEXT_FIELD_4,'No') AS TEXT_FIELD_4," & vbCrLf
+            strSummaryStart += " ISNULL(I.TEXT_FIELD_5,'No') AS TEXT_FIELD_5," & vbCrLf
+            strSummaryStart += " ISNULL(I.TEXT_FIELD_6,'No') AS TEXT_FIELD_6," & vbCrLf
             strSummaryStart += " MI.RETAIL_PRICE," & vbCrLf
-            strSummaryStart += " IG.GROUP_ID," & vbCrLf 'p-316
-            strSummaryStart += " IG.PARENT_GROUP_ID," & vbCrLf 'P-4832
-            strSummaryStart += " AI.ITEM_REFERENCE AS ACCOUNT_ITEM_REFERENCE," & vbCrLf 'p-611
-            strSummaryStart += " AI.EFFECTIVE_FROM," & vbCrLf 'P-4870
-            strSummaryStart += " AI.EFFECTIVE_TO," & vbCrLf 'P-4870
-            strSummaryStart += " DII.TARGET_ITEM_PURCH_DOC_NO," & vbCrLf 'P-606 Document Item Instructions
-            strSummaryStart += " DII.TARGET_ITEM_PURCH_SEQ," & vbCrLf 'P-606 Document Item Instructions
-            strSummaryStart += " DII.TARGET_ITEM_PURCH_QTY," & vbCrLf 'P-606 Document Item Instructions
-            strSummaryStart += " DII.TARGET_ITEM_SALES_DOC_NO," & vbCrLf 'P-606 Document Item Instructions
-            strSummaryStart += " DII.TARGET_ITEM_SALES_SEQ," & vbCrLf 'P-606 Document Item Instructions
-            strSummaryStart += " DII.TARGET_ITEM_SALES_QTY," & vbCrLf 'P-606 Document Item Instructions
-            strSummaryStart += " DII.ZERO_VALUE_REASON," & vbCrLf 'p-3408
+            strSummaryStart += " IG.GROUP_ID," & vbCrLf
+            strSummaryStart += " IG.PARENT_GROUP_ID," & vbCrLf
+            strSummaryStart += " AI.ITEM_REFERENCE AS ACCOUNT_ITEM_REFERENCE," & vbCrLf
+            strSummaryStart += " AI.EFFECTIVE_FROM," & vbCrLf
+            strSummaryStart += " AI.EFFECTIVE_TO," & vbCrLf
+            strSummaryStart += " DII.TARGET_ITEM_PURCH_DOC_NO," & vbCrLf 'Document Item Instructions
+            strSummaryStart += " DII.TARGET_ITEM_PURCH_SEQ," & vbCrLf 'Document Item Instructions
+            strSummaryStart += " DII.TARGET_ITEM_PURCH_QTY," & vbCrLf 'Document Item Instructions
+            strSummaryStart += " DII.TARGET_ITEM_SALES_DOC_NO," & vbCrLf 'Document Item Instructions
+            strSummaryStart += " DII.TARGET_ITEM_SALES_SEQ," & vbCrLf 'Document Item Instructions
+            strSummaryStart += " DII.TARGET_ITEM_SALES_QTY," & vbCrLf 'Document Item Instructions
+            strSummaryStart += " DII.ZERO_VALUE_REASON," & vbCrLf
             ' These lookups are null when the line has no instruction row.
-            strSummaryStart += " (SELECT DELIVERY_DATE FROM DSDBA.DOCUMENTS WHERE DOCUMENT_NO = DII.TARGET_ITEM_PURCH_DOC_NO) AS TARGET_ITEM_DELY_DATE," & vbCrLf 'p-776
-            strSummaryStart += " (SELECT LEDGER FROM DSDBA.DOCUMENTS WHERE DOCUMENT_NO = DII.TARGET_ITEM_PURCH_DOC_NO) AS SUPPLYING_LEDGER," & vbCrLf 'P-1070
-            strSummaryStart += " (SELECT ACCOUNT FROM DSDBA.DOCUMENTS WHERE DOCUMENT_NO = DII.TARGET_ITEM_PURCH_DOC_NO) AS SUPPLYING_ACCOUNT," & vbCrLf 'P-1070
-            strSummaryStart += " (SELECT ACCOUNT_TITLE FROM DSDBA.DOCUMENTS WHERE DOCUMENT_NO = DII.TARGET_ITEM_PURCH_DOC_NO) AS SUPPLYING_ACC_TITLE," & vbCrLf 'P-1070
-            strSummaryStart += " (SELECT TEXT_FIELD_1 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF1," & vbCrLf 'P-173 Delivery Item Text Fields
-            strSummaryStart += " (SELECT TEXT_FIELD_2 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF2," & vbCrLf 'P-174 Delivery Item Text Fields
-            strSummaryStart += " (SELECT TEXT_FIELD_3 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF3," & vbCrLf 'P-320 Delivery Item Text Fields
-            strSummaryStart += " (SELECT TEXT_FIELD_4 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF4," & vbCrLf 'P-320 Delivery Item Text Fields
-            strSummaryStart += " (SELECT TEXT_FIELD_5 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF5," & vbCrLf 'P-4702 Delivery Item Text Fields
-            strSummaryStart += " (SELECT TEXT_FIELD_6 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF6," & vbCrLf 'P-4702 Delivery Item Text Fields
+            strSummaryStart += " (SELECT DELIVERY_DATE FROM DSDBA.DOCUMENTS WHERE DOCUMENT_NO = DII.TARGET_ITEM_PURCH_DOC_NO) AS TARGET_ITEM_DELY_DATE," & vbCrLf
+            strSummaryStart += " (SELECT LEDGER FROM DSDBA.DOCUMENTS WHERE DOCUMENT_NO = DII.TARGET_ITEM_PURCH_DOC_NO) AS SUPPLYING_LEDGER," & vbCrLf
+            strSummaryStart += " (SELECT ACCOUNT FROM DSDBA.DOCUMENTS WHERE DOCUMENT_NO = DII.TARGET_ITEM_PURCH_DOC_NO) AS SUPPLYING_ACCOUNT," & vbCrLf
+            strSummaryStart += " (SELECT ACCOUNT_TITLE FROM DSDBA.DOCUMENTS WHERE DOCUMENT_NO = DII.TARGET_ITEM_PURCH_DOC_NO) AS SUPPLYING_ACC_TITLE," & vbCrLf
+            strSummaryStart += " (SELECT TEXT_FIELD_1 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF1," & vbCrLf 'Delivery Item Text Fields
+            strSummaryStart += " (SELECT TEXT_FIELD_2 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF2," & vbCrLf 'Delivery Item Text Fields
+            strSummaryStart += " (SELECT TEXT_FIELD_3 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF3," & vbCrLf 'Delivery Item Text Fields
+            strSummaryStart += " (SELECT TEXT_FIELD_4 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF4," & vbCrLf 'Delivery Item Text Fields
+            strSummaryStart += " (SELECT TEXT_FIELD_5 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF5," & vbCrLf 'Delivery Item Text Fields
+            strSummaryStart += " (SELECT TEXT_FIELD_6 FROM DSDBA.ITEMS WHERE ITEM_ID = DII.TARGET_ITEM_ID AND COMPANY = D.COMPANY) AS DELY_ITEM_TF6," & vbCrLf 'Delivery Item Text Fields
             strSummaryStart += " DCD.CONFIRMATION_DATE," & vbCrLf
             strSummaryStart += " (SELECT ADDRESSNAME FROM SQSDBA.M_NAMEACCOUNT" & vbCrLf
-            strSummaryStart += " WHERE(LEDGER = DCD.CONSIGNOR_LEDGER)" & vbCrLf 'P-3598
-            strSummaryStart += " AND ACCOUNT = DCD.CONSIGNOR_ACCOUNT) AS CONSIGNOR_NAME," & vbCrLf 'P-3598
-            strSummaryStart += " DCD.CONSIGNMENT_NOTE_NO," & vbCrLf 'P-3598
-            strSummaryStart += " DCD.NUMBER_OF_PACKAGES AS CONSIGNMENT_PACKAGES," & vbCrLf 'P-3598
+            strSummaryStart += " WHERE(LEDGER = DCD.CONSIGNOR_LEDGER)" & vbCrLf
+            strSummaryStart += " AND ACCOUNT = DCD.CONSIGNOR_ACCOUNT) AS CONSIGNOR_NAME," & vbCrLf
+            strSummaryStart += " DCD.CONSIGNMENT_NOTE_NO," & vbCrLf
+            strSummaryStart += " DCD.NUMBER_OF_PACKAGES AS CONSIGNMENT_PACKAGES," & vbCrLf
             If blnSummariseItem = True Then
                 ' Summary rows cover every event and performance, so fixed labels replace the
                 ' per-line lookups.
-                strSummaryStart += " 'Whole Event' AS EVENT," & vbCrLf 'P-3598
-                strSummaryStart += " 'All Performances' AS PERFORMANCE," & vbCrLf 'P-3598
-                strSummaryStart += " 'All Performances' AS CORPORATE_EVENT_PERFORMANCE," & vbCrLf 'P-3679
-                strSummaryStart += " '01 January 1900' AS CORPORATE_EVENT_PERFORMANCE_DATE," & vbCrLf 'P-8518
-                strSummaryStart += " '' AS CORPORATE_EVENT_PACKAGE_NAME," & vbCrLf 'P-3679
+                strSummaryStart += " 'Whole Event' AS EVENT," & vbCrLf
+                strSummaryStart += " 'All Performances' AS PERFORMANCE," & vbCrLf
+                strSummaryStart += " 'All Performances' AS CORPORATE_EVENT_PERFORMANCE," & vbCrLf
+                strSummaryStart += " '01 January 1900' AS CORPORATE_EVENT_PERFORMANCE_DATE," & vbCrLf
+                strSummaryStart += " '' AS CORPORATE_EVENT_PACKAGE_NAME," & vbCrLf
             Else
-                strSummaryStart += " (SELECT TITLE FROM SQSDBA.M_ACCOUNT WHERE LEDGER = 'EVENT' AND ACCOUNT = DI.ACCOUNT) AS EVENT," & vbCrLf 'P-3598
-                strSummaryStart += " (SELECT TITLE FROM SQSDBA.M_ACCOUNT WHERE LEDGER = 'PERFORMANCE' AND ACCOUNT = DI.L3_ACCOUNT) AS PERFORMANCE," & vbCrLf 'P-3598
+                strSummaryStart += " (SELECT TITLE FROM SQSDBA.M_ACCOUNT WHERE LEDGER = 'EVENT' AND ACCOUNT = DI.ACCOUNT) AS EVENT," & vbCrLf
+                strSummaryStart += " (SELECT TITLE FROM SQSDBA.M_ACCOUNT WHERE LEDGER = 'PERFORMANCE' AND ACCOUNT = DI.L3_ACCOUNT) AS PERFORMANCE," & vbCrLf
                 ' Settlement or corporate package invoices print the performance title through
                 ' dbo.CleanDatesFromString, plus a separate performance date. Other setups
                 ' print the plain title and an empty date.
                 If (cPXWF.UseSettlementInvoices = "Y") Or (cPXWF.UseCorporatePackageInvoices = "Y") Then
-                    'P-8518 || start
                     If clsFenbeNixCommonGlobals.gcSS.DreamIsPSF Then
-                        strSummaryStart += " (SELECT PERF_TITLE FROM SQSDBA.V_PERF_DATE WHERE LEDGER = 'PERFORMANCE' AND ACCOUNT = DIPD.PERFORMANCE_CODE) AS CORPORATE_EVENT_PERFORMANCE," & vbCrLf 'P-3598
+                        strSummaryStart += " (SELECT PERF_TITLE FROM SQSDBA.V_PERF_DATE WHERE LEDGER = 'PERFORMANCE' AND ACCOUNT = DIPD.PERFORMANCE_CODE) AS CORPORATE_EVENT_PERFORMANCE," & vbCrLf
                     Else
-                        strSummaryStart += " (SELECT dbo.CleanDatesFromString((SELECT TITLE FROM SQSDBA.M_ACCOUNT WHERE LEDGER = 'PERFORMANCE' AND ACCOUNT = DIPD.PERFORMANCE_CODE),' ')) AS CORPORATE_EVENT_PERFORMANCE," & vbCrLf 'P-3679
+                        strSummaryStart += " (SELECT dbo.CleanDatesFromString((SELECT TITLE FROM SQSDBA.M_ACCOUNT WHERE LEDGER = 'PERFORMANCE' AND ACCOUNT = DIPD.PERFORMANCE_CODE),' ')) AS CORPORATE_EVENT_PERFORMANCE," & vbCrLf
                     End If
                     If clsFenbeNixCommonGlobals.gcSS.DreamIsPSF Then
-                        strSummaryStart += " (SELECT PERF_DATE FROM SQSDBA.V_PERF_DATE WHERE LEDGER = 'PERFORMANCE' AND ACCOUNT = DIPD.PERFORMANCE_CODE) AS CORPORATE_EVENT_PERFORMANCE_DATE," & vbCrLf 'P-3598
+                        strSummaryStart += " (SELECT PERF_DATE FROM SQSDBA.V_PERF_DATE WHERE LEDGER = 'PERFORMANCE' AND ACCOUNT = DIPD.PERFORMANCE_CODE) AS CORPORATE_EVENT_PERFORMANCE_DATE," & vbCrLf
                     Else
-                        strSummaryStart += " (SELECT DATE1 FROM SQSDBA.E_PERFORMANCE WHERE LEDGER = 'PERFORMANCE' AND ACCOUNT = DIPD.PERFORMANCE_CODE) AS CORPORATE_EVENT_PERFORMANCE_DATE," & vbCrLf 'P-3679
+                        strSummaryStart += " (SELECT DATE1 FROM SQSDBA.E_PERFORMANCE WHERE LEDGER = 'PERFORMANCE' AND ACCOUNT = DIPD.PERFORMANCE_CODE) AS CORPORATE_EVENT_PERFORMANCE_DATE," & vbCrLf
                     End If
-                    'P-8518 || end
                 Else
-                    strSummaryStart += " (SELECT TITLE FROM SQSDBA.M_ACCOUNT WHERE LEDGER = 'PERFORMANCE' AND ACCOUNT = DIPD.PERFORMANCE_CODE) AS CORPORATE_EVENT_PERFORMANCE," & vbCrLf 'P-3598
+                    strSummaryStart += " (SELECT TITLE FROM SQSDBA.M_ACCOUNT WHERE LEDGER = 'PERFORMANCE' AND ACCOUNT = DIPD.PERFORMANCE_CODE) AS CORPORATE_EVENT_PERFORMANCE," & vbCrLf
                     strSummaryStart += " '' AS CORPORATE_EVENT_PERFORMANCE_DATE," & vbCrLf '3679
                 End If
-                strSummaryStart += " (SELECT PACKAGE_NAME FROM PCSDBA.M_CORPORATE_PACKAGES WHERE PACKAGE_ID = DIPD.PACKAGE_ID) AS CORPORATE_EVENT_PACKAGE_NAME," & vbCrLf 'p-3679
+                strSummaryStart += " (SELECT PACKAGE_NAME FROM PCSDBA.M_CORPORATE_PACKAGES WHERE PACKAGE_ID = DIPD.PACKAGE_ID) AS CORPORATE_EVENT_PACKAGE_NAME," & vbCrLf
             End If
-            'P-4832 Worksheet Orders
+            'Worksheet Orders
             If cPXWF.UseWorksheetOrders = "Y" Then
                 If blnSummariseItem = True Then
                     strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_1," & vbCrLf
@@ -614,24 +608,24 @@ Partial Public Class clsUDO
                     strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_4," & vbCrLf
                     strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_5," & vbCrLf
                     strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_6," & vbCrLf
-                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_7," & vbCrLf 'P-8176
-                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_8," & vbCrLf 'P-8176
-                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_9," & vbCrLf 'P-8176
-                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_10," & vbCrLf 'P-8176
-                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_11," & vbCrLf 'P-8176
-                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_12," & vbCrLf 'P-11060
-                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_13," & vbCrLf 'P-11060
-                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_14," & vbCrLf 'P-11060
-                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_15," & vbCrLf 'P-11060
-                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_16," & vbCrLf 'P-11060
+                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_7," & vbCrLf
+                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_8," & vbCrLf
+                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_9," & vbCrLf
+                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_10," & vbCrLf
+                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_11," & vbCrLf
+                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_12," & vbCrLf
+                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_13," & vbCrLf
+                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_14," & vbCrLf
+                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_15," & vbCrLf
+                    strSummaryStart += " '' as PRODUCT_DETAILS_TEXT_16," & vbCrLf
                     strSummaryStart += " '' as PRODUCT_DETAILS_BIT_1," & vbCrLf
                     strSummaryStart += " '' as PRODUCT_DETAILS_BIT_2," & vbCrLf
                     strSummaryStart += " '' as PRODUCT_DETAILS_BIT_3," & vbCrLf
                     strSummaryStart += " '' as PRODUCT_DETAILS_BIT_4," & vbCrLf
                     strSummaryStart += " '' as PRODUCT_DETAILS_BIT_5," & vbCrLf
-                    strSummaryStart += " '' as PRODUCT_DETAILS_BIT_6," & vbCrLf 'P-5154
-                    strSummaryStart += " '' as PRODUCT_DETAILS_BIT_7," & vbCrLf 'P-8176
-                    strSummaryStart += " '' as PRODUCT_DETAILS_BIT_8," & vbCrLf 'P-8176
+                    strSummaryStart += " '' as PRODUCT_DETAILS_BIT_6," & vbCrLf
+                    strSummaryStart += " '' as PRODUCT_DETAILS_BIT_7," & vbCrLf
+                    strSummaryStart += " '' as PRODUCT_DETAILS_BIT_8," & vbCrLf
                 Else
                     strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_1," & vbCrLf
                     strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_2," & vbCrLf
@@ -639,28 +633,28 @@ Partial Public Class clsUDO
                     strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_4," & vbCrLf
                     strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_5," & vbCrLf
                     strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_6," & vbCrLf
-                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_7," & vbCrLf 'P-8176
-                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_8," & vbCrLf 'P-8176
-                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_9," & vbCrLf 'P-8176
-                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_10," & vbCrLf 'P-8176
-                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_11," & vbCrLf 'P-8176
-                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_12," & vbCrLf 'P-11060
-                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_13," & vbCrLf 'P-11060
-                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_14," & vbCrLf 'P-11060
-                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_15," & vbCrLf 'P-11060
-                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_16," & vbCrLf 'P-11060
+                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_7," & vbCrLf
+                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_8," & vbCrLf
+                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_9," & vbCrLf
+                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_10," & vbCrLf
+                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_11," & vbCrLf
+                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_12," & vbCrLf
+                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_13," & vbCrLf
+                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_14," & vbCrLf
+                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_15," & vbCrLf
+                    strSummaryStart += " WSD.PRODUCT_DETAILS_TEXT_16," & vbCrLf
                     ' Worksheet flags print as 'Y' or 'N', and a null counts as 'N'.
                     strSummaryStart += " CASE ISNULL(WSD.PRODUCT_DETAILS_BIT_1,0) WHEN 0 THEN 'N' ELSE 'Y' END AS PRODUCT_DETAILS_BIT_1," & vbCrLf
                     strSummaryStart += " CASE ISNULL(WSD.PRODUCT_DETAILS_BIT_2,0) WHEN 0 THEN 'N' ELSE 'Y' END AS PRODUCT_DETAILS_BIT_2," & vbCrLf
                     strSummaryStart += " CASE ISNULL(WSD.PRODUCT_DETAILS_BIT_3,0) WHEN 0 THEN 'N' ELSE 'Y' END AS PRODUCT_DETAILS_BIT_3," & vbCrLf
                     strSummaryStart += " CASE ISNULL(WSD.PRODUCT_DETAILS_BIT_4,0) WHEN 0 THEN 'N' ELSE 'Y' END AS PRODUCT_DETAILS_BIT_4," & vbCrLf
                     strSummaryStart += " CASE ISNULL(WSD.PRODUCT_DETAILS_BIT_5,0) WHEN 0 THEN 'N' ELSE 'Y' END AS PRODUCT_DETAILS_BIT_5," & vbCrLf
-                    strSummaryStart += " CASE ISNULL(WSD.PRODUCT_DETAILS_BIT_6,0) WHEN 0 THEN 'N' ELSE 'Y' END AS PRODUCT_DETAILS_BIT_6," & vbCrLf 'P-5154
-                    strSummaryStart += " CASE ISNULL(WSD.PRODUCT_DETAILS_BIT_7,0) WHEN 0 THEN 'N' ELSE 'Y' END AS PRODUCT_DETAILS_BIT_7," & vbCrLf 'P-8176
-                    strSummaryStart += " CASE ISNULL(WSD.PRODUCT_DETAILS_BIT_8,0) WHEN 0 THEN 'N' ELSE 'Y' END AS PRODUCT_DETAILS_BIT_8," & vbCrLf 'P-8176
+                    strSummaryStart += " CASE ISNULL(WSD.PRODUCT_DETAILS_BIT_6,0) WHEN 0 THEN 'N' ELSE 'Y' END AS PRODUCT_DETAILS_BIT_6," & vbCrLf
+                    strSummaryStart += " CASE ISNULL(WSD.PRODUCT_DETAILS_BIT_7,0) WHEN 0 THEN 'N' ELSE 'Y' END AS PRODUCT_DETAILS_BIT_7," & vbCrLf
+                    strSummaryStart += " CASE ISNULL(WSD.PRODUCT_DETAILS_BIT_8,0) WHEN 0 THEN 'N' ELSE 'Y' END AS PRODUCT_DETAILS_BIT_8," & vbCrLf
                 End If
             End If
-            'P-4832 Finishing orders
+            'Finishing orders
             If cPXWF.UseFinishingOrders = "Y" AndAlso blnSummariseItem = False Then
                 strSummaryStart += " (SELECT ISSUE_QUANTITY" & vbCrLf
                 strSummaryStart += " FROM PCSDBA.D_DOCUMENT_ITEM_FINISHING" & vbCrLf
@@ -672,9 +666,8 @@ Partial Public Class clsUDO
             Else
                 strSummaryStart += " '' AS ISSUE_ITEM_QTY," & vbCrLf
             End If
-            'P-4872x. moved I.BARCODE to prevent error Column 'BARCODE' appears more than once
-            strSummaryStart += " I.BARCODE," & vbCrLf  '11.0.2 | P-6921
-            'RCS-171 | P-10228
+            'moved I.BARCODE to prevent error Column 'BARCODE' appears more than once
+            strSummaryStart += " I.BARCODE," & vbCrLf
             strSummaryStart += "(SELECT TOP 1 SS_SL.[DESCRIPTION]" & vbCrLf
             strSummaryStart += " FROM DSDBA.STOCKLOCATION_ITEM SS_SLI" & vbCrLf
             strSummaryStart += " JOIN DSDBA.STOCK_LOCATIONS SS_SL" & vbCrLf
@@ -683,8 +676,6 @@ Partial Public Class clsUDO
             strSummaryStart += " WHERE SS_SLI.ITEM_ID = DI.ITEM_ID" & vbCrLf
             strSummaryStart += " AND SS_SLI.COMPANY = DI.COMPANY" & vbCrLf
             strSummaryStart += " ORDER BY SS_SL.PARENT_LOCATION ASC) AS [DEFAULT_SUBLOCATION]," & vbCrLf
-            'RCS-171 | P-10228
-            'P-12273 || start
             strSummaryStart += " (SELECT ISNULL((SELECT CONTACT_NAME" & vbCrLf
             strSummaryStart += " FROM PCSDBA.M_CONTACTS" & vbCrLf
             strSummaryStart += " WHERE CONTACT_ID = D.CONTACT_ID),'')) AS CONTACT_NAME_DOC," & vbCrLf
@@ -711,12 +702,10 @@ Partial Public Class clsUDO
                 strSummaryStart = strSummaryStart & " WHERE LEDGER = D.LEDGER AND ACCOUNT = D.ACCOUNT)),'')) AS CONTACT_NAME_AR" & intRefNo.ToString & "," & vbCrLf
             Next intRefNo
 
-            'P-12273 || end
 
             strSummaryStart += " 'Something' As DummyQueryEndField" & vbCrLf
-            'P-1080
             strSummaryStart += " FROM (DSDBA.DOCUMENTS AS D" & vbCrLf
-            strSummaryStart += " JOIN DSDBA.DOC_TYPES AS DT ON (DT.DOCUMENT_TYPE = D.DOCUMENT_TYPE)" & vbCrLf                              'P-480
+            strSummaryStart += " JOIN DSDBA.DOC_TYPES AS DT ON (DT.DOCUMENT_TYPE = D.DOCUMENT_TYPE)" & vbCrLf
             ' With worksheet orders, items are outer-joined, so a document without lines still
             ' returns its header row. Otherwise the inner joins below drop such documents and
             ' their item-less rows.
@@ -729,29 +718,29 @@ Partial Public Class clsUDO
             End If
             ' The module item is matched on the module of the document type. A line without
             ' one also gets no item group, because IG joins through MI.
-            strSummaryStart += " LEFT OUTER JOIN DSDBA.MODULE_ITEMS AS MI ON (MI.ITEM_ID = DI.ITEM_ID AND MI.COMPANY = DI.COMPANY AND MI.MODULE = DT.MODULE)" & vbCrLf 'P-470
-            strSummaryStart += " LEFT OUTER JOIN DSDBA.ITEM_GROUPS AS IG ON (MI.GROUP_ID = IG.GROUP_ID AND MI.COMPANY = IG.COMPANY AND MI.MODULE = IG.MODULE)" & vbCrLf 'P-316
-            strSummaryStart += " LEFT OUTER JOIN DSDBA.DELIVERY_MSGS DM ON D.DELIVERY_TERMS = DM.MESSAGE_CODE" & vbCrLf 'P-960
-            strSummaryStart += " LEFT OUTER JOIN DSDBA.TRANSPORT_MSGS TM ON D.TRANSPORT = TM.MESSAGE_CODE" & vbCrLf 'P-960
-            strSummaryStart += " LEFT OUTER JOIN DSDBA.HOME_CURRENCY AS HC ON (HC.CURRENCY = D.HOME_CURRENCY)" & vbCrLf 'Ticket P-1218
+            strSummaryStart += " LEFT OUTER JOIN DSDBA.MODULE_ITEMS AS MI ON (MI.ITEM_ID = DI.ITEM_ID AND MI.COMPANY = DI.COMPANY AND MI.MODULE = DT.MODULE)" & vbCrLf
+            strSummaryStart += " LEFT OUTER JOIN DSDBA.ITEM_GROUPS AS IG ON (MI.GROUP_ID = IG.GROUP_ID AND MI.COMPANY = IG.COMPANY AND MI.MODULE = IG.MODULE)" & vbCrLf
+            strSummaryStart += " LEFT OUTER JOIN DSDBA.DELIVERY_MSGS DM ON D.DELIVERY_TERMS = DM.MESSAGE_CODE" & vbCrLf
+            strSummaryStart += " LEFT OUTER JOIN DSDBA.TRANSPORT_MSGS TM ON D.TRANSPORT = TM.MESSAGE_CODE" & vbCrLf
+            strSummaryStart += " LEFT OUTER JOIN DSDBA.HOME_CURRENCY AS HC ON (HC.CURRENCY = D.HOME_CURRENCY)" & vbCrLf
             strSummaryStart += " LEFT OUTER JOIN SQSDBA.M_CURRENCY AS C1 ON (C1.CURRENCY = D.HOME_CURRENCY)" & vbCrLf
             strSummaryStart += " LEFT OUTER JOIN SQSDBA.M_CURRENCY AS C2 ON (C2.CURRENCY = D.DOCUMENT_CURRENCY))" & vbCrLf
             strSummaryStart += " LEFT OUTER JOIN SQSDBA.M_NAMEACCOUNT AS NA ON (NA.LEDGER = D.LEDGER AND NA.ACCOUNT = D.ACCOUNT)" & vbCrLf
-            strSummaryStart += " LEFT OUTER JOIN DSDBA.USERS AS U ON (U.USERID = D.CREATOR)" & vbCrLf 'P-1094
-            strSummaryStart += " LEFT OUTER JOIN DSDBA.USERS AS U2 ON (U2.USERID = D.AUTHORISOR)" & vbCrLf 'P-1094
+            strSummaryStart += " LEFT OUTER JOIN DSDBA.USERS AS U ON (U.USERID = D.CREATOR)" & vbCrLf
+            strSummaryStart += " LEFT OUTER JOIN DSDBA.USERS AS U2 ON (U2.USERID = D.AUTHORISOR)" & vbCrLf
             ' The unit join is optional. A line with no unit row gets null unit columns and
             ' null converted quantities.
-            strSummaryStart += " LEFT OUTER JOIN DSDBA.UNITS_OF_MEASURE AS UOM ON (UOM.UOM_CODE = DI.UOM_CODE)" & vbCrLf 'P-520
-            strSummaryStart += " LEFT OUTER JOIN DSDBA.ACCOUNTS AS A ON (A.COMPANY = D.COMPANY AND A.LEDGER = D.LEDGER AND A.ACCOUNT = D.ACCOUNT)" & vbCrLf 'P-541
-            strSummaryStart += " LEFT OUTER JOIN DSDBA.COUNTRIES CTRYO ON (CTRYO.COUNTRY_ID = D.COUNTRY_OF_ORIGIN)" & vbCrLf 'P-3359, RCS 128
-            strSummaryStart += " LEFT OUTER JOIN DSDBA.COUNTRIES CTRYD ON (CTRYD.COUNTRY_ID = D.EU_COUNTRY)" & vbCrLf 'P-3359, RCS 128
+            strSummaryStart += " LEFT OUTER JOIN DSDBA.UNITS_OF_MEASURE AS UOM ON (UOM.UOM_CODE = DI.UOM_CODE)" & vbCrLf
+            strSummaryStart += " LEFT OUTER JOIN DSDBA.ACCOUNTS AS A ON (A.COMPANY = D.COMPANY AND A.LEDGER = D.LEDGER AND A.ACCOUNT = D.ACCOUNT)" & vbCrLf
+            strSummaryStart += " LEFT OUTER JOIN DSDBA.COUNTRIES CTRYO ON (CTRYO.COUNTRY_ID = D.COUNTRY_OF_ORIGIN)" & vbCrLf
+            strSummaryStart += " LEFT OUTER JOIN DSDBA.COUNTRIES CTRYD ON (CTRYD.COUNTRY_ID = D.EU_COUNTRY)" & vbCrLf
             ' This join picks the account item row in force on the document date: the latest
             ' EFFECTIVE_FROM whose range covers that date. A null EFFECTIVE_TO counts as
             ' open-ended, to 400 years after the document date. For example, with one row from
             ' day 1 with no end, and one from day 100 to day 200, a document on day 150 takes
             ' the day 100 row. Two rows sharing that EFFECTIVE_FROM would both join and repeat
             ' the line.
-            strSummaryStart += " LEFT OUTER JOIN DSDBA.ACCOUNT_ITEMS AS AI ON (" & vbCrLf 'p-611, p-4870
+            strSummaryStart += " LEFT OUTER JOIN DSDBA.ACCOUNT_ITEMS AS AI ON (" & vbCrLf
             strSummaryStart += " AI.COMPANY = D.COMPANY AND" & vbCrLf
             strSummaryStart += " AI.LEDGER = D.LEDGER AND" & vbCrLf
             strSummaryStart += " AI.ACCOUNT = D.ACCOUNT AND" & vbCrLf
@@ -766,35 +755,33 @@ Partial Public Class clsUDO
             strSummaryStart += " AND D.DOCUMENT_DATE BETWEEN AI2.EFFECTIVE_FROM AND ISNULL(AI2.EFFECTIVE_TO, DATEADD(YEAR,400,D.DOCUMENT_DATE))" & vbCrLf
             strSummaryStart += " )" & vbCrLf
             strSummaryStart += " )" & vbCrLf
-            strSummaryStart += " LEFT OUTER JOIN DSDBA.ADDRESSES AS A_AD ON (A_AD.ADDRESS_ID = D.ADDRESS_ID)" & vbCrLf 'P-1453
-            strSummaryStart += " LEFT OUTER JOIN DSDBA.ADDRESSES AS I_AD ON (I_AD.ADDRESS_ID = D.INV_ADDRESS_ID)" & vbCrLf 'P-1453
-            strSummaryStart += " LEFT OUTER JOIN DSDBA.ADDRESSES AS D_AD ON (D_AD.ADDRESS_ID = D.DELY_ADDRESS_ID)" & vbCrLf 'P-1453
-            strSummaryStart += " LEFT OUTER JOIN PCSDBA.DOCUMENT_ITEM_INSTRUCTIONS DII" & vbCrLf 'P-606
+            strSummaryStart += " LEFT OUTER JOIN DSDBA.ADDRESSES AS A_AD ON (A_AD.ADDRESS_ID = D.ADDRESS_ID)" & vbCrLf
+            strSummaryStart += " LEFT OUTER JOIN DSDBA.ADDRESSES AS I_AD ON (I_AD.ADDRESS_ID = D.INV_ADDRESS_ID)" & vbCrLf
+            strSummaryStart += " LEFT OUTER JOIN DSDBA.ADDRESSES AS D_AD ON (D_AD.ADDRESS_ID = D.DELY_ADDRESS_ID)" & vbCrLf
+            strSummaryStart += " LEFT OUTER JOIN PCSDBA.DOCUMENT_ITEM_INSTRUCTIONS DII" & vbCrLf
             strSummaryStart += " ON (DI.DOCUMENT_NO = DII.DOCUMENT_NO" & vbCrLf
             strSummaryStart += " AND DI.ITEM_ID = DII.ITEM_ID" & vbCrLf
             strSummaryStart += " AND DI.REPLICA_ITEM_SEQ = DII.REPLICA_ITEM_SEQ)" & vbCrLf
-            strSummaryStart += " LEFT OUTER JOIN PCSDBA.DOCUMENT_CONSIGNMENT_DETAILS DCD" & vbCrLf 'P-3598
+            strSummaryStart += " LEFT OUTER JOIN PCSDBA.DOCUMENT_CONSIGNMENT_DETAILS DCD" & vbCrLf
             strSummaryStart += " ON (D.COMPANY = DCD.COMPANY" & vbCrLf
             strSummaryStart += " AND D.DOCUMENT_NO = DCD.DOCUMENT_NO)" & vbCrLf
-            strSummaryStart += " LEFT OUTER JOIN PCSDBA.D_DOCUMENT_ITEM_PACKAGE_DETAILS DIPD" & vbCrLf 'P-3598
+            strSummaryStart += " LEFT OUTER JOIN PCSDBA.D_DOCUMENT_ITEM_PACKAGE_DETAILS DIPD" & vbCrLf
             strSummaryStart += " ON (DI.DOCUMENT_NO = DIPD.DOCUMENT_NO" & vbCrLf
             strSummaryStart += " AND DI.ITEM_ID = DIPD.ITEM_ID" & vbCrLf
             strSummaryStart += " AND DI.REPLICA_ITEM_SEQ = DIPD.REPLICA_ITEM_SEQ)" & vbCrLf
-            'P-3769 || start
             If cPXWF.UseWorksheetOrders = "Y" Then
-                strSummaryStart += " LEFT OUTER JOIN PCSDBA.D_DOCUMENT_WORKSHEET_DATA WSD" & vbCrLf 'P-4832
+                strSummaryStart += " LEFT OUTER JOIN PCSDBA.D_DOCUMENT_WORKSHEET_DATA WSD" & vbCrLf
                 strSummaryStart += " ON (D.DOCUMENT_NO = WSD.DOCUMENT_LABEL + CAST(WSD.DOCUMENT_NO AS VARCHAR))" & vbCrLf 'P1080
             End If
-            'P-3769 || end
             If blnMatrixPrint Then
-                strSummaryStart += " LEFT OUTER JOIN DSDBA.MATRIX_ENTRIES ME1" & vbCrLf 'p-316
-                strSummaryStart += " ON ME1.ENTRY_CODE = MI.ENTRY_CODE_1" & vbCrLf 'p-316
-                strSummaryStart += " AND ME1.ATTRIBUTE_CODE = MI.ATTRIBUTE_CODE_1" & vbCrLf 'p-316
-                strSummaryStart += " AND ME1.MATRIX_CODE = IG.MATRIX_CODE" & vbCrLf 'P-316
-                strSummaryStart += " LEFT OUTER JOIN DSDBA.MATRIX_ENTRIES ME2" & vbCrLf 'p-316
-                strSummaryStart += " ON ME2.ENTRY_CODE = MI.ENTRY_CODE_2" & vbCrLf 'P-316
-                strSummaryStart += " AND ME2.ATTRIBUTE_CODE = MI.ATTRIBUTE_CODE_2" & vbCrLf 'P-316
-                strSummaryStart += " AND ME2.MATRIX_CODE = IG.MATRIX_CODE" & vbCrLf 'P-316
+                strSummaryStart += " LEFT OUTER JOIN DSDBA.MATRIX_ENTRIES ME1" & vbCrLf
+                strSummaryStart += " ON ME1.ENTRY_CODE = MI.ENTRY_CODE_1" & vbCrLf
+                strSummaryStart += " AND ME1.ATTRIBUTE_CODE = MI.ATTRIBUTE_CODE_1" & vbCrLf
+                strSummaryStart += " AND ME1.MATRIX_CODE = IG.MATRIX_CODE" & vbCrLf
+                strSummaryStart += " LEFT OUTER JOIN DSDBA.MATRIX_ENTRIES ME2" & vbCrLf
+                strSummaryStart += " ON ME2.ENTRY_CODE = MI.ENTRY_CODE_2" & vbCrLf
+                strSummaryStart += " AND ME2.ATTRIBUTE_CODE = MI.ATTRIBUTE_CODE_2" & vbCrLf
+                strSummaryStart += " AND ME2.MATRIX_CODE = IG.MATRIX_CODE" & vbCrLf
             End If
 
             ' Single quotes in the document number are doubled so that the literal stays
@@ -807,7 +794,7 @@ Partial Public Class clsUDO
 
             'P - 220 start
             If intQuery = 0 Then
-                If stpPrintStructure.blnUseExcel Then           'P-4701
+                If stpPrintStructure.blnUseExcel Then
                     If IsNumeric(stpPrintStructure.strItemTFforSummariseItem) Then
                         If Convert.ToInt16(stpPrintStructure.strItemTFforSummariseItem) > 0 Then
                             ' The field number is pasted into the column name as written. For
@@ -818,7 +805,7 @@ Partial Public Class clsUDO
                     End If
                 End If
             Else
-                If stpPrintStructure.blnUseExcel Then           'P-4701
+                If stpPrintStructure.blnUseExcel Then
                     If IsNumeric(stpPrintStructure.strItemTFforSummariseItem) Then
                         If Convert.ToInt16(stpPrintStructure.strItemTFforSummariseItem) > 0 Then
                             strSummaryStart = strSummaryStart & " AND ISNULL(I.TEXT_FIELD_" & stpPrintStructure.strItemTFforSummariseItem & ",'No') = 'Yes'" & vbCrLf
@@ -875,7 +862,7 @@ Partial Public Class clsUDO
                                 strSummaryStart += " NA.CONTACT," & vbCrLf
                                 ' This must choose the same tax source as the SELECT, or the
                                 ' summary block no longer groups the expressions it selects.
-                                If dl.DreamVersion >= 305 Then 'P-541
+                                If dl.DreamVersion >= 305 Then
                                     strSummaryStart += " ISNULL(A.TAXCTRYCODE,'No')," & vbCrLf
                                     strSummaryStart += " ISNULL(A.TAXNUMBER,'No')," & vbCrLf
                                 Else
@@ -915,63 +902,63 @@ Partial Public Class clsUDO
                                 strSummaryStart += " C1.TITLE," & vbCrLf
                                 strSummaryStart += " COALESCE(HC.SYMBOL,C1.SYMBOL)," & vbCrLf
                                 strSummaryStart += " C2.TITLE," & vbCrLf
-                                strSummaryStart += " COALESCE(C2.SYMBOL,HC.SYMBOL,C1.SYMBOL)," & vbCrLf 'P-902
+                                strSummaryStart += " COALESCE(C2.SYMBOL,HC.SYMBOL,C1.SYMBOL)," & vbCrLf
                                 strSummaryStart += " D.HOME_CURRENCY," & vbCrLf
-                                strSummaryStart += " D.DOCUMENT_EXCH_RATE," & vbCrLf 'P-470
-                                strSummaryStart += " D.STOCK_LOCATION," & vbCrLf 'P-569
-                                strSummaryStart += " D.STOCK_SUBLOCATION," & vbCrLf 'P-569
-                                strSummaryStart += " D.TRANSF_FROM_LOC," & vbCrLf 'P-569
-                                strSummaryStart += " D.TRANSF_FROM_SUBLOC," & vbCrLf 'P-569
+                                strSummaryStart += " D.DOCUMENT_EXCH_RATE," & vbCrLf
+                                strSummaryStart += " D.STOCK_LOCATION," & vbCrLf
+                                strSummaryStart += " D.STOCK_SUBLOCATION," & vbCrLf
+                                strSummaryStart += " D.TRANSF_FROM_LOC," & vbCrLf
+                                strSummaryStart += " D.TRANSF_FROM_SUBLOC," & vbCrLf
                                 strSummaryStart += " D.OBJECTS," & vbCrLf
                                 strSummaryStart += " D.DELIVERY_TERMS," & vbCrLf
-                                strSummaryStart += " DM.MESSAGE," & vbCrLf 'P-960
-                                strSummaryStart += " D.TRANSPORT," & vbCrLf 'P-218
-                                strSummaryStart += " TM.MESSAGE," & vbCrLf 'P-960
+                                strSummaryStart += " DM.MESSAGE," & vbCrLf
+                                strSummaryStart += " D.TRANSPORT," & vbCrLf
+                                strSummaryStart += " TM.MESSAGE," & vbCrLf
                                 strSummaryStart += " D.TRANSACTION_TYPE," & vbCrLf '1.6.3
                                 strSummaryStart += " D.COUNTRY_OF_ORIGIN," & vbCrLf '1.6.3
-                                strSummaryStart += " D.EU_COUNTRY," & vbCrLf 'P-560
+                                strSummaryStart += " D.EU_COUNTRY," & vbCrLf
                                 strSummaryStart += " D.PACKED_WITH_DOC," & vbCrLf
                                 strSummaryStart += " D.REQUISITIONER," & vbCrLf
                                 strSummaryStart += " D.PARENT_DOCUMENT_NO," & vbCrLf
                                 strSummaryStart += " D.REPLACES_DOC_NO," & vbCrLf
-                                strSummaryStart += " D.COPIES_PRINTED," & vbCrLf 'Ticket 15580
-                                strSummaryStart += " D.PROJECT1," & vbCrLf 'P-1310
-                                strSummaryStart += " D.PROJECT2," & vbCrLf 'P-1310
-                                strSummaryStart += " D.PROJECT3," & vbCrLf 'P-1310
-                                strSummaryStart += " D.ADDRESS_NAME," & vbCrLf 'P-1653, P-1453
-                                strSummaryStart += " D.ADDRESS1," & vbCrLf 'P-1653, P-1453
-                                strSummaryStart += " D.ADDRESS2," & vbCrLf 'P-1653, P-1453
-                                strSummaryStart += " D.ADDRESS3," & vbCrLf 'P-1653, P-1453
-                                strSummaryStart += " D.COUNTY," & vbCrLf 'P-1653, P-1453
-                                strSummaryStart += " D.POST_TOWN," & vbCrLf 'P-1653, P-1453
-                                strSummaryStart += " D.POST_CODE," & vbCrLf 'P-1653, P-1453
-                                strSummaryStart += " D.COUNTRY," & vbCrLf 'P-1653, P-1453
-                                strSummaryStart += " D.DELY_ADDRESS_NAME," & vbCrLf 'P-1653
-                                strSummaryStart += " D.DELY_ADDRESS1," & vbCrLf 'P-1653
-                                strSummaryStart += " D.DELY_ADDRESS2," & vbCrLf 'P-1653
-                                strSummaryStart += " D.DELY_ADDRESS3," & vbCrLf 'P-1653
-                                strSummaryStart += " D.DELY_POST_TOWN," & vbCrLf 'P-1653
-                                strSummaryStart += " D.DELY_COUNTY," & vbCrLf 'P-1653
-                                strSummaryStart += " D.DELY_POST_CODE," & vbCrLf 'P-1653
-                                strSummaryStart += " D.DELY_COUNTRY," & vbCrLf 'P-1653
-                                strSummaryStart += " D.INV_ADDRESS_NAME," & vbCrLf 'P-1453
-                                strSummaryStart += " D.INV_ADDRESS1," & vbCrLf 'P-1653, P-1453
-                                strSummaryStart += " D.INV_ADDRESS2," & vbCrLf 'P-1653, P-1453
-                                strSummaryStart += " D.INV_ADDRESS3," & vbCrLf 'P-1653, P-1453
-                                strSummaryStart += " D.INV_POST_TOWN," & vbCrLf 'P-1653, P-1453
-                                strSummaryStart += " D.INV_COUNTY," & vbCrLf 'P-1653, P-1453
-                                strSummaryStart += " D.INV_POST_CODE," & vbCrLf 'P-1653, P-1453
-                                strSummaryStart += " D.INV_COUNTRY," & vbCrLf 'P-1453
-                                strSummaryStart += " A_AD.TAG_VALUE," & vbCrLf 'P-1653, P-1453'P-4450
+                                strSummaryStart += " D.COPIES_PRINTED," & vbCrLf
+                                strSummaryStart += " D.PROJECT1," & vbCrLf
+                                strSummaryStart += " D.PROJECT2," & vbCrLf
+                                strSummaryStart += " D.PROJECT3," & vbCrLf
+                                strSummaryStart += " D.ADDRESS_NAME," & vbCrLf
+                                strSummaryStart += " D.ADDRESS1," & vbCrLf
+                                strSummaryStart += " D.ADDRESS2," & vbCrLf
+                                strSummaryStart += " D.ADDRESS3," & vbCrLf
+                                strSummaryStart += " D.COUNTY," & vbCrLf
+                                strSummaryStart += " D.POST_TOWN," & vbCrLf
+                                strSummaryStart += " D.POST_CODE," & vbCrLf
+                                strSummaryStart += " D.COUNTRY," & vbCrLf
+                                strSummaryStart += " D.DELY_ADDRESS_NAME," & vbCrLf
+                                strSummaryStart += " D.DELY_ADDRESS1," & vbCrLf
+                                strSummaryStart += " D.DELY_ADDRESS2," & vbCrLf
+                                strSummaryStart += " D.DELY_ADDRESS3," & vbCrLf
+                                strSummaryStart += " D.DELY_POST_TOWN," & vbCrLf
+                                strSummaryStart += " D.DELY_COUNTY," & vbCrLf
+                                strSummaryStart += " D.DELY_POST_CODE," & vbCrLf
+                                strSummaryStart += " D.DELY_COUNTRY," & vbCrLf
+                                strSummaryStart += " D.INV_ADDRESS_NAME," & vbCrLf
+                                strSummaryStart += " D.INV_ADDRESS1," & vbCrLf
+                                strSummaryStart += " D.INV_ADDRESS2," & vbCrLf
+                                strSummaryStart += " D.INV_ADDRESS3," & vbCrLf
+                                strSummaryStart += " D.INV_POST_TOWN," & vbCrLf
+                                strSummaryStart += " D.INV_COUNTY," & vbCrLf
+                                strSummaryStart += " D.INV_POST_CODE," & vbCrLf
+                                strSummaryStart += " D.INV_COUNTRY," & vbCrLf
+                                strSummaryStart += " A_AD.TAG_VALUE," & vbCrLf
                                 strSummaryStart += " I_AD.TAG_VALUE," & vbCrLf
                                 strSummaryStart += " D_AD.TAG_VALUE," & vbCrLf
                                 strSummaryStart += " DI.ITEM_ID," & vbCrLf
                                 strSummaryStart += " DI.DESCRIPTION," & vbCrLf
                                 strSummaryStart += " LEFT(DI.DESCRIPTION,40)," & vbCrLf
-                                strSummaryStart += " ISNULL(DI.PRINT_DESCRIPTION, DI.DESCRIPTION)," & vbCrLf 'P-11499
+                                strSummaryStart += " ISNULL(DI.PRINT_DESCRIPTION, DI.DESCRIPTION)," & vbCrLf
                                 strSummaryStart += " DI.NOMINAL," & vbCrLf
                                 strSummaryStart += " DI.TAX_CODE," & vbCrLf
-                                If blnOverrideVATCodeExists Then 'P-400
+                                If blnOverrideVATCodeExists Then
                                     strSummaryStart += " DI.OVERRIDE_VAT_CODE," & vbCrLf
                                 End If
                                 strSummaryStart += " DI.TAX_RATE," & vbCrLf
@@ -980,34 +967,34 @@ Partial Public Class clsUDO
                                 strSummaryStart += " UOM.SYMBOL," & vbCrLf
                                 strSummaryStart += " UOM.DESCRIPTION," & vbCrLf
                                 strSummaryStart += " DT.MODULE," & vbCrLf
-                                strSummaryStart += " CASE DT.MODULE" & vbCrLf 'P-520
-                                strSummaryStart += " WHEN 'PU' THEN I.PURCH_UOM" & vbCrLf 'P-520
-                                strSummaryStart += " WHEN 'SA' THEN I.SALES_UOM" & vbCrLf 'P-520
-                                strSummaryStart += " ELSE I.SKU_UNITS END," & vbCrLf 'P-520
-                                strSummaryStart += " I.EXTERNAL_ID," & vbCrLf 'P-203
-                                strSummaryStart += " I.TEXT_FIELD_1," & vbCrLf 'P-220
-                                strSummaryStart += " I.TEXT_FIELD_2," & vbCrLf 'P-220
-                                strSummaryStart += " I.TEXT_FIELD_3," & vbCrLf 'P-320
-                                strSummaryStart += " I.TEXT_FIELD_4," & vbCrLf 'P-320
-                                strSummaryStart += " I.TEXT_FIELD_5," & vbCrLf 'Ticket9471
-                                strSummaryStart += " I.TEXT_FIELD_6," & vbCrLf 'P-4702
+                                strSummaryStart += " CASE DT.MODULE" & vbCrLf
+                                strSummaryStart += " WHEN 'PU' THEN I.PURCH_UOM" & vbCrLf
+                                strSummaryStart += " WHEN 'SA' THEN I.SALES_UOM" & vbCrLf
+                                strSummaryStart += " ELSE I.SKU_UNITS END," & vbCrLf
+                                strSummaryStart += " I.EXTERNAL_ID," & vbCrLf
+                                strSummaryStart += " I.TEXT_FIELD_1," & vbCrLf
+                                strSummaryStart += " I.TEXT_FIELD_2," & vbCrLf
+                                strSummaryStart += " I.TEXT_FIELD_3," & vbCrLf
+                                strSummaryStart += " I.TEXT_FIELD_4," & vbCrLf
+                                strSummaryStart += " I.TEXT_FIELD_5," & vbCrLf
+                                strSummaryStart += " I.TEXT_FIELD_6," & vbCrLf
                                 strSummaryStart += " MI.RETAIL_PRICE," & vbCrLf
-                                strSummaryStart += " IG.GROUP_ID," & vbCrLf 'P-4450
-                                strSummaryStart += " IG.PARENT_GROUP_ID," & vbCrLf 'P-4832
-                                strSummaryStart += " AI.ITEM_REFERENCE," & vbCrLf 'p-611
-                                strSummaryStart += " AI.EFFECTIVE_FROM," & vbCrLf 'P-4870
-                                strSummaryStart += " AI.EFFECTIVE_TO," & vbCrLf 'P-4870
-                                strSummaryStart += " DII.TARGET_ITEM_PURCH_DOC_NO," & vbCrLf 'P-606
-                                strSummaryStart += " DII.TARGET_ITEM_PURCH_SEQ," & vbCrLf 'P-606
-                                strSummaryStart += " DII.TARGET_ITEM_PURCH_QTY," & vbCrLf 'P-606
-                                strSummaryStart += " DII.TARGET_ITEM_SALES_DOC_NO," & vbCrLf 'P-606
-                                strSummaryStart += " DII.TARGET_ITEM_SALES_SEQ," & vbCrLf 'P-606
-                                strSummaryStart += " DII.TARGET_ITEM_SALES_QTY," & vbCrLf 'P-606
-                                strSummaryStart += " DII.ZERO_VALUE_REASON," & vbCrLf 'p-3408
+                                strSummaryStart += " IG.GROUP_ID," & vbCrLf
+                                strSummaryStart += " IG.PARENT_GROUP_ID," & vbCrLf
+                                strSummaryStart += " AI.ITEM_REFERENCE," & vbCrLf
+                                strSummaryStart += " AI.EFFECTIVE_FROM," & vbCrLf
+                                strSummaryStart += " AI.EFFECTIVE_TO," & vbCrLf
+                                strSummaryStart += " DII.TARGET_ITEM_PURCH_DOC_NO," & vbCrLf
+                                strSummaryStart += " DII.TARGET_ITEM_PURCH_SEQ," & vbCrLf
+                                strSummaryStart += " DII.TARGET_ITEM_PURCH_QTY," & vbCrLf
+                                strSummaryStart += " DII.TARGET_ITEM_SALES_DOC_NO," & vbCrLf
+                                strSummaryStart += " DII.TARGET_ITEM_SALES_SEQ," & vbCrLf
+                                strSummaryStart += " DII.TARGET_ITEM_SALES_QTY," & vbCrLf
+                                strSummaryStart += " DII.ZERO_VALUE_REASON," & vbCrLf
                                 ' TARGET_ITEM_ID, CONSIGNOR_LEDGER and CONSIGNOR_ACCOUNT are
                                 ' grouped because the SELECT subqueries read them, even though
                                 ' they are not selected directly.
-                                strSummaryStart += " DII.TARGET_ITEM_ID," & vbCrLf 'P-1070
+                                strSummaryStart += " DII.TARGET_ITEM_ID," & vbCrLf
                                 strSummaryStart += " DCD.CONFIRMATION_DATE," & vbCrLf
                                 strSummaryStart += " DCD.CONSIGNOR_LEDGER," & vbCrLf
                                 strSummaryStart += " DCD.CONSIGNOR_ACCOUNT," & vbCrLf
@@ -1036,18 +1023,18 @@ Partial Public Class clsUDO
                 Case "P"
                     strSummaryStart += " ORDER BY SUMMARYSEQ, " _
                     & "ISNULL(I.TEXT_FIELD_" & clsFenbeNixCommonGlobals.gcPXSS.ItemRefForPreo.ToString() & ",'No'), " _
-                    & "DI.L3_ACCOUNT, IG.GROUP_ID, DI.ITEM_ID, DI.REPLICA_ITEM_SEQ" 'P-4603
+                    & "DI.L3_ACCOUNT, IG.GROUP_ID, DI.ITEM_ID, DI.REPLICA_ITEM_SEQ"
                 Case Else
-                    strSummaryStart += " ORDER BY SUMMARYSEQ, DI.ITEM_ID, DI.REPLICA_ITEM_SEQ" 'Ticket 14867 
+                    strSummaryStart += " ORDER BY SUMMARYSEQ, DI.ITEM_ID, DI.REPLICA_ITEM_SEQ"
             End Select
         ElseIf stpPrintStructure.blnUseText Then
             Select Case stpPrintStructure.PrintOrder
                 Case "L"
                     strSummaryStart += " ORDER BY LINE_NO, DI.ITEM_ID, DI.DESCRIPTION, DI.REPLICA_ITEM_SEQ"
                 Case "X"
-                    strSummaryStart += " ORDER BY LINE_NO, DI.ITEM_ID, DI.DESCRIPTION, DI.REPLICA_ITEM_SEQ" 'P-4851
+                    strSummaryStart += " ORDER BY LINE_NO, DI.ITEM_ID, DI.DESCRIPTION, DI.REPLICA_ITEM_SEQ"
                 Case Else
-                    strSummaryStart += " ORDER BY DI.ITEM_ID, DI.REPLICA_ITEM_SEQ" 'Ticket 14867
+                    strSummaryStart += " ORDER BY DI.ITEM_ID, DI.REPLICA_ITEM_SEQ"
             End Select
         Else
             Select Case stpPrintStructure.PrintOrder
@@ -1056,7 +1043,7 @@ Partial Public Class clsUDO
                 Case "D"
                     strSummaryStart += " ORDER BY DI.DESCRIPTION, DI.REPLICA_ITEM_SEQ"
                 Case Else
-                    strSummaryStart += " ORDER BY DI.ITEM_ID, DI.REPLICA_ITEM_SEQ" 'Ticket 14867 
+                    strSummaryStart += " ORDER BY DI.ITEM_ID, DI.REPLICA_ITEM_SEQ"
             End Select
         End If
 
