@@ -31,7 +31,7 @@ Partial Public Class clsUDO
 		Dim li_matrix_columns As Integer
 		Dim ls_sort_order As String
 		Dim lb_has_payterms As Boolean
-		Dim sqlConAppplicationt As New SqlConnection
+		Dim sqlConApplication As New SqlConnection
 		Dim ldr_print_type As DataRow
 		Dim blnIsPx2 As Boolean = False
 		Dim blnIsText As Boolean = False
@@ -76,8 +76,8 @@ Partial Public Class clsUDO
 			End If
 		End If
 
-		sqlConAppplicationt.ConnectionString = dl.ConnectString
-		sqlConAppplicationt.Open()
+		sqlConApplication.ConnectionString = dl.ConnectString
+		sqlConApplication.Open()
 
 		'get print types information
 		If mst_print.blnUseExcel Then
@@ -93,7 +93,7 @@ Partial Public Class clsUDO
 		strPriTab += " WHERE DOCUMENT_TYPE = @DocumentType" + Chr(13) + Chr(10)
 		strPriTab += " AND SEQNO = @SeqNo"
 
-		Dim cmdPrintTypes As New SqlCommand(strPriTab, sqlConAppplicationt)
+		Dim cmdPrintTypes As New SqlCommand(strPriTab, sqlConApplication)
 		' A Nothing document type is sent as an empty string so the parameter always carries a
 		' value.
 		cmdPrintTypes.Parameters.AddWithValue("@DocumentType", If(mst_print.Document_Type, ""))
@@ -106,7 +106,7 @@ Partial Public Class clsUDO
 
 		If dsPrintTypes.Tables(0).Rows.Count = 0 Then
 			MessageBox.Show("Print type information could not be found.", strTitleToUse, MessageBoxButtons.OK, MessageBoxIcon.Error)
-			sqlConAppplicationt.Close()
+			sqlConApplication.Close()
 			Return -1
 		End If
 
@@ -163,7 +163,7 @@ Partial Public Class clsUDO
 		If iu_format.Retrieve(ldr_print_type("print_type_format"), blnIsPx2) < 0 Then
 			MessageBox.Show("Print type format information could not be found", strTitleToUse, MessageBoxButtons.OK, MessageBoxIcon.Error)
 			iu_format = Nothing
-			sqlConAppplicationt.Close()
+			sqlConApplication.Close()
 			Return -1
 		End If
 
@@ -184,7 +184,7 @@ Partial Public Class clsUDO
 
 		adpPrintTypes = Nothing
 		dsPrintTypes = Nothing
-		sqlConAppplicationt.Close()
+		sqlConApplication.Close()
 
 		If mst_print.blnUseExcel Then
 			'do nothing at this point, get actual dsDocument later
