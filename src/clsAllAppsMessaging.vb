@@ -404,7 +404,7 @@ EndsOfSend:
                             If ssFileExists(strAttachmentOne) Then
                                 strShortFileName = ssFileName(strAttachmentOne, False)
                                 blnOKSoFar = .ssOLAttachFileR(strAttachmentOne, strShortFileName)
-                                If blnOKSoFar = False Then strResult = "Failed to add recipient" : GoTo EndOfRedemption
+                                If blnOKSoFar = False Then strResult = "Failed to add attachment" : GoTo EndOfRedemption
                             End If
                             If strDebugLogFile <> "" Then
                                 AddToFile(strDebugLogFile, Format(DateTime.Now, "dd/MM/yy HH:mm") & " SendAndLogMessage ssOLAttachFileOne OK: " & strAttachmentOne)
@@ -414,7 +414,7 @@ EndsOfSend:
                             If ssFileExists(strAttachmentTwo) Then
                                 strShortFileName = ssFileName(strAttachmentTwo, False)
                                 blnOKSoFar = .ssOLAttachFileR(strAttachmentTwo, strShortFileName)
-                                If blnOKSoFar = False Then GoTo EndOfRedemption
+                                If blnOKSoFar = False Then strResult = "Failed to add attachment" : GoTo EndOfRedemption
                             End If
                             If strDebugLogFile <> "" Then
                                 AddToFile(strDebugLogFile, Format(DateTime.Now, "dd/MM/yy HH:mm") & " SendAndLogMessage ssOLAttachFileTwo OK: " & strAttachmentTwo)
@@ -424,7 +424,7 @@ EndsOfSend:
                             If ssFileExists(strAttachmentThree) Then
                                 strShortFileName = ssFileName(strAttachmentThree, False)
                                 blnOKSoFar = .ssOLAttachFileR(strAttachmentThree, strShortFileName)
-                                If blnOKSoFar = False Then GoTo EndOfRedemption
+                                If blnOKSoFar = False Then strResult = "Failed to add attachment" : GoTo EndOfRedemption
                             End If
                             If strDebugLogFile <> "" Then
                                 AddToFile(strDebugLogFile, Format(DateTime.Now, "dd/MM/yy HH:mm") & " SendAndLogMessage ssOLAttachFileThree OK: " & strAttachmentThree)
@@ -436,7 +436,7 @@ EndsOfSend:
                                 If ssFileExists(strAttachmentArray(intLoop)) Then
                                     strShortFileName = ssFileName(strAttachmentArray(intLoop), False)
                                     Dim blnAttachedOK = .ssOLAttachFileR(strAttachmentArray(intLoop), strShortFileName)
-                                    If blnAttachedOK = False Then GoTo EndOfRedemption
+                                    If blnAttachedOK = False Then strResult = "Failed to add attachment" : GoTo EndOfRedemption
                                 End If
                             Next
                             If strDebugLogFile <> "" Then
