@@ -104,6 +104,7 @@ Public Class clsAllAppsMessaging
                         ' logged with the one error text.
                         objSmtpMail.Send(objMiMessage)
                         objMiMessage.Attachments.Dispose()
+                        objSmtpMail.Dispose()
                     Next
                 Else
                     ' Single-message mode: strTo may hold several comma-separated addresses, all
@@ -143,6 +144,7 @@ Public Class clsAllAppsMessaging
 
                     objSmtpMail.Send(objMiMessage)
                     objMiMessage.Attachments.Dispose()
+                    objSmtpMail.Dispose()
                 End If
             ElseIf strMethod = "O" Then 'MapiMail - Outlook
                 Dim blnLeaveOLOpen As Boolean = True
@@ -548,6 +550,9 @@ EndOfRedemption:
                 AddToFile(strDebugLogFile, Format(DateTime.Now, "dd/MM/yy HH:mm") & " SendAndLogMessage Error " & strResult)
             End If
         Finally
+            ' A message or client left by a failed send releases its attachment files here.
+            If objMiMessage IsNot Nothing Then objMiMessage.Attachments.Dispose() : objMiMessage.Dispose()
+            If objSmtpMail IsNot Nothing Then objSmtpMail.Dispose()
             ' Runs on success, failure and exception alike, so every call writes one log row.
             ' LogMessage swallows its own errors and its result is ignored here, so a logging
             ' failure never changes what this function returns.

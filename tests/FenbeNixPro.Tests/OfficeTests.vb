@@ -44,4 +44,16 @@ Public Class OfficeTests
         Assert.Equal(2, CInt(Scalar("SELECT COUNT(*) FROM PCSDBA.D_MESSAGING_LOG WHERE MESSAGE_SUBJECT = @P0", strSubject)))
     End Sub
 
+    ' A send that fails leaves its attachment free for the next step, and is logged as failed.
+    <Fact>
+    Public Sub FailedSmtpSendReleasesItsAttachment()
+        Dim strFile As String = Path.Combine(Path.GetTempPath(), "FenbeNix attachment " & Guid.NewGuid.ToString("N") & ".txt")
+        File.WriteAllText(strFile, "Invoice")
+        Dim dl = Logon()
+        Assert.StartsWith("FenbeNix Common error", clsAllAppsMessaging.SendAndLogMessage(True, True, dl.AppAndVersion(2), "nosuchhost.invalid", dl.ConnectString, dl.LogonProgram, 0, "S",
+                                                                                         "SMTP test", "Body", dl.UserName, Now, dl.UserEmail, "customer@fenbenix.test", strAttachmentOne:=strFile))
+        Using New FileStream(strFile, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+        End Using
+    End Sub
+
 End Class
