@@ -334,14 +334,13 @@ Partial Public Class clsExcelApp
 
   End Sub
 
-  Public Sub SetRangeColour(ByVal intFromRow As Integer, ByVal intToRow As Int16, ByVal shtFromCol As Int16,
+  Public Sub SetRangeColour(ByVal intFromRow As Integer, ByVal intToRow As Integer, ByVal shtFromCol As Int16,
                             ByVal shtToCol As Int16, ByVal blnLocked As Boolean, ByVal intColorIndex As Integer)
     '------------------------------------------------------------------------------------------------
     'Sets the Cell colour for a range of Cells
     '------------------------------------------------------------------------------------------------
     With mxl
       If blnLocked Then UnLockWorksheet()
-      ' intToRow is Int16, so the last row cannot exceed 32767.
       .Range(.Cells(intFromRow, shtFromCol), .Cells(intToRow, shtToCol)).Select()
       .Selection.interior.colorindex = intColorIndex
       If blnLocked Then LockWorksheet()
@@ -413,7 +412,7 @@ Partial Public Class clsExcelApp
 
   End Sub
 
-  Public Sub ClearRangeColour(ByVal intFromRow As Integer, ByVal intToRow As Int16, ByVal shtFromCol As Int16,
+  Public Sub ClearRangeColour(ByVal intFromRow As Integer, ByVal intToRow As Integer, ByVal shtFromCol As Int16,
                               ByVal shtToCol As Int16, ByVal blnLocked As Boolean, ByVal intColorIndex As Integer)
     '------------------------------------------------------------------------------------------------
     'Clears the Cell colour for a range of Cells

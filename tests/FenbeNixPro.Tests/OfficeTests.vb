@@ -8,6 +8,8 @@ Public Class OfficeTests
         Assert.Equal(2, cxl.CreateWorksheet(Logon(), "Report", True))
         cxl.WriteText(1, 1, "Account")
         cxl.WriteText(2, 1, "ACME01")
+        Dim intLastRow As Integer = 40000
+        cxl.SetRangeColour(2, intLastRow, 1, 2, False, clsExcelColours.xlColourYellow)
         Dim strFile As String = cxl.SaveReport(Path.Combine(Path.GetTempPath(), "FenbeNix report.xlsx"), 0, True)
         cxl.Quit()
         Dim cxlOpen As New clsExcelApp
