@@ -28,10 +28,10 @@ Public Class clsUDOFormat
     End Sub
 
     ''' <summary>
-    ''' Loads format ai_format and returns its row count. Without blnPX the inner join gives one
-    ''' row per replacement control, so a format with no replacements returns 0. With blnPX
-    ''' there is one row, and constant values sit in the CONTROL and REPLACEMENT places by
-    ''' position only, with SHUFFLE_BLANKS named.
+    ''' Loads format ai_format and returns its row count. Without blnPX the join gives one row per
+    ''' replacement control, or one row with an empty CONTROL for a format with no replacements.
+    ''' With blnPX there is one row, and constant values sit in the CONTROL and REPLACEMENT places
+    ''' by position only, with SHUFFLE_BLANKS named.
     ''' </summary>
     Public Function Retrieve(ByVal ai_format As Integer, ByVal blnPX As Boolean) As Integer
         '
@@ -74,16 +74,16 @@ Public Class clsUDOFormat
             as_sql += " F.FORMAT_EXTENSION," + vbCrLf
             ' Each replacement row repeats the format columns, so any row gives the same
             ' extension, newline and tags.
-            as_sql += " FR.CONTROL," + vbCrLf
+            as_sql += " ISNULL(FR.CONTROL, '') AS CONTROL," + vbCrLf
             as_sql += " FR.REPLACEMENT," + vbCrLf
             as_sql += " F.SHUFFLE_BLANKS," + vbCrLf
             as_sql += " F.NEWLINE," + vbCrLf
             as_sql += " F.TAGPREFIX," + vbCrLf
             as_sql += " F.TAGSUFFIX" + vbCrLf
-            as_sql += " FROM DSDBA.PRINT_TYPE_FORMATS F," + vbCrLf
-            as_sql += " DSDBA.PRINT_TYPE_FORMAT_REPLACEMENTS FR" + vbCrLf
-            as_sql += " WHERE FR.FORMAT_ID = F.FORMAT_ID" + vbCrLf
-            as_sql += " AND F.FORMAT_ID = " + CStr(ai_format)
+            as_sql += " FROM DSDBA.PRINT_TYPE_FORMATS F" + vbCrLf
+            as_sql += " LEFT JOIN DSDBA.PRINT_TYPE_FORMAT_REPLACEMENTS FR" + vbCrLf
+            as_sql += " ON FR.FORMAT_ID = F.FORMAT_ID" + vbCrLf
+            as_sql += " WHERE F.FORMAT_ID = " + CStr(ai_format)
         End If
         '
         cmdFormat = New SqlClient.SqlCommand(as_sql, cnnFormat)
@@ -147,16 +147,16 @@ Public Class clsUDOFormat
             as_sql = "SELECT" + vbTab + "F.FORMAT_ID," + vbCrLf
             as_sql += " F.FORMAT_DESCRIPTION," + vbCrLf
             as_sql += " F.FORMAT_EXTENSION," + vbCrLf
-            as_sql += " FR.CONTROL," + vbCrLf
+            as_sql += " ISNULL(FR.CONTROL, '') AS CONTROL," + vbCrLf
             as_sql += " FR.REPLACEMENT," + vbCrLf
             as_sql += " F.SHUFFLE_BLANKS," + vbCrLf
             as_sql += " F.NEWLINE," + vbCrLf
             as_sql += " F.TAGPREFIX," + vbCrLf
             as_sql += " F.TAGSUFFIX" + vbCrLf
-            as_sql += " FROM DSDBA.PRINT_TYPE_FORMATS F," + vbCrLf
-            as_sql += " DSDBA.PRINT_TYPE_FORMAT_REPLACEMENTS FR" + vbCrLf
-            as_sql += " WHERE FR.FORMAT_ID = F.FORMAT_ID" + vbCrLf
-            as_sql += " AND F.FORMAT_ID = " + CStr(ai_format)
+            as_sql += " FROM DSDBA.PRINT_TYPE_FORMATS F" + vbCrLf
+            as_sql += " LEFT JOIN DSDBA.PRINT_TYPE_FORMAT_REPLACEMENTS FR" + vbCrLf
+            as_sql += " ON FR.FORMAT_ID = F.FORMAT_ID" + vbCrLf
+            as_sql += " WHERE F.FORMAT_ID = " + CStr(ai_format)
         End If
         '
         cmdFormat = New SqlClient.SqlCommand(as_sql, cnnFormat)

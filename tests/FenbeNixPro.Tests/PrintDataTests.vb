@@ -20,4 +20,15 @@ Public Class PrintDataTests
         Assert.Equal({2, 1100, 2.25}, {dt.Rows.Count, CInt(dt.Rows(0)("CALC_HOME_NET_VALUE")), CDbl(dt.Rows(0)("TOTAL_MASS"))})
     End Sub
 
+    ' A print format with no replacement characters still gives its own extension, newline and tags.
+    <Fact>
+    Public Sub FormatWithoutReplacementsKeepsItsSettings()
+        Scalar("INSERT INTO DSDBA.PRINT_TYPE_FORMATS SELECT @P0, @P1, @P2, 'N', @P3, @P4, @P5 WHERE NOT EXISTS (SELECT 1 FROM DSDBA.PRINT_TYPE_FORMATS WHERE FORMAT_ID = @P0)",
+               9, "Comma separated", "CSV", "|", "[", "]")
+        Dim cFormat As New clsUDOFormat(Logon())
+        cFormat.Retrieve(9, False)
+        Assert.Equal({"|", "[", "]", "a,b"}, {cFormat.GetNewLineCode, cFormat.GetTagPrefix, cFormat.GetTagSuffix, cFormat.ReplaceControls("a,b")})
+        Assert.Equal("CSV", cFormat.GetExtension(9, False))
+    End Sub
+
 End Class
