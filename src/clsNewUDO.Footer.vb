@@ -131,8 +131,8 @@ Partial Public Class clsNewUDO
 
                     dblTotalEBIS = 0
                     For i = 1 To lLines
-                        If IsDBNull(rowMain.Item("document_qty")) Then dblLineQty = 0 Else dblLineQty = rowMain.Item("document_qty")
-                        If IsDBNull(rowMain.Item("line_no")) Then dblLineNo = 0 Else dblLineNo = rowMain.Item("line_no")
+                        If IsDBNull(mdsDocument.Tables(0).Rows(i - 1).Item("document_qty")) Then dblLineQty = 0 Else dblLineQty = mdsDocument.Tables(0).Rows(i - 1).Item("document_qty")
+                        If IsDBNull(mdsDocument.Tables(0).Rows(i - 1).Item("line_no")) Then dblLineNo = 0 Else dblLineNo = mdsDocument.Tables(0).Rows(i - 1).Item("line_no")
 
                         dblTotalEBIS = dblTotalEBIS + (dblLineQty * dblLineNo)
                     Next
