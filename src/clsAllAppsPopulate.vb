@@ -40,9 +40,7 @@ Public Class clsAllAppsPopulate
             Case "Taltavel Extra", "FenbeNix"
                 strSQL = strSQL & " FROM PCSDBA.M_MESSAGE_MASTERS" & vbCrLf
             Case "Membership Management"
-                If blnAccessDB = True Then
-                    strSQL = strSQL & " FROM SSDBA_M_MessageMasters" & vbCrLf
-                End If
+                strSQL = strSQL & " FROM SSDBA_M_MessageMasters" & vbCrLf
             Case Else
                 strSQL = strSQL & " FROM PCSDBA.M_MESSAGE_MASTERS" & vbCrLf
 
