@@ -379,12 +379,12 @@ Partial Public Class clsNewUDO
             Dim odaMain As New SqlDataAdapter
             ds = New DataSet("dsPrint")
             odaMain.SelectCommand = cmdData
-            ' Errors are swallowed. The caller gets whatever the data set holds, or Nothing if the
-            ' command could not be built.
+            ' A failed or partial fill gives Nothing, which the caller reports.
             odaMain.Fill(ds, "Print")
             odaMain = Nothing
 
         Catch ex As Exception
+            ds = Nothing
         End Try
         cnData.Close()
 

@@ -7,7 +7,7 @@ Partial Public Class clsUDO
 
     ''' <summary>
     ''' Combines stock-module items from provisional and works order allocations for one document.
-    ''' Returns Nothing if the connection fails before the DataSet is created.
+    ''' A failed connection or fill is passed on to the caller.
     ''' </summary>
     Public Shared Function GetWorksOrderMadeFromDataset(ByVal dl As clsDatabaseLogon, ByVal strDocNumber As String) As DataSet
         Dim resDS As DataSet = Nothing
@@ -84,7 +84,8 @@ Partial Public Class clsUDO
             da = Nothing
             cn.Close()
         Catch ex As Exception
-
+            Console.WriteLine(ex.Message)
+            Throw
         Finally
             cn.Dispose()
         End Try

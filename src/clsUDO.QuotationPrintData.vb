@@ -11,8 +11,7 @@ Partial Public Class clsUDO
     ''' <summary>
     ''' Builds one row per line item of the requested quotation revision, with every header,
     ''' account, currency and address column repeated on each row. No exception reaches the caller.
-    ''' If the connection fails before the data set is created, the result is Nothing, so callers
-    ''' must check for it.
+    ''' If the connection or the fill fails, the result is Nothing, so callers must check for it.
     ''' </summary>
     Public Shared Function GetQuotationPrintDataset(ByVal dl As clsDatabaseLogon, ByVal stpPrintStructure As clsPrintShared.stPrint) As DataSet
         Dim dsPrintDetails As DataSet = Nothing
@@ -310,7 +309,8 @@ Partial Public Class clsUDO
             sqlSet = Nothing
             sqlConn.Close()
         Catch exSql As Exception
-            ' Do nothing
+            ' A failed or partial fill gives Nothing, which the caller reports.
+            dsPrintDetails = Nothing
         Finally
             sqlConn.Dispose()
         End Try

@@ -336,12 +336,13 @@ Partial Public Class clsUDO
             If dl.TestMode Then
                 MessageBox.Show("Testing error: " & excError.Message)
             End If
+            ds = Nothing
         Finally
             cnData.Dispose()
         End Try
 
-        ' Returns Nothing if the connection cannot be opened. If Fill fails, it returns the empty
-        ' DataSet already created. Errors are reported only in TestMode.
+        ' Returns Nothing if the connection cannot be opened or Fill fails, which the caller
+        ' reports. The error text is shown only in TestMode.
         Return ds
 
     End Function
@@ -391,11 +392,11 @@ Partial Public Class clsUDO
             dapGetData = Nothing
             cnData.Close()
         Catch excError As Exception
-            ' Outside TestMode, failures are silent. The caller gets Nothing if the query builder
-            ' or Open failed, or an empty DataSet if Fill failed.
+            ' The caller gets Nothing, which it reports; the error text is shown only in TestMode.
             If dl.TestMode Then
                 MessageBox.Show("Testing error: " & excError.Message)
             End If
+            ds = Nothing
         Finally
             cnData.Dispose()
         End Try
@@ -475,8 +476,7 @@ Partial Public Class clsUDO
         strQuery = strQuery _
             & " ORDER BY 3, 2, 1, 8, 9"
         cnData.ConnectionString = dl.ConnectString
-        ' Open is outside the Try, so connection failures reach the caller. Query failures are
-        ' swallowed and return the DataSet as far as it was filled.
+        ' Open is outside the Try, so connection failures reach the caller, as query failures do.
         cnData.Open()
         Try
             Dim cmdGetData As New SqlCommand(strQuery, cnData)
@@ -487,6 +487,8 @@ Partial Public Class clsUDO
             dapGetData.Fill(ds, "Print")
             dapGetData = Nothing
         Catch excError As Exception
+            cnData.Close()
+            Throw
         End Try
         cnData.Close()
         Return ds
