@@ -143,8 +143,6 @@ Public Class clsAllAppsMessaging
                     End If
 
                     objSmtpMail.Send(objMiMessage)
-                    objMiMessage.Attachments.Dispose()
-                    objSmtpMail.Dispose()
                 End If
             ElseIf strMethod = "O" Then 'MapiMail - Outlook
                 Dim blnLeaveOLOpen As Boolean = True
@@ -550,7 +548,7 @@ EndOfRedemption:
                 AddToFile(strDebugLogFile, Format(DateTime.Now, "dd/MM/yy HH:mm") & " SendAndLogMessage Error " & strResult)
             End If
         Finally
-            ' A message or client left by a failed send releases its attachment files here.
+            ' The last message and client, sent or not, are released here with the attachment files.
             If objMiMessage IsNot Nothing Then objMiMessage.Attachments.Dispose() : objMiMessage.Dispose()
             If objSmtpMail IsNot Nothing Then objSmtpMail.Dispose()
             ' Runs on success, failure and exception alike, so every call writes one log row.

@@ -486,11 +486,9 @@ Partial Public Class clsUDO
             dapGetData.SelectCommand = cmdGetData
             dapGetData.Fill(ds, "Print")
             dapGetData = Nothing
-        Catch excError As Exception
+        Finally
             cnData.Close()
-            Throw
         End Try
-        cnData.Close()
         Return ds
 
     End Function
